@@ -1,0 +1,52 @@
+Partial Class frmPTO
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents frmPTO_Fill_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblEmpFrom As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbPeriod As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents dateTo As Infragistics.Win.UltraWinEditors.UltraDateTimeEditor
+    Friend WithEvents dateFrom As Infragistics.Win.UltraWinEditors.UltraDateTimeEditor
+    Friend WithEvents lblFrom As System.Windows.Forms.Label
+    Friend WithEvents lblTo As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmbEmpFrom As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbEmpTo As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbViewBy As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents ddFilters As Infragistics.Win.Misc.UltraDropDownButton
+    Friend WithEvents UltraExpandableGroupBoxPanel1 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents UltraToolbarsDockArea1 As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents UltraToolbarsDockArea2 As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents UltraToolbarsDockArea3 As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents UltraToolbarsDockArea4 As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents gridPTO As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents grpbxMemo As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents UltraExpandableGroupBoxPanel2 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents txtRequestMemo As System.Windows.Forms.RichTextBox
+    Friend WithEvents _UltraExpandableGroupBoxPanel2_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _UltraExpandableGroupBoxPanel2_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _UltraExpandableGroupBoxPanel2_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _UltraExpandableGroupBoxPanel2_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents txtAdminMemo As System.Windows.Forms.RichTextBox
+    Friend WithEvents txtMemoFake As System.Windows.Forms.TextBox
+    Friend WithEvents txtMemoFake2 As System.Windows.Forms.TextBox
+    Friend WithEvents UltraPopupControlContainer1 As Infragistics.Win.Misc.UltraPopupControlContainer
+    Friend WithEvents lstFilters As Infragistics.Win.UltraWinListView.UltraListView
+    Friend WithEvents TB As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _frmPTO_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmPTO_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmPTO_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmPTO_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents egbTimeoffReason As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents UltraExpandableGroupBoxPanel3 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents _frmPTO_Fill_Panel_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents TBSpell As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _frmPTO_Fill_Panel_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmPTO_Fill_Panel_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmPTO_Fill_Panel_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+End Class
