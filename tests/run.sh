@@ -11,9 +11,9 @@ pass=0; fail=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   name=$(basename "$dll" .dll)
   if [ -n "${DISPLAY:-}" ]; then
-    mono "$runner" "$dll" -noshadow -xml "$out/$name.xml"
+    mono "$runner" "$dll" -noshadow -parallel none -xml "$out/$name.xml"
   else
-    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -xml "$out/$name.xml"
+    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -parallel none -xml "$out/$name.xml"
   fi
   if [ -f "$out/$name.xml" ]; then
     t=$(grep -o '<assembly [^>]*' "$out/$name.xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
