@@ -19,7 +19,7 @@ Public Class frmImportExport
         Me.Controls.Add(cmdViewSelected)
     End Sub
 
-    Friend Sub fp_ViewSelectedRecords(ByVal dtRecords As DataTable)
+    Public Sub fp_ViewSelectedRecords(ByVal dtRecords As DataTable)
         If isViewOpen Then Exit Sub
         Dim frm As New frmViewGrid
         frm.gridDataSource = dtRecords
