@@ -563,24 +563,12 @@ namespace Infragistics.Win.UltraWinGrid
             if (EventManager.AllEventsEnabled) AfterRowsDeleted?.Invoke(this, EventArgs.Empty);
         }
 
-        /// <summary>Does what the action names: commit the row, leave edit mode, move between rows, delete.</summary>
+        /// <summary>Commits the row or leaves edit mode; other actions are not made here.</summary>
         public bool PerformAction(UltraGridAction action)
         {
-            switch (action)
-            {
-                case UltraGridAction.CommitRow: UpdateData(); return true;
-                case UltraGridAction.ExitEditMode: return !View.IsCurrentCellInEditMode || View.EndEdit();
-                case UltraGridAction.EnterEditMode: return View.BeginEdit(true);
-                case UltraGridAction.UndoCell: return View.CancelEdit();
-                case UltraGridAction.DeleteRows: DeleteSelectedRows(); return true;
-                case UltraGridAction.NextRow: case UltraGridAction.PrevRow: case UltraGridAction.FirstRowInGrid: case UltraGridAction.LastRowInGrid:
-                    var cur = ActiveRow;
-                    var to = action == UltraGridAction.FirstRowInGrid ? GetRow(ChildRow.First) : action == UltraGridAction.LastRowInGrid ? GetRow(ChildRow.Last)
-                        : cur == null ? GetRow(ChildRow.First) : cur.GetSibling(action == UltraGridAction.NextRow ? SiblingRow.Next : SiblingRow.Previous);
-                    if (to != null) ActiveRow = to;
-                    return to != null;
-                default: return false;
-            }
+            if (action == UltraGridAction.CommitRow) { UpdateData(); return true; }
+            if (action == UltraGridAction.ExitEditMode) return !View.IsCurrentCellInEditMode || View.EndEdit();
+            return false;
         }
 
         public override void UpdateData()

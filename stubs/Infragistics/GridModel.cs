@@ -42,7 +42,7 @@ namespace Infragistics.Win.UltraWinGrid
     public enum SiblingRow { First, Last, Next, Previous }
     public enum RowPropertyCategories { None = 0, Appearances = 1, Description = 2, Expanded = 4, Hidden = 8, Height = 16, All = 31 }
     public enum SummaryType { Sum, Count, Average, Minimum, Maximum }
-    public enum UltraGridAction { CommitRow = 1, ExitEditMode = 2, EnterEditMode = 3, NextRow = 4, PrevRow = 5, UndoCell = 6, UndoRow = 7, DeleteRows = 8, FirstRowInGrid = 9, LastRowInGrid = 10 }
+    public enum UltraGridAction { CommitRow = 1, ExitEditMode = 2 }
     public enum UltraComboAction { Dropdown = 1, CloseDropdown = 2 }
     /// <summary>Events that EventManager.SetEnabled can switch off (4 is AfterCellUpdate, as the code uses it).</summary>
     public enum GridEventIds { InitializeLayout = 1, InitializeRow = 2, CellChange = 3, AfterCellUpdate = 4, BeforeCellUpdate = 5, AfterRowActivate = 6, AfterSelectChange = 7, ClickCell = 8 }

@@ -112,15 +112,19 @@ namespace Infragistics.Win.UltraWinDock
 {
     public class DockAreaPane { public bool IsVisible { get; set; } = true; }
 
-    /// <summary>The dock manager: PinAll shows its docked windows, UnpinAll hides them to their tab areas.</summary>
+    /// <summary>The dock manager: PinAll shows its docked windows, UnpinAll hides them (its areas, or those on HostControl).</summary>
     public class UltraDockManager : Component
     {
-        internal readonly List<WindowDockingArea> Areas = new List<WindowDockingArea>();
+        internal readonly List<WindowDockingArea> Owned = new List<WindowDockingArea>();
+        bool visible = true;
         public UltraDockManager() { }
         public UltraDockManager(IContainer container) { if (container != null) container.Add(this); }
         public Control HostControl { get; set; }
-        public bool Visible { get { return Areas.Any(a => a.Visible) || Areas.Count == 0 && visible; } set { visible = value; foreach (var a in Areas) a.Visible = value; } }
-        bool visible = true;
+        IEnumerable<WindowDockingArea> Areas
+        {
+            get { return Owned.Concat(HostControl == null ? Enumerable.Empty<WindowDockingArea>() : HostControl.Controls.OfType<WindowDockingArea>()).Distinct(); }
+        }
+        public bool Visible { get { return visible; } set { visible = value; foreach (var a in Areas) a.Visible = value && a.Pane.IsVisible; } }
         public void PinAll() { foreach (var a in Areas) { a.Pane.IsVisible = true; a.Visible = visible; } }
         public void UnpinAll() { foreach (var a in Areas) { a.Pane.IsVisible = false; a.Visible = false; } }
     }
@@ -129,7 +133,7 @@ namespace Infragistics.Win.UltraWinDock
     {
         UltraDockManager owner;
         public DockAreaPane Pane { get; } = new DockAreaPane();
-        public UltraDockManager Owner { get { return owner; } set { owner = value; if (value != null) value.Areas.Add(this); } }
+        public UltraDockManager Owner { get { return owner; } set { owner = value; if (value != null) value.Owned.Add(this); } }
     }
     public class DockableWindow : Panel { public UltraDockManager Owner { get; set; } }
     public class UnpinnedTabArea : Panel { public UltraDockManager Owner { get; set; } }

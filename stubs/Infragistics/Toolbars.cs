@@ -23,7 +23,15 @@ namespace Infragistics.Win.UltraWinToolbars
 
     public class AppearancesHolder
     {
-        public Appearance Appearance { get; set; } = new Appearance();
+        readonly SharedProps owner;
+        Appearance appearance;
+        internal AppearancesHolder(SharedProps owner) { this.owner = owner; Appearance = new Appearance(); }
+        public Appearance Appearance
+        {
+            get { return appearance; }
+            set { if (appearance != null) appearance.ImageChanged -= Changed; appearance = value ?? new Appearance(); appearance.ImageChanged += Changed; owner.Update(); }
+        }
+        void Changed(object sender, EventArgs e) { owner.Update(); }
     }
 
     /// <summary>What all instances of one tool share; changes show on every ToolStrip item of the tool.</summary>
@@ -45,14 +53,17 @@ namespace Infragistics.Win.UltraWinToolbars
         public Shortcut Shortcut { get; set; }
         public ToolDisplayStyle DisplayStyle { get; set; }
         public int Width { get; set; }
-        public AppearancesHolder AppearancesSmall { get; } = new AppearancesHolder();
-        public AppearancesHolder AppearancesLarge { get; } = new AppearancesHolder();
+        public SharedProps() { AppearancesSmall = new AppearancesHolder(this); AppearancesLarge = new AppearancesHolder(this); }
+        public AppearancesHolder AppearancesSmall { get; }
+        public AppearancesHolder AppearancesLarge { get; }
         public Appearance Appearance { get; set; } = new Appearance();
         internal void Update()
         {
             Items.RemoveAll(i => i.IsDisposed);
+            var img = AppearancesSmall == null ? null : AppearancesSmall.Appearance.Image as Image ?? Appearance.Image as Image;
             foreach (var i in Items)
             {
+                if (img != null && !(i is ToolStripControlHost)) i.Image = img;
                 if (!(i is ToolStripControlHost)) i.Text = caption;
                 i.Available = visible;
                 i.Enabled = enabled;
@@ -103,8 +114,6 @@ namespace Infragistics.Win.UltraWinToolbars
         {
             var sp = SharedProps;
             sp.Items.Add(item);
-            var img = sp.AppearancesSmall.Appearance.Image as Image ?? sp.Appearance.Image as Image;
-            if (img != null && !(item is ToolStripControlHost)) item.Image = img;
             if (!(item is ToolStripControlHost)) item.Text = string.IsNullOrEmpty(InstanceProps.Caption) ? sp.Caption : InstanceProps.Caption;
             item.Tag = this;
             sp.Update();

@@ -59,7 +59,10 @@ namespace Infragistics.Win
         public GradientStyle BackGradientStyle { get; set; }
         public GradientAlignment BackGradientAlignment { get; set; }
         public Alpha ThemedElementAlpha { get; set; }
-        public object Image { get; set; }
+        object image;
+        /// <summary>Raised when Image changes, so a tool that shows this appearance takes the new image.</summary>
+        internal event EventHandler ImageChanged;
+        public object Image { get { return image; } set { image = value; ImageChanged?.Invoke(this, EventArgs.Empty); } }
         public HAlign TextHAlign { get; set; }
         public HAlign ImageHAlign { get; set; }
         public VAlign TextVAlign { get; set; }

@@ -55,8 +55,61 @@ namespace OleDbCore
                     else DateArithmetic(t, i);
                 }
             }
+            UpdateJoin(t);
+            UpdateSubquery(t);
             return string.Concat(t.ConvertAll(x => x.Text));
         }
+
+        // UPDATE a INNER JOIN b ON c SET a.x=v, ... [WHERE w] (006 clsBQInvoice, the time and expense
+        // linking) is SQLite's UPDATE a SET x=v, ... FROM b WHERE (c) [AND (w)].
+        static void UpdateJoin(List<Tok> t)
+        {
+            int u = Next(t, -1), a = Next(t, u), inner = Next(t, a), join = Next(t, inner), b = Next(t, join), on = Next(t, b);
+            if (!IsWord(t, u, "UPDATE") || a < 0 || t[a].Kind != K.Word || !IsWord(t, inner, "INNER") || !IsWord(t, join, "JOIN")
+                || b < 0 || t[b].Kind != K.Word || !IsWord(t, on, "ON")) return;
+            int set = Clause(t, on, "SET"), where = Clause(t, set, "WHERE"), end = Clause(t, set, ";");
+            if (set < 0) return;
+            if (end < 0) end = t.Count;
+            for (int i = set; i < (where < 0 ? end : where); i++)
+                if (t[i].Kind == K.Word && Name(t, i).Equals(Name(t, a), StringComparison.OrdinalIgnoreCase) && IsText(t, Next(t, i), ".")
+                    && IsText(t, Next(t, Next(t, Next(t, i))), "="))
+                { t[Next(t, i)].Text = ""; t[i].Text = ""; }
+            string c = Span(t, on + 1, set), table = t[b].Text;
+            for (int i = inner; i < set; i++) t[i].Text = "";
+            t[set - 1].Text = " ";
+            if (where < 0) t[end - 1].Text += " FROM " + table + " WHERE (" + c + ")";
+            else { t[where].Text = "FROM " + table + " WHERE (" + c + ") AND ("; t[end - 1].Text += ")"; }
+        }
+
+        // UPDATE (SELECT ... FROM t p ...) SET x=v (006 clsBQPayment, the parent and phase status) is
+        // SQLite's UPDATE t SET x=v WHERE rowid IN (SELECT p.rowid FROM t p ...).
+        static void UpdateSubquery(List<Tok> t)
+        {
+            int u = Next(t, -1), open = Next(t, u), select = Next(t, open), close = Match(t, open);
+            if (!IsWord(t, u, "UPDATE") || !IsText(t, open, "(") || !IsWord(t, select, "SELECT") || close < 0 || !IsWord(t, Next(t, close), "SET")) return;
+            int from = Clause(t, select, "FROM"), table = Next(t, from), alias = Next(t, table);
+            if (from < 0 || from > close || table < 0 || t[table].Kind != K.Word || alias < 0) return;
+            string p = t[alias].Kind == K.Word && !IsWord(t, alias, "INNER") && !IsWord(t, alias, "LEFT") && !IsWord(t, alias, "WHERE") ? t[alias].Text : t[table].Text;
+            string sub = "(SELECT " + p + ".rowid " + Span(t, from, close + 1);
+            int end = Clause(t, close, ";");
+            for (int i = open; i <= close; i++) t[i].Text = "";
+            t[open].Text = t[table].Text;
+            t[(end < 0 ? t.Count : end) - 1].Text += " WHERE rowid IN " + sub;
+        }
+
+        // The first top-level token after i that is word (a keyword, or ";"), or -1.
+        static int Clause(List<Tok> t, int i, string word)
+        {
+            for (int d = 0; i >= 0 && (i = Next(t, i)) >= 0;)
+            {
+                if (t[i].Text == "(") d++;
+                else if (t[i].Text == ")") d--;
+                else if (d == 0 && (t[i].Kind == K.Word ? Is(t[i], word) : t[i].Text == word)) return i;
+            }
+            return -1;
+        }
+
+        static string Span(List<Tok> t, int from, int to) => string.Concat(t.GetRange(from, to - from).ConvertAll(x => x.Text));
 
         /// <summary>The tables named in the FROM clause of the outer SELECT (not in its subqueries).</summary>
         public static List<string> FromTables(string sql)
