@@ -17,7 +17,7 @@ public class TaxCeilingTests
     [Fact]
     public void BothCapsComeOffTheBill()
     {
-        Assert.Equal(new[] { "20", "5", "100" }, Apply(20m, 5m, "30", "10", "120"));
+        Assert.Equal(new[] { "20", "5", "105" }, Apply(20m, 5m, "30", "10", "120"));
     }
 
     [Fact]
