@@ -41,9 +41,9 @@ Public Module GlbProc
     End Function
 
     ''' <summary>
-    ''' One value as an SQL literal for an INSERT: String quoted, Number and Currency bare, Guid in
-    ''' braces for JET (quoted for SQL), Date as a date, Date2 as a date and time that is now when
-    ''' empty. Any other empty value is Null.
+    ''' One value as an SQL literal for an INSERT: String quoted, Number and Currency bare, Guid as
+    ''' Jet's {guid {...}} literal for JET (as frmPayment.11.vb writes it; quoted for SQL), Date as
+    ''' a date, Date2 as a date and time that is now when empty. Any other empty value is Null.
     ''' </summary>
     Public Function gf_AppendSQLInsertString(ByVal strValue As String, ByVal strType As String, ByVal strProvider As String) As String
         Dim isJet As Boolean = (strProvider.ToUpper() <> "SQL")
@@ -56,7 +56,7 @@ Public Module GlbProc
             Case "NUMBER", "CURRENCY"
                 Return Val(strValue).ToString(Globalization.CultureInfo.InvariantCulture)
             Case "GUID"
-                Return If(isJet, "{" & strValue & "}", "'" & strValue & "'")
+                Return If(isJet, "{guid {" & strValue & "}}", "'" & strValue & "'")
             Case "DATE"
                 Dim d As Date = CDate(strValue)
                 Return If(isJet, "#" & d.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#", "'" & d.ToString("yyyy-MM-dd") & "'")

@@ -80,7 +80,8 @@ Public MustInherit Class DbTest
         "CREATE TABLE Expenselog (ELID GUID PRIMARY KEY, EmployeeID VARCHAR(50), ProjectID VARCHAR(50));" &
         "CREATE TABLE WorkFlow (WorkFlowID INTEGER PRIMARY KEY, LinkedRecordID VARCHAR(50), WorkFlowType INTEGER, EntryType INTEGER, " &
         "  WorkFlowAction INTEGER, SentTo VARCHAR(50), LastUpdated DATETIME);" &
-        "CREATE TABLE Project (ProjectID VARCHAR(50) PRIMARY KEY, ProjectStatus VARCHAR(50));" &
+        "CREATE TABLE Project (ProjectID VARCHAR(50) PRIMARY KEY, ParentProjectID VARCHAR(50), ProjectStatus VARCHAR(50));" &
+        "CREATE TABLE TimeEntry (TransNumOld INTEGER, TransactionID GUID, TEBillStatus VARCHAR(1));" &
         "CREATE TABLE RetainerHistory (TransactionID GUID PRIMARY KEY, ProjectID VARCHAR(50));" &
         "CREATE TABLE RecurringSchedules (TransactionID GUID PRIMARY KEY, ProjectID VARCHAR(50), EmployeeID VARCHAR(50), ProcessCounter INTEGER, " &
         "  isInActive YESNO, StartDate DATETIME, RecurOption INTEGER, RecurValue DOUBLE);" &

@@ -197,4 +197,34 @@ Public Class JetSqlTests
         Assert.Equal(1, Exec(ls_Query))
         Assert.Equal(stamp, Scalar("SELECT LastUpdated FROM SecurityTable WHERE LastUpdated > #7/4/2011# AND LastUpdated < #7/5/2011#"))
     End Sub
+
+    ' UPDATE a INNER JOIN b ON ... SET a.x=... is UPDATE a SET x=... FROM b: 006 clsBQInvoice.vb:383-387,
+    ' time entries linked to the converted invoice whose MYOBLinkID is their old invoice number.
+    <Fact>
+    Public Sub UpdateWithAnInnerJoin()
+        Dim inv = Guid.NewGuid()
+        Exec("INSERT INTO TransactionTable (TransactionID, TransactionInvNum, MYOBLinkID) VALUES (?, ?, ?)", inv, "1001", "7")
+        For Each old In {7, 8, 0}
+            Exec("INSERT INTO TimeEntry (TransNumOld, TEBillStatus) VALUES (?, ?)", old, "B")
+        Next
+        Dim SqlTmp = "UPDATE TimeEntry INNER JOIN TransactionTable ON TimeEntry.TransNumOld = TransactionTable.MYOBLinkID "
+        SqlTmp &= " SET TimeEntry.TransactionID=TransactionTable.TransactionID, TimeEntry.TEBillStatus='P'  "
+        SqlTmp &= " WHERE TimeEntry.TransNumOld IS NOT NULL AND TimeEntry.TransNumOld <> 0 ; "
+        Assert.Equal(1, Exec(SqlTmp))
+        Assert.Equal(inv, Scalar("SELECT TransactionID FROM TimeEntry WHERE TEBillStatus = ?", "P"))
+    End Sub
+
+    ' UPDATE (SELECT ... FROM t p ...) SET x=... is UPDATE t SET x=... WHERE rowid IN (SELECT p.rowid
+    ' FROM t p ...): 006 clsBQPayment.vb:359-362, the phases of an Inactive parent made Inactive.
+    <Fact>
+    Public Sub UpdateOfASubquery()
+        For Each p In {({"P1", Nothing, "Inactive"}), ({"P1:01", "P1", "Active"}), ({"P2", Nothing, "Active"}), ({"P2:01", "P2", "Active"})}
+            Exec("INSERT INTO Project (ProjectID, ParentProjectID, ProjectStatus) VALUES (?, ?, ?)", p(0), If(p(1), DBNull.Value), p(2))
+        Next
+        Dim strSQL = "UPDATE (SELECT P1.ProjectID,P1.ProjectStatus FROM Project P1 INNER JOIN Project P2 ON P1.ParentProjectID=P2.ProjectID "
+        strSQL = strSQL & "WHERE P2.ProjectStatus='Inactive') SET ProjectStatus='Inactive'"
+        Assert.Equal(1, Exec(strSQL))
+        Assert.Equal("Inactive", Scalar("SELECT ProjectStatus FROM Project WHERE ProjectID = ?", "P1:01"))
+        Assert.Equal("Active", Scalar("SELECT ProjectStatus FROM Project WHERE ProjectID = ?", "P2:01"))
+    End Sub
 End Class

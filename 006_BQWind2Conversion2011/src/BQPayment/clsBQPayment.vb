@@ -349,7 +349,7 @@ ExitForLoop:
                     Dim MasterTable As String
                     MasterTable = "(SELECT ProjectStatus FROM PROJECT P1  INNER JOIN "
                     MasterTable = MasterTable & "(SELECT DISTINCT (Q1.ParentProjectID) AS ProjectID FROM (Select Count(*)  AS C1 ,ParentProjectID From Project "
-                    MasterTable = MasterTable & "WHERE ParentProjectID is not null Group BY  ParentProjectID))  AS Q1 INNER JOIN "
+                    MasterTable = MasterTable & "WHERE ParentProjectID is not null Group BY  ParentProjectID)  AS Q1 INNER JOIN "
                     MasterTable = MasterTable & "(Select Count(*)  AS C2 ,ParentProjectID From Project WHERE ParentProjectID is not null and "
                     MasterTable = MasterTable & "ProjectStatus<>'Active' Group BY  ParentProjectID)  AS Q2 ON (Q1.C1=Q2.C2) AND "
                     MasterTable = MasterTable & "(Q1.ParentProjectID=Q2.ParentProjectID)) P2  ON P1.ProjectID=P2.ProjectID  WHERE ParentProjectID IS NULL) "

@@ -90,10 +90,10 @@ namespace OleDbCore
             int from = Clause(t, select, "FROM"), table = Next(t, from), alias = Next(t, table);
             if (from < 0 || from > close || table < 0 || t[table].Kind != K.Word || alias < 0) return;
             string p = t[alias].Kind == K.Word && !IsWord(t, alias, "INNER") && !IsWord(t, alias, "LEFT") && !IsWord(t, alias, "WHERE") ? t[alias].Text : t[table].Text;
-            string sub = "(SELECT " + p + ".rowid " + Span(t, from, close + 1);
+            string sub = "(SELECT " + p + ".rowid " + Span(t, from, close + 1), name = t[table].Text;
             int end = Clause(t, close, ";");
             for (int i = open; i <= close; i++) t[i].Text = "";
-            t[open].Text = t[table].Text;
+            t[open].Text = name;
             t[(end < 0 ? t.Count : end) - 1].Text += " WHERE rowid IN " + sub;
         }
 
