@@ -7,6 +7,7 @@ using System;
 using System.Data;
 using System.Data.OleDb;
 using System.Diagnostics;
+using static QuickUpdate.mdlGproc;
 
 namespace QuickUpdate
 {

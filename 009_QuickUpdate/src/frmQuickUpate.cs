@@ -5,6 +5,7 @@ using Infragistics.Win.UltraWinGrid;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using Array = System.Array;
+using static QuickUpdate.mdlGproc;
 
 namespace QuickUpdate
 {
@@ -126,8 +127,8 @@ namespace QuickUpdate
                 mdlGproc.gsloaded_frmQuickUpate = false;
 
                 //Added to keep model settings
-                string strSubKeyName = "QU2011";
-                string strSubSubKeyName = "";
+                string strSubKeyName = "BQ2011"; //the key frmMain.19.vb:49 writes: BQ2011\QU2011
+                string strSubSubKeyName = "QU2011";
                 string strValueName = "ConnectionString";
                 string strTmp = "";
                 // The connection string and the data provider are written with empty values each
@@ -135,8 +136,8 @@ namespace QuickUpdate
                 mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
 
                 //Keep overridden data provider
-                strSubKeyName = "QU2011";
-                strValueName = "";
+                strSubKeyName = "BQ2011";
+                strValueName = "QU2011";
                 strSubSubKeyName = "DataProvider";
                 strTmp = "";
                 // Every argument is passed by ref, so the key names are reassigned before each

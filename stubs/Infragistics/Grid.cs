@@ -79,7 +79,8 @@ namespace Infragistics.Win.UltraWinGrid
         /// <summary>Makes the DataGridView column of a check box, button or text column as the column's Style asks.</summary>
         internal DataGridViewColumn Kind(UltraGridColumn c, DataGridViewColumn d)
         {
-            bool check = c.Style == ColumnStyle.CheckBox, button = c.Style == ColumnStyle.Button;
+            // A Boolean column shows check boxes unless its Style says otherwise.
+            bool check = c.Style == ColumnStyle.CheckBox || (c.Style == ColumnStyle.Default && (Nullable.GetUnderlyingType(c.DataType) ?? c.DataType) == typeof(bool)), button = c.Style == ColumnStyle.Button;
             if (check == d is DataGridViewCheckBoxColumn && button == d is DataGridViewButtonColumn) return d;
             if (!check && !button && d is DataGridViewTextBoxColumn) return d;
             DataGridViewColumn n;
@@ -237,7 +238,7 @@ namespace Infragistics.Win.UltraWinGrid
         /// <summary>Binds the list, makes the band's columns from its items and raises InitializeLayout and InitializeRow.</summary>
         public void SetDataBinding(object source, string member)
         {
-            dataSource = source; dataMember = member ?? "";
+            dataSource = ValueTable(source); dataMember = member ?? "";
             Rows.Reset();
             activeRowFallback = null;
             Quiet = true;
@@ -259,6 +260,16 @@ namespace Infragistics.Win.UltraWinGrid
             ApplyLayout();
             if (EventManager.IsEnabled(GridEventIds.InitializeRow)) foreach (var r in Rows) InitializeRow?.Invoke(this, new InitializeRowEventArgs(r, false));
             ApplyFilters();
+        }
+
+        /// <summary>An array or list of strings (or numbers) shows as one column, "Value", of the items themselves.</summary>
+        static object ValueTable(object source)
+        {
+            var t = source is IList && !(source is IListSource) ? ListBindingHelper.GetListItemType(source) : null;
+            if (t == null || !(t == typeof(string) || t.IsPrimitive || t == typeof(decimal))) return source;
+            var table = new DataTable { Columns = { { "Value", t } } };
+            foreach (var v in (IList)source) table.Rows.Add(v);
+            return table;
         }
 
         /// <summary>The rows' list: the one the view's CurrencyManager shows, so indexes agree.</summary>
@@ -458,6 +469,8 @@ namespace Infragistics.Win.UltraWinGrid
                 if (c != null && View.Columns[e.ColumnIndex] is DataGridViewButtonColumn && EventManager.AllEventsEnabled) ClickCellButton?.Invoke(this, new CellEventArgs(c));
             };
             View.RowEnter += (s, e) => { var r = View.UltraRow(e.RowIndex); if (r != null && e.RowIndex != lastRow && !Quiet && EventManager.AllEventsEnabled) BeforeRowActivate?.Invoke(this, new RowEventArgs(r)); };
+            // Raised as the cell is entered; its Cancel is not honoured.
+            View.CellEnter += (s, e) => { var c = View.UltraCell(e.RowIndex, e.ColumnIndex); if (c != null && !Quiet && EventManager.AllEventsEnabled) BeforeCellActivate?.Invoke(this, new CancelableCellEventArgs(c)); };
             View.CurrentCellChanged += (s, e) =>
             {
                 int i = View.CurrentCell == null ? -1 : View.CurrentCell.RowIndex;
@@ -642,6 +655,7 @@ namespace Infragistics.Win.UltraWinGrid
         public event EventHandler<RowEventArgs> BeforeRowActivate;
         public event EventHandler AfterRowActivate;
         public event EventHandler AfterCellActivate;
+        public event EventHandler<CancelableCellEventArgs> BeforeCellActivate;
         public event EventHandler AfterSelectChange;
         public event EventHandler<CancelableRowEventArgs> BeforeRowUpdate;
         public event EventHandler<RowEventArgs> AfterRowUpdate;
@@ -687,7 +701,8 @@ namespace Infragistics.Win.UltraWinGrid
     public class UltraCombo : UltraDropDownBase
     {
         readonly TextBox box = new TextBox { BorderStyle = System.Windows.Forms.BorderStyle.None };
-        readonly Button button = new Button { Text = "▾", FlatStyle = FlatStyle.Flat, TabStop = false };
+        // A small font: Mono draws no text that does not fit the 18-pixel button.
+        readonly Button button = new Button { Text = "▾", FlatStyle = FlatStyle.Flat, TabStop = false, BackColor = SystemColors.Control, Font = new Font(SystemFonts.DefaultFont.FontFamily, 7f) };
         readonly ToolStripDropDown popup = new ToolStripDropDown { AutoClose = true, Padding = Padding.Empty };
         readonly List<Button> editorButtons = new List<Button>();
         UltraComboStyle style;
@@ -704,6 +719,8 @@ namespace Infragistics.Win.UltraWinGrid
             Controls.Add(box); Controls.Add(button);
             popup.Items.Add(new ToolStripControlHost(View) { AutoSize = false, Margin = Padding.Empty, Padding = Padding.Empty });
             popup.Closed += (s, e) => { if (EventManager.AllEventsEnabled) AfterCloseUp?.Invoke(this, EventArgs.Empty); };
+            // Mono's drop-down leaves the hosted list offset from its corner, which cut off the last rows.
+            popup.Opened += (s, e) => View.Location = Point.Empty;
             button.Click += (s, e) => ToggleDropdown();
             box.TextChanged += (s, e) => { if (!settingText) OnTextChanged(e); };
             box.KeyDown += (s, e) => { if (e.KeyCode == Keys.Down && e.Alt || e.KeyCode == Keys.F4) DropDown(); else OnKeyDown(e); };
@@ -877,7 +894,8 @@ namespace Infragistics.Win.UltraWinGrid
         void LayoutParts()
         {
             int bw = Math.Min(18, Math.Max(Width / 4, 1)), x = Width - 1, h = Math.Max(Height - 2, 1);
-            if (button.Visible) { x -= bw; button.SetBounds(x, 1, bw, h); }
+            // Not button.Visible: that is false until the form shows, and a combo sized before then kept its button hidden.
+            if (dropButtonStyle != Infragistics.Win.ButtonDisplayStyle.Never) { x -= bw; button.SetBounds(x, 1, bw, h); }
             for (int i = editorButtons.Count - 1; i >= 0; i--) if (editorButtons[i].Visible) { x -= bw; editorButtons[i].SetBounds(x, 1, bw, h); }
             box.SetBounds(3, Math.Max((Height - box.PreferredHeight) / 2, 1), Math.Max(x - 4, 1), box.PreferredHeight);
         }
