@@ -14,6 +14,18 @@ namespace BQUserManagment2011
 	public partial class frmUserManagment : System.Windows.Forms.Form
 	{
 		
+		//Form overrides dispose to clean up the component list.
+		[System.Diagnostics.DebuggerNonUserCode()]protected override void Dispose(bool disposing)
+		{
+			if (disposing && components != null) {
+				components.Dispose();
+			}
+			base.Dispose(disposing);
+		}
+
+		//Required by the Windows Form Designer
+		private System.ComponentModel.IContainer components;
+
 		//NOTE: The following procedure is required by the Visual Basic Form Designer
 		//It can be modified using the Visual Basic Form Designer.
 		//Do not modify it using the code editor.
@@ -222,6 +234,7 @@ namespace BQUserManagment2011
             this.grdSummary.Size = new System.Drawing.Size(792, 376);
             this.grdSummary.TabIndex = 2;
             this.grdSummary.UseOsThemes = Infragistics.Win.DefaultableBoolean.True;
+            this.grdSummary.BeforeColumnChooserDisplayed += this.grdSummary_BeforeColumnChooserDisplayed;
             // 
             // UltraTabPageControl2
             // 
@@ -290,6 +303,8 @@ namespace BQUserManagment2011
             this.grdDetails.TabIndex = 3;
             this.grdDetails.Text = "Details Grid";
             this.grdDetails.UseOsThemes = Infragistics.Win.DefaultableBoolean.True;
+            this.grdDetails.BeforeCellActivate += this.grdDetails_BeforeCellActivate;
+            this.grdDetails.BeforeColumnChooserDisplayed += this.grdDetails_BeforeColumnChooserDisplayed;
             // 
             // Label3
             // 
@@ -313,6 +328,8 @@ namespace BQUserManagment2011
             this.cmbViewBy.PreferredDropDownSize = new System.Drawing.Size(0, 0);
             this.cmbViewBy.Size = new System.Drawing.Size(222, 22);
             this.cmbViewBy.TabIndex = 12;
+            this.cmbViewBy.InitializeLayout += this.cmbViewBy_InitializeLayout;
+            this.cmbViewBy.RowSelected += this.cmbViewBy_RowSelected;
             // 
             // lblEmpGroup
             // 
@@ -391,6 +408,7 @@ namespace BQUserManagment2011
             this.TB.MdiMergeable = false;
             this.TB.ShowFullMenusDelay = 500;
             this.TB.Style = Infragistics.Win.UltraWinToolbars.ToolbarStyle.Office2007;
+            this.TB.ToolClick += this.TB_ToolClick;
             uToolbarMain.DockedColumn = 0;
             uToolbarMain.DockedRow = 0;
             uToolbarMain.FloatingSize = new System.Drawing.Size(948, 32);
@@ -757,5 +775,38 @@ namespace BQUserManagment2011
             this.ResumeLayout(false);
 		
 		}
+
+		internal Infragistics.Win.UltraWinTabControl.UltraTabPageControl UltraTabPageControl1;
+		internal Infragistics.Win.UltraWinGrid.UltraGrid grdSummary;
+		internal Infragistics.Win.UltraWinTabControl.UltraTabPageControl UltraTabPageControl2;
+		internal Infragistics.Win.UltraWinGrid.UltraCombo cmbNSS;
+		internal System.Windows.Forms.CheckBox chkActiveOnly;
+		internal Infragistics.Win.UltraWinGrid.UltraGrid grdDetails;
+		internal System.Windows.Forms.Label Label3;
+		internal Infragistics.Win.UltraWinGrid.UltraCombo cmbViewBy;
+		internal System.Windows.Forms.Label lblEmpGroup;
+		internal Infragistics.Win.UltraWinGrid.UltraCombo cmbEmpfrom;
+		internal System.Windows.Forms.Label Label2;
+		internal Infragistics.Win.UltraWinGrid.UltraCombo cmbTo;
+		internal Infragistics.Win.UltraWinToolbars.UltraToolbarsManager TB;
+		internal System.Windows.Forms.Panel frmUserManagment_Fill_Panel;
+		internal System.Windows.Forms.Panel Panel2;
+		internal System.Windows.Forms.Panel Panel2_Fill_Panel;
+		internal System.Windows.Forms.Panel Panel2_Fill_Panel_Fill_Panel;
+		internal System.Windows.Forms.StatusStrip sbfrmMain;
+		internal System.Windows.Forms.ToolStripStatusLabel Panel0;
+		internal System.Windows.Forms.ToolStripStatusLabel Panel1;
+		internal System.Windows.Forms.ToolStripStatusLabel ToolStripStatusLabel1;
+		internal System.Windows.Forms.LinkLabel lnkHelp;
+		internal Infragistics.Win.UltraWinTabControl.UltraTabControl TBControl;
+		internal Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage UltraTabSharedControlsPage1;
+		internal Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea _frmUserManagment_Fill_Panel_Toolbars_Dock_Area_Left;
+		internal Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea _frmUserManagment_Fill_Panel_Toolbars_Dock_Area_Right;
+		internal Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea _frmUserManagment_Fill_Panel_Toolbars_Dock_Area_Top;
+		internal Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea _frmUserManagment_Fill_Panel_Toolbars_Dock_Area_Bottom;
+		internal Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea _frmUserManagment_Toolbars_Dock_Area_Bottom;
+		internal System.Windows.Forms.ContextMenu cmHelp;
+		internal System.Windows.Forms.MenuItem MenuItem6;
+		internal System.Windows.Forms.MenuItem MenuItem2;
 	}
 }

@@ -379,5 +379,192 @@ namespace BQUserManagment2011
 		{
 			mdlGProc.gp_CustomizeColChooserDialog(ref e, 200, "");
 		}
+
+		// The window the grouping dialog is parented to (left unset, see the constructor), the product
+		// code handed to that dialog, and the host assembly whose frmSecurity kSecurity opens.
+		private Form f_main;
+		private string gs_ProdCode;
+		private string _mstrAssemblyName;
+		private bool bGrdDetailsActiceCell;
+		// The Users grid's product columns (the keys fp_Assign gets) and their captions, as on the toolbar.
+		private static readonly string[] sProducts = { "BQ", "WS", "AG", "OL" };
+		private static readonly string[] sProductNames = { "BillQuick 2011", "Web Suite", "Agent", "Outlook Add-in" };
+
+		/// <summary>
+		/// The console on the host's data file. sProdCode is the host's product code (BQ2011) and
+		/// sAssemblyName the host's assembly (BillQuick2011), whose frmSecurity the Security tool opens.
+		/// f_main stays unset: the grouping dialog is shown modally, which an MDI child cannot be.
+		/// </summary>
+		public frmUserManagment(string sConnectString, string sProdCode = "BQ2011", string sAssemblyName = "BillQuick2011")
+		{
+			InitializeComponent();
+			if (mdlGProc.cnGlobal != null && mdlGProc.gs_ConnectString != sConnectString) { mdlGProc.cnGlobal.Close(); mdlGProc.cnGlobal = null; }
+			mdlGProc.gs_ConnectString = sConnectString;
+			gs_ProdCode = sProdCode;
+			_mstrAssemblyName = sAssemblyName;
+			foreach (var o in new[] { grdSummary.DisplayLayout.Override, grdDetails.DisplayLayout.Override }) {
+				o.AllowUpdate = DefaultableBoolean.False;
+				o.CellClickAction = CellClickAction.RowSelect;
+			}
+			fp_FillCombos();
+			// Picking the first View by row raises RowSelected, which fills From and To and the Users grid.
+			cmbViewBy.SelectedRow = cmbViewBy.Rows[0];
+			fp_fillSummaryGrid();
+		}
+
+		/// <summary>The Licenses grid: per product, its licences in the licence table, the users assigned and those left.</summary>
+		private void fp_fillSummaryGrid()
+		{
+			var t = new System.Data.DataTable("Licenses");
+			t.Columns.Add("Product");
+			foreach (var c in new[] { "Licenses", "Assigned", "Available" }) t.Columns.Add(c, typeof(int));
+			try {
+				for (int i = 0; i < sProducts.Length; i++) {
+					int lsCount = 0, ls_LicCount = 0;
+					ff_chknumOfUsers(sProducts[i], ref lsCount, ref ls_LicCount, false, mdlGProc.gp_GetProductFlavorCodes(sProducts[i]));
+					t.Rows.Add(sProductNames[i], ls_LicCount, lsCount, Math.Max(ls_LicCount - lsCount, 0));
+				}
+			} catch (Exception ex) {
+				sbfrmMain.Items[0].Text = ex.Message;
+			}
+			grdSummary.DataSource = t;
+		}
+
+		/// <summary>
+		/// The Users grid: the employees and vendors that View by, From/To and Show Active Only leave
+		/// in, ID and name, with a tick per product assigned (BQUser; a WebUsers row of the product).
+		/// </summary>
+		private void fp_DetailsGrid()
+		{
+			int iView = cmbViewBy.SelectedRow == null ? 0 : cmbViewBy.SelectedRow.Index;
+			bool bGroups = iView == 3 || iView == 4;
+			var t = new System.Data.DataTable("Users");
+			t.Columns.Add("ProductsEmployees");
+			t.Columns.Add("Name");
+			foreach (var p in sProducts) t.Columns.Add(p, typeof(bool));
+			try {
+				var where = new System.Collections.Generic.List<string>();
+				var values = new System.Collections.Generic.List<object>();
+				if (iView == 1 || iView == 3) where.Add("Employee.isSub = 0");
+				if (iView == 2 || iView == 4) where.Add("Employee.isSub <> 0");
+				string sFrom = Convert.ToString(cmbEmpfrom.Value), sTo = Convert.ToString(cmbTo.Value);
+				if (sFrom != "" && sTo != "") {
+					where.Add((bGroups ? "EmployeeGroupDetail.EGID" : "Employee.EmployeeID") + " BETWEEN ? AND ?");
+					values.Add(sFrom);
+					values.Add(sTo);
+				}
+				if (chkActiveOnly.Checked) where.Add("(Employee.Status = 'Active' OR Employee.Status IS NULL)");
+				string sSql = "SELECT DISTINCT Employee.EmployeeID, Employee.EmpFName, Employee.EmpLName, Employee.BQUser FROM Employee" +
+					(bGroups ? " INNER JOIN EmployeeGroupDetail ON EmployeeGroupDetail.EmployeeID = Employee.EmployeeID" : "") +
+					(where.Count > 0 ? " WHERE " + string.Join(" AND ", where) : "") + " ORDER BY Employee.EmployeeID";
+				// Which product each WebUsers.Misc1 code belongs to.
+				var owner = new System.Collections.Generic.Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+				foreach (var p in sProducts) {
+					foreach (var c in mdlGProc.gp_GetProductFlavorCodes(p)) owner[c] = p;
+					foreach (System.Data.DataRow r in ff_GetLicTable(p).Rows) owner[Convert.ToString(r["AppCode"])] = p;
+				}
+				var web = mdlGProc.gf_GetDataTable("SELECT EmployeeID, Misc1 FROM WebUsers");
+				foreach (System.Data.DataRow e in mdlGProc.gf_GetDataTable(sSql, values.ToArray()).Rows) {
+					var row = t.Rows.Add(e["EmployeeID"], (Convert.ToString(e["EmpFName"]) + " " + Convert.ToString(e["EmpLName"])).Trim(), Convert.ToInt32(e["BQUser"] is DBNull ? 0 : e["BQUser"]) != 0, false, false, false);
+					foreach (System.Data.DataRow w in web.Select("EmployeeID = '" + Convert.ToString(e["EmployeeID"]).Replace("'", "''") + "'")) {
+						string p;
+						if (owner.TryGetValue(Convert.ToString(w["Misc1"]), out p)) row[p] = true;
+					}
+					if (iView == 5 && !sProducts.Any(p => (bool)row[p])) t.Rows.Remove(row);
+				}
+			} catch (Exception ex) {
+				sbfrmMain.Items[0].Text = ex.Message;
+			}
+			grdDetails.DataSource = t;
+			var cols = grdDetails.DisplayLayout.Bands[0].Columns;
+			cols["ProductsEmployees"].Header.Caption = mdlGProc.gs_Employee_CusLabels[0] + "/" + mdlGProc.gs_Vendor_CusLabels[0] + " ID";
+			cols["ProductsEmployees"].Width = 150;
+			for (int i = 0; i < sProducts.Length; i++) cols[sProducts[i]].Header.Caption = sProductNames[i];
+		}
+
+		/// <summary>Finds the ID typed in the toolbar's search box: the first Users row whose ID starts with it becomes the active, selected row.</summary>
+		private void txtIDSearch_Validating()
+		{
+			string sID = Convert.ToString(((Infragistics.Win.UltraWinToolbars.TextBoxTool)TB.Tools["kSearch"]).Text).Trim();
+			if (sID == "") return;
+			TBControl.ActiveTab = TBControl.Tabs[1];
+			foreach (UltraGridRow dRow in grdDetails.Rows) {
+				if (Convert.ToString(dRow.Cells["ProductsEmployees"].Value).StartsWith(sID, StringComparison.OrdinalIgnoreCase)) {
+					grdDetails.Selected.Rows.Clear();
+					grdDetails.ActiveRow = dRow;
+					dRow.Selected = true;
+					return;
+				}
+			}
+			sbfrmMain.Items[0].Text = sID + " not found";
+		}
+
+		private void cmdHelp()
+		{
+			try {
+				if (mdlGProc.HELPFILE != "") Help.ShowHelp(this, mdlGProc.HELPFILE);
+			} catch (Exception) {
+			}
+		}
+
+		/// <summary>
+		/// Counts one product's users (BillQuick: employees with BQUser set; the others: WebUsers rows
+		/// with one of its codes) and its licences (NumofUsers of its licence rows that hold a key).
+		/// True when they leave room: for one more user when bForAssign, else for those assigned.
+		/// </summary>
+		private bool ff_chknumOfUsers(string sAppCode, ref int lsCount, ref int ls_LicCount, bool bForAssign, string[] sAppCodes)
+		{
+			var lic = ff_GetLicTable(sAppCode);
+			System.Data.OleDb.OleDbConnection oConn = null;
+			if (sAppCode == "BQ") {
+				lsCount = Convert.ToInt32(mdlGProc.gf_ExecuteQueryScalar("SELECT COUNT(*) FROM Employee WHERE BQUser <> 0", ref oConn));
+			} else {
+				var codes = sAppCodes.Concat(lic.Rows.Cast<System.Data.DataRow>().Select(r => Convert.ToString(r["AppCode"]))).Distinct().ToArray();
+				lsCount = Convert.ToInt32(mdlGProc.gf_ExecuteQueryScalar("SELECT COUNT(*) FROM WebUsers WHERE Misc1 IN (" + mdlGProc.gf_Marks(codes.Length) + ")", ref oConn, codes));
+			}
+			ls_LicCount = 0;
+			foreach (System.Data.DataRow r in lic.Rows) {
+				int n;
+				if (Convert.ToString(r["LicKey"]).Trim() != "" && int.TryParse(Convert.ToString(r["NumofUsers"]), out n)) ls_LicCount += n;
+			}
+			return bForAssign ? lsCount < ls_LicCount : lsCount <= ls_LicCount;
+		}
+
+		/// <summary>
+		/// The licence table's rows (BQLicense) of one product's flavours, the latest first. AppCode is
+		/// the code a WebUsers row keeps in Misc1: the row's ProductCode where the table has no AppCode.
+		/// </summary>
+		private System.Data.DataTable ff_GetLicTable(string sAppCode)
+		{
+			var codes = mdlGProc.gp_GetProductFlavorCodes(sAppCode);
+			var t = mdlGProc.gf_GetDataTable("SELECT * FROM BQLicense WHERE ProductCode IN (" + mdlGProc.gf_Marks(codes.Length) + ") ORDER BY LastUpdated DESC", codes);
+			if (!t.Columns.Contains("AppCode")) {
+				t.Columns.Add("AppCode");
+				foreach (System.Data.DataRow r in t.Rows) r["AppCode"] = r["ProductCode"];
+			}
+			return t;
+		}
+
+		/// <summary>Fills From and To for the View by choice (the people it shows, or the groups for the group views) and reloads the Users grid.</summary>
+		private void ff_fillCombos()
+		{
+			int iView = cmbViewBy.SelectedRow == null ? 0 : cmbViewBy.SelectedRow.Index;
+			string sSql = iView == 3 || iView == 4 ? "SELECT DISTINCT EGID FROM EmployeeGroupDetail ORDER BY EGID"
+				: "SELECT EmployeeID, EmpFName, EmpLName FROM Employee" + (iView == 1 ? " WHERE isSub = 0" : iView == 2 ? " WHERE isSub <> 0" : "") + " ORDER BY EmployeeID";
+			System.Data.DataTable t;
+			try {
+				t = mdlGProc.gf_GetDataTable(sSql);
+			} catch (Exception ex) {
+				t = new System.Data.DataTable();
+				t.Columns.Add("ID");
+				sbfrmMain.Items[0].Text = ex.Message;
+			}
+			foreach (var cmb in new[] { cmbEmpfrom, cmbTo }) {
+				cmb.ValueMember = cmb.DisplayMember = t.Columns[0].ColumnName;
+				cmb.DataSource = cmb == cmbTo ? t.Copy() : t;
+				cmb.Value = null;
+			}
+			fp_DetailsGrid();
+		}
 	}
 }

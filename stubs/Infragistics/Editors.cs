@@ -54,8 +54,10 @@ namespace Infragistics.Win.UltraWinEditors
     public delegate void BeforeEditorButtonDropDownEventHandler(object sender, BeforeEditorButtonDropDownEventArgs e);
 
     /// <summary>A date editor on a DateTimePicker whose Value may also be empty (Nothing), which shows blank.</summary>
-    public class UltraDateTimeEditor : DateTimePicker
+    public class UltraDateTimeEditor : DateTimePicker, ISupportInitialize
     {
+        void ISupportInitialize.BeginInit() { }
+        void ISupportInitialize.EndInit() { }
         object value;
         bool setting;
         string format;
@@ -101,8 +103,10 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>A combo editor on a ComboBox: its items are value/text pairs, Value is the picked item's value.</summary>
-    public class UltraComboEditor : ComboBox
+    public class UltraComboEditor : ComboBox, ISupportInitialize
     {
+        void ISupportInitialize.BeginInit() { }
+        void ISupportInitialize.EndInit() { }
         public UltraComboEditor()
         {
             Items = new ValueListItemsCollection();

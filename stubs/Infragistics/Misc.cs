@@ -21,8 +21,10 @@ namespace Infragistics.Win.Misc
         public bool UseAppStyling { get; set; } = true;
     }
 
-    public class UltraGroupBox : GroupBox
+    public class UltraGroupBox : GroupBox, ISupportInitialize
     {
+        void ISupportInitialize.BeginInit() { }
+        void ISupportInitialize.EndInit() { }
         public Appearance Appearance { get; set; } = new Appearance();
         public Appearance HeaderAppearance { get; set; } = new Appearance();
         public bool UseAppStyling { get; set; } = true;
@@ -31,8 +33,10 @@ namespace Infragistics.Win.Misc
     public class UltraExpandableGroupBoxPanel : Panel { }
 
     /// <summary>A group box that folds to its caption when Expanded is False and back to ExpandedSize.</summary>
-    public class UltraExpandableGroupBox : GroupBox
+    public class UltraExpandableGroupBox : GroupBox, ISupportInitialize
     {
+        void ISupportInitialize.BeginInit() { }
+        void ISupportInitialize.EndInit() { }
         bool expanded = true;
         Size expandedSize;
         public Appearance Appearance { get; set; } = new Appearance();
@@ -297,8 +301,10 @@ namespace Infragistics.Win.UltraWinTree
         public Override Override { get; } = new Override();
     }
 
-    public class UltraTree : TreeView
+    public class UltraTree : TreeView, ISupportInitialize
     {
+        void ISupportInitialize.BeginInit() { }
+        void ISupportInitialize.EndInit() { }
         readonly List<UltraTreeNode> all = new List<UltraTreeNode>();
         public UltraTree() { Nodes = new UltraTreeNodesCollection(this); HideSelection = false; }
         public new UltraTreeNodesCollection Nodes { get; }
@@ -381,8 +387,10 @@ namespace Infragistics.Win.UltraWinListView
         IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
     }
 
-    public class UltraListView : ListView
+    public class UltraListView : ListView, ISupportInitialize
     {
+        void ISupportInitialize.BeginInit() { }
+        void ISupportInitialize.EndInit() { }
         public UltraListView() { ViewSettingsList = new ViewSettingsList { Owner = this }; base.View = System.Windows.Forms.View.List; Items = new UltraListViewItemsCollection(this); }
         public new UltraListViewItemsCollection Items { get; }
         public ViewSettingsList ViewSettingsList { get; }
