@@ -245,7 +245,7 @@ Partial Public Class frmAPAccountReconciliation
                         fp_MakeAPTablesEntry(True, "Reconciliation adjustment", CDbl(lblDifference.Text), "66900", CDbl(lblDifference.Text), 0)
                         fp_InitReconiliation(False)
                     Case Else   'Help
-                        mdlDrabevia.gp_ShowHelp(CShort(269), Me)
+                        mdlGProc.gp_ShowHelp(CShort(269), Me)
                 End Select
             Else
                 fp_InitReconiliation(False)

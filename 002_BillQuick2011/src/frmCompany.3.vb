@@ -436,7 +436,7 @@ Partial Public Class frmCompany
                 ' Reloads the company globals from the saved data.
                 gp_GetCompanyInfo(False)
 
-                mdlLorrivo.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
+                mdlGProc.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
 
 
 

@@ -30,7 +30,7 @@ Partial Public Class frmCompany
                 gf_ExecuteQuery(sSQLCmd, cnGlobal)
                 sSQLCmd = "UPDATE Project SET MessageOnInvoice = '" & strInvMsg & "';"
                 gf_ExecuteQuery(sSQLCmd, cnGlobal)
-                mdlLorrivo.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
+                mdlGProc.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
             End If
         Else
             lMsg = "Would you like to apply this Message on Invoice to all current " & gs_Client_CusLabels(0) & "(s) and " & gs_Project_CusLabels(0) & "(s)?"
@@ -44,13 +44,13 @@ Partial Public Class frmCompany
                 gf_ExecuteQuery(sSQLCmd, cnGlobal)
                 sSQLCmd = "UPDATE Project SET MessageOnInvoice = '" & strInvMsg & "' WHERE MessageOnInvoice ='' OR MessageOnInvoice IS NULL;"
                 gf_ExecuteQuery(sSQLCmd, cnGlobal)
-                mdlLorrivo.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
+                mdlGProc.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
             ElseIf (Me.DialogResult = Windows.Forms.DialogResult.No) Then
                 sSQLCmd = "UPDATE Client SET MessageOnInvoice = '" & strInvMsg & "';"
                 gf_ExecuteQuery(sSQLCmd, cnGlobal)
                 sSQLCmd = "UPDATE Project SET MessageOnInvoice = '" & strInvMsg & "';"
                 gf_ExecuteQuery(sSQLCmd, cnGlobal)
-                mdlLorrivo.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
+                mdlGProc.gp_ShowConfirmMessage(My.Resources.MsgDataUpdated, True, True)
             End If
         End If
     End Sub
@@ -61,7 +61,7 @@ Partial Public Class frmCompany
         gridLic.EventManager.SetEnabled(CType(9, Infragistics.Win.UltraWinGrid.GridEventIds), False)
         If TimeLockRegLic.gf_ValidateLicenseKey(txtCoName.Text.Trim, gridLic.ActiveRow.Cells(0).Text.Trim, My.Resources.ApplicationName, My.Resources.ProductAppendCode, gridLic.ActiveRow.Cells(1).Text.Trim) Then
             gridLic.ActiveRow.Cells(2).Value = gvi_NumOfPaidUsers
-            mdlLorrivo.gp_ShowConfirmMessage("License key for the selected product validated successfully.", False, True)
+            mdlGProc.gp_ShowConfirmMessage("License key for the selected product validated successfully.", False, True)
         End If
         gridLic.EventManager.SetEnabled(CType(9, GridEventIds), True)
     End Sub

@@ -66,7 +66,7 @@ Partial Public Class frmMain
             Case "mnuHelpFAQ"
                 ' Help errors are swallowed, so a failure shows no message to the user.
                 Try
-                    mdlDrabevia.gp_ShowHelp(312, Me)
+                    mdlGProc.gp_ShowHelp(312, Me)
                 Catch ex As Exception
                 End Try
 
@@ -74,7 +74,7 @@ Partial Public Class frmMain
                 ' This requires the status strip to have at least one item.
                 sbFrmMain.Items(0).Text = ""
                 Try
-                    mdlDrabevia.gp_ShowHelp(1, Me)
+                    mdlGProc.gp_ShowHelp(1, Me)
                 Catch ex As Exception
                 End Try
             Case "kSupport"

@@ -410,7 +410,7 @@ Partial Public Class frmMain
 
                         ' Runs before the journal form is built and outside the Try, so it happens
                         ' even if building or launching the wizard fails.
-                        gp_CheckForMessages(gs_UserID, mdlLorrivo.MessageActionType.DOES_BILLING, "")
+                        gp_CheckForMessages(gs_UserID, mdlGDecl.MessageActionType.DOES_BILLING, "")
 
                         Try
                             ' The journal form is only configured here, never shown. It is passed

@@ -103,7 +103,7 @@ Partial Public Class frmPayment
 
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
-        mdlDrabevia.gp_ShowHelp(95, Me)
+        mdlGProc.gp_ShowHelp(95, Me)
 
     End Sub
     Private Sub gridP_CellChange(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles gridP.CellChange

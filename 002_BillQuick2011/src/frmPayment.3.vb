@@ -369,7 +369,7 @@ Partial Public Class frmPayment
                                 drTransaction("TransactionManInv") = 0
                                 drTransaction("ClientID") = Trim(cmbClient.Text)
                                 drTransaction("InvoiceDate") = fs_Date(lkndx)
-                                drTransaction("IsLateFeeInvoice") = fs_IsLateFeeInvoice(lkndx)
+                                drTransaction("IsLateFeeInvoice") = CBool(fs_IsLateFeeInvoice(lkndx))
                                 drTransaction("EmployeeID") = gs_UserID
                                 drTransaction("LastUpdated") = TimeZone.CurrentTimeZone.ToUniversalTime(Now)
 

@@ -87,8 +87,8 @@ Partial Public Class frmPayment
                 cmbPay.Text = ""
                 Application.DoEvents()
                 Windows.Forms.Cursor.Current = Cursors.Default
-                mdlDrabevia.WriteToEventLogFile(gs_UserID & "~" & Chr(246) & "~Payment~" & Chr(246) & "~Delete~" & Chr(246) & "~" & strClientId.Trim())
-                mdlLorrivo.gp_ShowConfirmMessage("Payment Deleted Successfully!", True, True)
+                mdlGProc.WriteToEventLogFile(gs_UserID & "~" & Chr(246) & "~Payment~" & Chr(246) & "~Delete~" & Chr(246) & "~" & strClientId.Trim())
+                mdlGProc.gp_ShowConfirmMessage("Payment Deleted Successfully!", True, True)
                 Call cmdCancel_Click()
             ElseIf Me._dialogResult = Windows.Forms.DialogResult.No Then
                 Exit Sub
@@ -107,8 +107,8 @@ Partial Public Class frmPayment
                 Me.cmbInv.SelectedRow = Nothing
                 Application.DoEvents()
                 Windows.Forms.Cursor.Current = Cursors.Default
-                mdlDrabevia.WriteToEventLogFile(gs_UserID & "~" & Chr(246) & "~Payment~" & Chr(246) & "~Voided~" & Chr(246) & "~" & strClientId.Trim())
-                mdlLorrivo.gp_ShowConfirmMessage("Payment Voided Successfully!", True, True)
+                mdlGProc.WriteToEventLogFile(gs_UserID & "~" & Chr(246) & "~Payment~" & Chr(246) & "~Voided~" & Chr(246) & "~" & strClientId.Trim())
+                mdlGProc.gp_ShowConfirmMessage("Payment Voided Successfully!", True, True)
                 Call cmdRefresh_Click(False)
                 Call cmdCancel_Click()
 

@@ -38,7 +38,7 @@ Partial Public Class frmReminder
 	Private Sub cmdHelp_Click()
 		On Error GoTo ErrHandler
 		'Locate HELP File
-        mdlDrabevia.gp_ShowHelp(83, Me)
+        mdlGProc.gp_ShowHelp(83, Me)
 
         Exit Sub
 ErrHandler: 

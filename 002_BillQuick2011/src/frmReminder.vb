@@ -71,6 +71,9 @@ Partial Public Class frmReminder
     Private Const GENERIC_WRITE As Int32 = &H40000000
     Private Const OPEN_EXISTING As Int16 = 3
 
+    ' frmReminder.9.vb declares these three structures too, and its copy is the one built:
+    ' there FILETIME has its fields in the order Windows lays them out (low part first).
+#If False Then
     Private Structure FILETIME
         Dim dwHighDateTime As Integer
         Dim dwLowDateTime As Integer
@@ -99,6 +102,7 @@ Partial Public Class frmReminder
         Dim nFileIndexHigh As Integer
         Dim nFileIndexLow As Integer
     End Structure
+#End If
 
     Private Declare Function GetTimeFormat Lib "kernel32" Alias "GetTimeFormatA" (ByVal Locale As Int32, ByVal dwFlags As Int32, ByRef lpTime As SYSTEMTIME, ByVal lpFormat As Int32, ByVal lpTimeStr As String, ByVal cchTime As Int32) As Int32
     Private Declare Function GetDateFormat Lib "kernel32" Alias "GetDateFormatA" (ByVal Locale As Int32, ByVal dwFlags As Int32, ByRef lpTime As SYSTEMTIME, ByVal lpFormat As Int32, ByVal lpTimeStr As String, ByVal cchTime As Int32) As Int32

@@ -1,0 +1,36 @@
+''' <summary>
+''' The time and expense navigator that frmMain.fp_LoadNavigator opens in the main window. Only
+''' opening it and relabelling are used; its content is not designed here.
+''' </summary>
+Public Class frmNavTE
+    Inherits System.Windows.Forms.Form
+
+    Private Shared m_vb6FormDefInstance As frmNavTE
+
+    ''' <summary>
+    ''' The form's one instance. It is the default instance (My.Forms.frmNavTE), so frmNavTE and
+    ''' frmNavTE.DefInstance are the same form; a closed form is replaced by a new one.
+    ''' </summary>
+    Public Shared ReadOnly Property DefInstance() As frmNavTE
+        Get
+            If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed Then
+                m_vb6FormDefInstance = My.Forms.frmNavTE
+            End If
+            DefInstance = m_vb6FormDefInstance
+        End Get
+    End Property
+
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "frmNavTE"
+        Me.Text = "Time and Expense Navigator"
+    End Sub
+
+    ''' <summary>
+    ''' Called after the custom labels are loaded (M2). The navigator shows no labelled item, so
+    ''' there is nothing to rename.
+    ''' </summary>
+    Friend Sub fp_DisplayCustomLabels()
+    End Sub
+
+End Class
