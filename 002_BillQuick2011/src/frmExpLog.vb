@@ -73,8 +73,7 @@ Public Class frmExpLog
         Me.pnlFilter.Dock = DockStyle.Top
         Me.pnlFilter.Height = 32
         Me.f_dsExpenseLog.Tables.Add("DataEL")
-        Me.gridEl.DataSource = Me.f_dsExpenseLog
-        Me.gridEl.DataMember = "DataEL"
+        Me.gridEl.DataSource = Me.f_dsExpenseLog.Tables("DataEL")
         Me.gridEl.Dock = DockStyle.Fill
         Me.Controls.Add(Me.gridEl)
         Me.Controls.Add(Me.pnlFilter)

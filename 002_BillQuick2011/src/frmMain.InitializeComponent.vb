@@ -104,9 +104,11 @@ Partial Public Class frmMain
         ' Items(0) (Panel0) takes the messages of the moment ("Loading security, please wait...",
         ' "Cn=0", ...); Items(1) (Panel1) the company, data file and login.
         Me.sbFrmMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Panel0, Me.Panel1, Me.Panel2})
+        Me.sbFrmMain.AutoSize = False
+        Me.sbFrmMain.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.sbFrmMain.Name = "sbFrmMain"
         Me.sbFrmMain.ShowItemToolTips = True
-        Me.sbFrmMain.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.sbFrmMain.Size = New System.Drawing.Size(1024, 22)
         '
         'Panel0
         '
@@ -177,10 +179,6 @@ Partial Public Class frmMain
         ' Started after the login (frmLogin) and by TmrMain when the day changes; its tick
         ' switches it off again and counts the recurring schedules that are due (frmMain.31).
         Me.tmrRecurring.Interval = 1000
-        '
-        'BGWorkerMain
-        '
-        Me.BGWorkerMain.WorkerSupportsCancellation = True
         '
         'diaFileOpen
         '
@@ -1092,7 +1090,7 @@ Partial Public Class frmMain
             Case "mnuFileOpen"
                 With diaFileOpen
                     .Title = "Open Company"
-                    .Filter = "Data files (*.mdb)|*.mdb|All files (*.*)|*.*"
+                    .Filter = "Data files (*.mdb;*.db)|*.mdb;*.db|All files (*.*)|*.*"
                     .CheckFileExists = True
                     .FileName = ""
                     If .ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
@@ -1102,12 +1100,14 @@ Partial Public Class frmMain
                 Dim lo_Save As New System.Windows.Forms.SaveFileDialog
                 With lo_Save
                     .Title = "New Company"
-                    .Filter = "Data files (*.mdb)|*.mdb"
+                    .Filter = "Data files (*.mdb;*.db)|*.mdb;*.db|All files (*.*)|*.*"
                     .DefaultExt = "mdb"
+                    .FileName = "BillQuick.mdb"
                     .OverwritePrompt = True
                     If .ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
                     NewDatabase(.FileName)
                 End With
+                lo_Save.Dispose()
             Case "mnuFilePrintSetup"
                 fp_FilePrintSetup()
             Case "mnuHelpRegister"

@@ -73,8 +73,7 @@ Public Class frmTimeCard
         Me.pnlFilter.Dock = DockStyle.Top
         Me.pnlFilter.Height = 32
         Me.dsTC.Tables.Add("dataTE")
-        Me.gridTE.DataSource = Me.dsTC
-        Me.gridTE.DataMember = "dataTE"
+        Me.gridTE.DataSource = Me.dsTC.Tables("dataTE")
         Me.gridTE.Dock = DockStyle.Fill
         Me.Controls.Add(Me.gridTE)
         Me.Controls.Add(Me.pnlFilter)
