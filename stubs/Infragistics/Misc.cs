@@ -116,7 +116,8 @@ namespace Infragistics.Win.UltraWinDock
 {
     public class DockAreaPane { public bool IsVisible { get; set; } = true; }
 
-    /// <summary>The dock manager: PinAll shows its docked windows, UnpinAll hides them (its areas, or those on HostControl).</summary>
+    /// <summary>The dock manager: PinAll shows its docked windows (its areas, or those on HostControl); UnpinAll marks
+    /// them unpinned and leaves them shown, since the auto-hide slide-out is not reproduced.</summary>
     public class UltraDockManager : Component
     {
         internal readonly List<WindowDockingArea> Owned = new List<WindowDockingArea>();
@@ -130,7 +131,7 @@ namespace Infragistics.Win.UltraWinDock
         }
         public bool Visible { get { return visible; } set { visible = value; foreach (var a in Areas) a.Visible = value && a.Pane.IsVisible; } }
         public void PinAll() { foreach (var a in Areas) { a.Pane.IsVisible = true; a.Visible = visible; } }
-        public void UnpinAll() { foreach (var a in Areas) { a.Pane.IsVisible = false; a.Visible = false; } }
+        public void UnpinAll() { foreach (var a in Areas) a.Pane.IsVisible = false; }
     }
 
     public class WindowDockingArea : Panel

@@ -408,7 +408,22 @@ namespace Infragistics.Win.UltraWinToolbars
             return t;
         }
         public void AddToolRange(string[] keys) { foreach (var k in keys) AddTool(k); }
-        public void Remove(ToolBase tool) { list.Remove(tool); Changed(); }
+        /// <summary>Removing a tool from the manager removes it, by key, from every toolbar and menu too.</summary>
+        public void Remove(ToolBase tool)
+        {
+            var m = owner as UltraToolbarsManager;
+            if (m == null) { list.Remove(tool); Changed(); return; }
+            var seen = new HashSet<ToolsCollection>();
+            Purge(tool.Key, seen);
+            foreach (var tb in m.Toolbars) tb.Tools.Purge(tool.Key, seen);
+            Changed();
+        }
+        void Purge(string key, HashSet<ToolsCollection> seen)
+        {
+            if (!seen.Add(this)) return;
+            list.RemoveAll(t => string.Equals(t.Key, key, StringComparison.OrdinalIgnoreCase));
+            foreach (var p in list.OfType<PopupMenuTool>().ToList()) p.Tools.Purge(key, seen);
+        }
         public void RemoveAt(int index) { list.RemoveAt(index); Changed(); }
         public void Clear() { list.Clear(); Changed(); }
         void Changed() { var m = Manager; if (m != null) m.ToolsChanged(owner); }
