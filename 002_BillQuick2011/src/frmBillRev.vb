@@ -172,12 +172,12 @@ Public Class frmBillRev
             If pbPercent Then lRow.Cells("% Complete").Value = psPercent
             If pbFirstMemo Then
                 lo_Rtf.Rtf = psMemoRtf
-                lRow.Cells("Memo").Value = lo_Rtf.Text
+                lRow.Cells("Memo").Value = lo_Rtf.Text.TrimEnd()
                 lRow.Cells("MemoRtf").Value = psMemoRtf
             End If
             If pbSecondMemo Then
                 lo_Rtf.Rtf = psMemo2Rtf
-                lRow.Cells("Second Memo").Value = lo_Rtf.Text
+                lRow.Cells("Second Memo").Value = lo_Rtf.Text.TrimEnd()
                 lRow.Cells("SecondMemoRtf").Value = psMemo2Rtf
             End If
             If pbJValue Then lRow.Cells("J").Value = psJValue

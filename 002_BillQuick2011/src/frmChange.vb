@@ -163,7 +163,7 @@ Public Class frmChange
             Exit Sub
         End If
         Try
-            If cnGlobal.State <> ConnectionState.Open Then cnGlobal.Open()
+            gp_cnGlobal(True)
             Dim ls_Own() As String = ls_Columns(0).Split("."c)
             Using cmd As New OleDbCommand("SELECT COUNT(*) FROM " & ls_Own(0) & " WHERE " & ls_Own(1) & " = ?;", cnGlobal)
                 cmd.Parameters.AddWithValue("NewID", ls_New)

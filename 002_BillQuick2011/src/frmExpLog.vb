@@ -118,7 +118,7 @@ Public Class frmExpLog
     ''' again.
     ''' </summary>
     Friend Sub cmdSubmit_Click()
-        If cnGlobal.State <> ConnectionState.Open Then cnGlobal.Open()
+        gp_cnGlobal(True)
         For Each lRow As UltraGridRow In gridEl.Selected.Rows
             If CInt("0" & lRow.Cells("ApprovalStatus").Text) <> 0 Then Continue For
             Dim lg_ELID As Guid = New Guid(lRow.Cells("ELID").Value.ToString)

@@ -22,7 +22,8 @@ Public Class frmNAVAccounting
 
     Public Sub New()
         MyBase.New()
-        Me.Name = "frmNAVAccounting"
+        ' frmMain finds the navigator by this name, spelt so.
+        Me.Name = "frmNavAccounting"
         Me.Text = "Accounting Navigator"
     End Sub
 

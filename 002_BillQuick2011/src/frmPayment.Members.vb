@@ -341,4 +341,40 @@ Partial Public Class frmPayment
         End If
     End Sub
 
+    ''' <summary>
+    ''' A project picked: its name shows and the payments are listed for it. An unknown project
+    ''' reverts to the one listed before.
+    ''' </summary>
+    Private Sub cmbProj_AfterCloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbProj.AfterCloseUp
+        f_PaymenTable.Rows.Clear()
+        mskPayAmt.Text = String.Empty
+        lblRemainder.Text = String.Empty
+        lblProjName.Text = String.Empty
+        If Trim(cmbProj.Text) <> "" AndAlso f_dsCombos.Tables("Project") IsNot Nothing Then
+            Dim ldrRows() As DataRow = f_dsCombos.Tables("Project").Select("ProjectID = '" & Trim(cmbProj.Text).Replace("'", "''") & "'")
+            If ldrRows.Length = 0 Then
+                cmbProj.Text = fs_LastProjID
+                Exit Sub
+            End If
+            lblProjName.Text = ldrRows(0).Item("ProjectName") & ""
+        End If
+        lblPN.Visible = (lblProjName.Text <> "")
+        fp_viewByProjects()
+    End Sub
+
+    ''' <summary>
+    ''' Leaving the amount: an amount that is not a number is 0, and the remainder is the amount less
+    ''' what is applied to the invoices.
+    ''' </summary>
+    Private Sub mskPayAmt_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskPayAmt.Leave
+        If Not IsNumeric(mskPayAmt.Text) Then mskPayAmt.Text = "0"
+        Dim ldApplied As Double = 0
+        If fs_AmtApplied IsNot Nothing Then
+            For Each lsAmt As String In fs_AmtApplied
+                If IsNumeric(lsAmt) Then ldApplied += CDbl(lsAmt)
+            Next
+        End If
+        lblRemainder.Text = FormatCurrency(CDbl(mskPayAmt.Text) - ldApplied, BQGlobal.DecimalPlaces)
+    End Sub
+
 End Class

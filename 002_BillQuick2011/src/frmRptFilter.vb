@@ -124,14 +124,15 @@ Public Class frmRptFilter
         chkApproved.Text = "Approved" : chkUnApproved.Text = "Unapproved" : chkOT.Text = "Overtime only"
         Dim lo_Checks As FlowLayoutPanel = fp_Row(chkActiveClients, chkActiveProjects, chkBillable, chkNonBillable, chkBilled, chkUnBilled, _
                                                   chkApproved, chkUnApproved, chkOT)
-        lo_Checks.MaximumSize = New Size(520, 0)
+        lo_Checks.WrapContents = True
+        lo_Checks.MaximumSize = New Size(600, 0)
         lo_Main.Controls.Add(lo_Checks)
         cmdPreview.Text = "&Preview"
         cmdClose.Text = "&Close"
         lo_Main.Controls.Add(fp_Row(cmdPreview, cmdClose))
         Me.Controls.Add(lo_Main)
         Me.AcceptButton = cmdPreview
-        Me.ClientSize = New Size(560, 400)
+        Me.ClientSize = New Size(660, 400)
         Me.Name = "frmRptFilter"
         Me.Text = "Report Filter"
     End Sub
@@ -143,7 +144,7 @@ Public Class frmRptFilter
 
     Private Function fp_FillRow(ByVal po_Row As FlowLayoutPanel, ByVal ParamArray po_Controls() As Control) As FlowLayoutPanel
         po_Row.AutoSize = True
-        po_Row.WrapContents = True
+        po_Row.WrapContents = False
         For Each lo_Control As Control In po_Controls
             If TypeOf lo_Control Is CheckBox OrElse TypeOf lo_Control Is RadioButton Then lo_Control.AutoSize = True
         Next
@@ -279,16 +280,18 @@ Public Class frmRptFilter
     ''' The selection formula from the picks: each pick list with a pick (a text key in quotes, a
     ''' number as it is), the date ranges, the ticked boxes; joined with AND.
     ''' </summary>
-    Private Function fp_SelectionFormula(ByVal pl_Names As List(Of String), ByVal pl_Values As List(Of String)) As String
+    Private Function fp_SelectionFormula(ByVal pl_Names As List(Of String), ByVal pl_Values As List(Of String), ByVal pl_Heading As List(Of String)) As String
         Dim ll_Parts As New List(Of String)
         Dim lo_Combos() As UltraCombo = {cmbFilter1, cmbFilter2, cmbFilter3}
         Dim lb_Visible() As Boolean = {filterVisible1, filterVisible2, filterVisible3}
         Dim ls_Fields() As String = {filterField1, filterField2, filterField3}
+        Dim ls_Captions() As String = {filterCaption1, filterCaption2, filterCaption3}
         For li As Integer = 0 To 2
             Dim lo_Combo As UltraCombo = lo_Combos(li)
             If Not lb_Visible(li) OrElse ls_Fields(li) & "" = "" OrElse lo_Combo.Text.Trim = "" Then Continue For
             Dim lo_Value As Object = lo_Combo.Text.Trim
             If lo_Combo.SelectedRow IsNot Nothing Then lo_Value = lo_Combo.SelectedRow.Cells(lo_Combo.ValueMember).Value
+            pl_Heading.Add(fp_Subject(ls_Captions(li)) & ": " & lo_Combo.Text.Trim)
             If TypeOf lo_Value Is String OrElse TypeOf lo_Value Is Guid Then
                 ll_Parts.Add("{" & ls_Fields(li) & "} = '" & lo_Value.ToString.Replace("'", "''") & "'")
             Else
@@ -297,6 +300,13 @@ Public Class frmRptFilter
         Next
         fp_DateFilter(dateVisible1, Opt1FromDate.Checked, dateField1, dtpDate1.Value.Date, cmbDate1b.Value.Date, cmbDate1b.Visible, ll_Parts, pl_Names, pl_Values)
         fp_DateFilter(dateVisible2, Opt2FromDate.Checked, dateField2, dtpDate2.Value.Date, dtpDate2b.Value.Date, True, ll_Parts, pl_Names, pl_Values)
+        If dateVisible1 AndAlso Opt1FromDate.Checked Then
+            pl_Heading.Add(If(cmbDate1b.Visible, fp_Subject(dateCaption1) & ": " & dtpDate1.Value.ToShortDateString & " - " & cmbDate1b.Value.ToShortDateString, _
+                                                  Opt1FromDate.Text & " " & dtpDate1.Value.ToShortDateString))
+        End If
+        If dateVisible2 AndAlso Opt2FromDate.Checked Then
+            pl_Heading.Add(fp_Subject(dateCaption2) & ": " & dtpDate2.Value.ToShortDateString & " - " & dtpDate2b.Value.ToShortDateString)
+        End If
         If blnClientsVisible AndAlso chkActiveClients.Checked Then ll_Parts.Add("{Client.Status} = 'Active'")
         If blnProjectsVisible AndAlso chkActiveProjects.Checked Then ll_Parts.Add("{Project.ProjectStatus} = 'Active'")
         Dim ls_F() As String = fp_FlagFields(strBillable)
@@ -315,7 +325,16 @@ Public Class frmRptFilter
         Return String.Join(" AND ", ll_Parts)
     End Function
 
-    ''' <summary>Prints the report with the selection formula and formulas from the picks.</summary>
+    ''' <summary>What a caption is about: "All Clients" gives "Clients".</summary>
+    Private Shared Function fp_Subject(ByVal psCaption As String) As String
+        psCaption = (psCaption & "").Trim
+        Return If(psCaption.StartsWith("All "), psCaption.Substring(4), psCaption)
+    End Function
+
+    ''' <summary>
+    ''' Prints the report with the selection formula and formulas from the picks; the picks, in
+    ''' words, are the report's heading.
+    ''' </summary>
     Private Sub cmdPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPreview.Click
         If (Opt1FromDate.Checked AndAlso cmbDate1b.Visible AndAlso dtpDate1.Value.Date > cmbDate1b.Value.Date) OrElse _
            (Opt2FromDate.Checked AndAlso dtpDate2.Value.Date > dtpDate2b.Value.Date) Then
@@ -324,13 +343,13 @@ Public Class frmRptFilter
         End If
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim ll_Names As New List(Of String), ll_Values As New List(Of String)
-            Dim ls_Formula As String = fp_SelectionFormula(ll_Names, ll_Values)
+            Dim ll_Names As New List(Of String), ll_Values As New List(Of String), ll_Heading As New List(Of String)
+            Dim ls_Formula As String = fp_SelectionFormula(ll_Names, ll_Values, ll_Heading)
             Dim li_Count As Short = CShort(ll_Names.Count)
             ' One empty slot when there is no formula, as the other callers of gp_PrintReport pass.
             If li_Count = 0 Then ll_Names.Add("") : ll_Values.Add("")
             Dim ls_Names() As String = ll_Names.ToArray, ls_Values() As String = ll_Values.ToArray
-            gp_PrintReport("PV", fs_ReportName, ls_Formula, li_Count, ls_Names, ls_Values, "", False, "", False, Nothing, False, False, "")
+            gp_PrintReport("PV", fs_ReportName, ls_Formula, li_Count, ls_Names, ls_Values, "", False, "", False, Nothing, False, False, String.Join("; ", ll_Heading))
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, False)
         Finally

@@ -118,7 +118,7 @@ Public Class frmTimeCard
     ''' again.
     ''' </summary>
     Friend Sub cmdSubmit_Click()
-        If cnGlobal.State <> ConnectionState.Open Then cnGlobal.Open()
+        gp_cnGlobal(True)
         For Each lRow As UltraGridRow In gridTE.Selected.Rows
             If CInt("0" & lRow.Cells("ApprovalStatus").Text) <> 0 Then Continue For
             Dim lg_TEID As Guid = New Guid(lRow.Cells("TEID").Value.ToString)
