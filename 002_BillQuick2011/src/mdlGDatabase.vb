@@ -44,7 +44,7 @@ Public Module mdlGDatabase
         Dim ls_File As String = If(sender <> "", sender, fp_AskFile(New SaveFileDialog With {.Title = "New Data File", .FileName = "BillQuick.mdb"}, gs_DBDir))
         If ls_File = "" Then Return 2
         Try
-            Dim ls_Schema As String = File.ReadAllText(Path.Combine(Application.StartupPath, "BillQuick.sql"))
+            Dim ls_Schema As String = File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(mdlGDatabase).Assembly.Location), "BillQuick.sql"))
             cnGlobal.Close()
             File.WriteAllBytes(ls_File, New Byte() {})  ' an empty file is an empty database
             Using lo_Cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_File), lo_Cmd As New OleDbCommand(ls_Schema, lo_Cn)
