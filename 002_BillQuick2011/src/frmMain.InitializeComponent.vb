@@ -229,6 +229,8 @@ Partial Public Class frmMain
             "mnuFileNew|&New Company...", _
             "mnuFileOpen|&Open Company...", _
             "-", _
+            "mnuUserManagement|License && User &Management...", _
+            "-", _
             "mnuFilePrintSetup|Print Set&up...")
 
         '------------------------------------------------------------------------ Edit
@@ -1108,6 +1110,9 @@ Partial Public Class frmMain
                     NewDatabase(.FileName)
                 End With
                 lo_Save.Dispose()
+            Case "mnuUserManagement"
+                ' frmCompany's licence message sends the user to this utility in the File menu.
+                BQUserManagment2011.clsUserAccessMain.gf_ShowUserManagement(Me, gs_ConnectString, gsHelpFilePath)
             Case "mnuFilePrintSetup"
                 fp_FilePrintSetup()
             Case "mnuHelpRegister"
