@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Builds the suite and its tests, runs every test assembly under Mono (with a display from Xvfb
-# where none is set) and ends with one line: "N passed, N failed".
+# where none is set) and ends with one line: "N passed, N failed". A test assembly that runs past 20
+# minutes is stopped and counts as failed.
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
@@ -11,9 +12,9 @@ pass=0; fail=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   name=$(basename "$dll" .dll)
   if [ -n "${DISPLAY:-}" ]; then
-    mono "$runner" "$dll" -noshadow -parallel none -xml "$out/$name.xml"
+    timeout -k 10 1200 mono "$runner" "$dll" -noshadow -parallel none -xml "$out/$name.xml"
   else
-    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -parallel none -xml "$out/$name.xml"
+    timeout -k 10 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -parallel none -xml "$out/$name.xml"
   fi
   if [ -f "$out/$name.xml" ]; then
     t=$(grep -o '<assembly [^>]*' "$out/$name.xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')

@@ -218,10 +218,9 @@ Partial Public Class frmAPAccountReconciliation
             If gs_DataProvider.ToUpper = "SQL" Then
                 sSQL = "SELECT CASE WHEN IsCleared IS NULL OR IsCleared=0 THEN 0 ELSE -1 END AS [Clear], ReconID,IsCleared,"
             Else
-                ' The non-SQL branch returns IsIndeterminate, which is true for IsCleared = 2. The
-                ' SQL branch returns the raw IsCleared instead, so the grids see different column
-                ' sets.
-                sSQL = "SELECT IIF (IsCleared IS NULL OR IsCleared=0, 0 , -1) AS [Clear], ReconID,IIF(IsCleared=2,True,False) AS [IsIndeterminate],"
+                ' The non-SQL branch also returns IsIndeterminate, which is true for IsCleared = 2.
+                ' Both return the raw IsCleared, which the save writes from Clear.
+                sSQL = "SELECT IIF (IsCleared IS NULL OR IsCleared=0, 0 , -1) AS [Clear], ReconID,IIF(IsCleared=2,True,False) AS [IsIndeterminate],IsCleared,"
             End If
             sSQL += "APTransDetailID,TransactionDate AS [Date],Ref ,PayeeID AS [Payee],(SELECT TransactionType FROM APTransactionTable WHERE APTransactionID=APDETAILS.APTransactionID) AS [Type],CreditAmount AS [Amount],LastUpdated,LastUpdatedBy FROM APTransactionDetails APDETAILS "
             ' Only rows not yet finally cleared are listed: those never attached to a
@@ -247,7 +246,7 @@ Partial Public Class frmAPAccountReconciliation
             If gs_DataProvider.ToUpper = "SQL" Then
                 sSQL = "SELECT CASE WHEN IsCleared IS NULL OR IsCleared=0 THEN 0 ELSE -1 END AS [Clear], ReconID,IsCleared,"
             Else
-                sSQL = "SELECT IIF (IsCleared IS NULL OR IsCleared=0, 0 , -1) AS [Clear],ReconID,IIF(IsCleared=2,True,False) AS [IsIndeterminate],"
+                sSQL = "SELECT IIF (IsCleared IS NULL OR IsCleared=0, 0 , -1) AS [Clear],ReconID,IIF(IsCleared=2,True,False) AS [IsIndeterminate],IsCleared,"
             End If
             sSQL += "APTransDetailID,TransactionDate AS [Date],Ref ,PayeeID AS [Payee],(SELECT TransactionType FROM APTransactionTable WHERE APTransactionID=APDETAILS.APTransactionID) AS [Type],DebitAmount AS [Amount],LastUpdated,LastUpdatedBy FROM APTransactionDetails APDETAILS "
             sSQL += "WHERE DebitAccountID=? AND (ReconID IS NULL OR (IsCleared <> 1 AND IsCleared <> -1)) ORDER BY CreatedOn,TransactionDate" & ";"

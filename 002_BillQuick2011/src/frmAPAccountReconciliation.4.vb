@@ -360,13 +360,9 @@ Partial Public Class frmAPAccountReconciliation
 
 
             'update credits/debits
-            If gs_DataProvider.ToUpper = "SQL" Then
-                ' For SQL, the cleared flags are written by this helper. AcceptChanges then marks
-                ' every row unchanged, so the two adapter updates below send nothing for SQL and
-                ' only write rows for other providers.
-                fp_UpdateIsClearedDBColumnSQL()
-                dsAP.AcceptChanges()
-            End If
+            ' The cleared flags go from Clear into IsCleared, which the two adapter updates below
+            ' write with the ReconIDs.
+            fp_UpdateIsClearedDBColumnSQL()
             daCreditRenconcile.Update(dsAP.Tables("Credits"))
             daDebitRenconcile.Update(dsAP.Tables("Debits"))
 

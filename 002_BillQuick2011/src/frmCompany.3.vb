@@ -243,8 +243,9 @@ Partial Public Class frmCompany
                 Me.txtOther5.DataBindings.Add("Text", dsCompany.Tables("Comp"), "Other5")
                 Me.txtMessageOnInvoice.DataBindings.Add("Text", dsCompany.Tables("Comp"), "MessageOnInvoice")
                 ' Formatting is off, the value is written back on every change, and a DBNull
-                ' ClosingDate is shown as 0.
-                Me.dtpClosingDate.DataBindings.Add("Text", dsCompany.Tables("Comp"), "ClosingDate", False, DataSourceUpdateMode.OnPropertyChanged, 0)
+                ' ClosingDate is shown as 01/01/1900 (the picker's Value, since its Text takes
+                ' only its display format).
+                Me.dtpClosingDate.DataBindings.Add("Value", dsCompany.Tables("Comp"), "ClosingDate", False, DataSourceUpdateMode.OnPropertyChanged, CDate("01/01/1900"))
 
                 'Bind the format object
                 Dim fmServiceTaxFrom As New Binding("Text", dsCompany.Tables("Comp"), "MainServiceTax")

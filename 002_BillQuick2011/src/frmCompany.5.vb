@@ -106,6 +106,8 @@ Partial Public Class frmCompany
 
     End Sub
     Private Sub txtLicKey_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLicKey.TextChanged
+        ' InitializeComponent sets the key's mask text before the toolbar has its tools.
+        If Not TB.Tools.Exists("kValidate") Then Exit Sub
         lnkValidate.Visible = TB.Tools("kValidate").SharedProps.Enabled
     End Sub
     Private Sub frmCompany_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown

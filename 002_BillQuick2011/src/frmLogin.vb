@@ -31,11 +31,11 @@ Public Class frmLogin
 
         On Error Resume Next
         ' Long paths keep the first 17 characters, then "..", then everything from the last
-        ' backslash. For example, a 58-character path like C:\Data\Company
+        ' backslash (or slash, the separator under Mono). For example, a 58-character path like C:\Data\Company
         ' Files\Archive\Accounting\Projects\Main.mdb shows as C:\Data\Company F..\Main.mdb. A path
-        ' with no backslash makes Substring throw, and On Error Resume Next skips this assignment.
+        ' with no separator makes Substring throw, and On Error Resume Next skips this assignment.
         If gs_DBDir.Length > 50 Then
-            lblDataFilename.Text = gs_CoName & Chr(10) & gs_DBDir.Substring(0, 17) & ".." & gs_DBDir.Substring(gs_DBDir.LastIndexOf("\"))
+            lblDataFilename.Text = gs_CoName & Chr(10) & gs_DBDir.Substring(0, 17) & ".." & gs_DBDir.Substring(gs_DBDir.LastIndexOfAny({"\"c, "/"c}))
         Else
             lblDataFilename.Text = gs_CoName & Chr(10) & gs_DBDir
         End If

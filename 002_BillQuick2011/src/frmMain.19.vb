@@ -52,7 +52,7 @@ Partial Public Class frmMain
                 ' Process.Start passes no arguments, so the two registry values saved just above
                 ' are the only settings this code hands to QuickUpdate2011.exe. Keep the save
                 ' ahead of the launch.
-                s_substr = AppPath & "\QuickUpdate2011.exe"
+                s_substr = IO.Path.Combine(AppPath, "QuickUpdate2011.exe")
                 Process.Start(s_substr)
             Case Is = "mnuImportExport" 'Import/Export
                 '********************************************************
@@ -74,7 +74,7 @@ Partial Public Class frmMain
                 End If
                 ' Unlike Quick Update, nothing is written to the registry before Import2011.exe
                 ' starts.
-                s_substr = AppPath & "\Import2011.exe"
+                s_substr = IO.Path.Combine(AppPath, "Import2011.exe")
                 Process.Start(s_substr)
             Case Is = "mnuFileBackup" 'Backup Database
                 '*******************************************************
@@ -353,6 +353,7 @@ Partial Public Class frmMain
                         ls_SQLStmnt = ls_SQLStmnt & "OR ((TimeEntry.TransactionID IS NULL) AND (TimeEntry.TEBillStatus <> 'P'));"
                         ' This is the last step before the A-Hours fill, and it runs after both
                         ' orphan clean-ups.
+                        cmOptimizeTime.CommandText = ls_SQLStmnt
                         cmOptimizeTime.ExecuteNonQuery()
 
 
@@ -524,6 +525,7 @@ Partial Public Class frmMain
                         ls_SQLStmnt = "UPDATE Expenselog SET Expenselog.ELBilled = 'N' "
                         ls_SQLStmnt = ls_SQLStmnt & "WHERE (((Expenselog.TransactionID)='{00000000-0000-0000-0000-000000000000}')) "
                         ls_SQLStmnt = ls_SQLStmnt & "OR ((Expenselog.TransactionID IS NULL) AND (ExpenseLog.ELBilled <> 'P'));"
+                        cmOptimizeExp.CommandText = ls_SQLStmnt
                         cmOptimizeExp.ExecuteNonQuery()
 
 

@@ -73,21 +73,30 @@ Public Class frmNavRole
     ''' Reapplies the theme images after a theme change. Tile images and labels are left as they
     ''' are.
     ''' </summary>
+    ''' <summary>
+    ''' A picture of the navigator folder; Nothing when the file is not there, so a missing picture
+    ''' leaves its tile blank instead of stopping the page's loading (tiles, links, security).
+    ''' </summary>
+    Private Function ff_NavImage(ByVal psFile As String) As Image
+        If Not IO.File.Exists(psFile) Then Return Nothing
+        Return Image.FromFile(psFile)
+    End Function
+
     Friend Sub BQRefresh()
 
         Dim lsColor As String
 
         ' The Blue theme uses the base file names, and any other theme adds "_" plus its name, so
         ' Ocean loads NavRole_Ocean.jpg. Only Ocean also gets a form background. A missing file
-        ' makes Image.FromFile throw FileNotFoundException.
+        ' shows no picture (ff_NavImage).
         If gs_CurrentTheme = "Blue" Then lsColor = "" Else lsColor = "_" + gs_CurrentTheme
 
         If gs_CurrentTheme = "Ocean" Then
-            Me.BackgroundImage = Image.FromFile(fs_LoadPath + "\NavRole_background" + lsColor + ".jpg")
+            Me.BackgroundImage = ff_NavImage(fs_LoadPath + "\NavRole_background" + lsColor + ".jpg")
         Else
             Me.BackgroundImage = Nothing
         End If
-        PnlMain1.BackgroundImage = Image.FromFile(fs_LoadPath + "\NavRole" + lsColor + ".jpg")
+        PnlMain1.BackgroundImage = ff_NavImage(fs_LoadPath + "\NavRole" + lsColor + ".jpg")
 
         Me.Refresh()
 
@@ -104,11 +113,11 @@ Public Class frmNavRole
         If gs_CurrentTheme = "Blue" Then lsColor = "" Else lsColor = "_" + gs_CurrentTheme
 
         If gs_CurrentTheme = "Ocean" Then
-            Me.BackgroundImage = Image.FromFile(fs_LoadPath + "\NavRole_background" + lsColor + ".jpg")
+            Me.BackgroundImage = ff_NavImage(fs_LoadPath + "\NavRole_background" + lsColor + ".jpg")
         Else
             Me.BackgroundImage = Nothing
         End If
-        PnlMain1.BackgroundImage = Image.FromFile(fs_LoadPath + "\NavRole" + lsColor + ".jpg")
+        PnlMain1.BackgroundImage = ff_NavImage(fs_LoadPath + "\NavRole" + lsColor + ".jpg")
 
         Select Case UseRole
 
@@ -339,12 +348,12 @@ Public Class frmNavRole
 
         End Select
 
-        Img1.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img1)
-        Img2.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img2)
-        Img3.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img3)
-        Img4.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img4)
-        Img5.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img5)
-        Img6.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img6)
+        Img1.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img1)
+        Img2.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img2)
+        Img3.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img3)
+        Img4.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img4)
+        Img5.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img5)
+        Img6.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img6)
 
         lbl1.Text = fs_lbl1
         lbl2.Text = fs_lbl2
@@ -407,9 +416,8 @@ Public Class frmNavRole
 
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
 
-        ' Any exception in this block, for example a missing image file in formInitialize or a
-        ' form with no parent, silently skips the remaining steps. The form then shows the
-        ' designer's texts and no tile images.
+        ' Any exception in this block, for example a form with no parent, silently skips the
+        ' remaining steps. The form then shows the designer's texts and no tile images.
         Try
             Dim lLeft As Integer
             Dim lTop As Integer
@@ -483,7 +491,7 @@ Public Class frmNavRole
                             Img4.Enabled = gi_MainSec(mnuItemNo)
                             lbl4.Enabled = gi_MainSec(mnuItemNo)
                             If Not Img4.Enabled Then
-                                Img4.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img4_Off)
+                                Img4.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img4_Off)
                             End If
                     End Select
                 Case 2
@@ -661,22 +669,22 @@ Public Class frmNavRole
         ' Grey images are applied after the loop, so each one reflects the tile's final Enabled
         ' state after every item has run.
         If Not Img1.Enabled Then
-            Img1.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img1_Off)
+            Img1.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img1_Off)
         End If
         If Not Img2.Enabled Then
-            Img2.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img2_Off)
+            Img2.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img2_Off)
         End If
         If Not Img3.Enabled Then
-            Img3.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img3_Off)
+            Img3.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img3_Off)
         End If
         If Not Img4.Enabled Then
-            Img4.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img4_Off)
+            Img4.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img4_Off)
         End If
         If Not Img5.Enabled Then
-            Img5.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img5_Off)
+            Img5.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img5_Off)
         End If
         If Not Img6.Enabled Then
-            Img6.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img6_Off)
+            Img6.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img6_Off)
         End If
 
     End Sub
@@ -937,7 +945,7 @@ Public Class frmNavRole
         ' move inside the tile.
         If CType(sender.tag, Object) = 0 Then
             sender.tag = 1
-            Img1.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img1_Glow)
+            Img1.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img1_Glow)
             lbl1.ForeColor = Color.DarkGoldenrod
             System.Windows.Forms.Application.DoEvents()
         End If
@@ -949,7 +957,7 @@ Public Class frmNavRole
     Private Sub Img2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img2.MouseMove
         If CType(sender.tag, Object) = 0 Then
             sender.tag = 1
-            Img2.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img2_Glow)
+            Img2.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img2_Glow)
             lbl2.ForeColor = Color.DarkGoldenrod
             System.Windows.Forms.Application.DoEvents()
         End If
@@ -959,7 +967,7 @@ Public Class frmNavRole
     Private Sub Img3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img3.MouseMove
         If CType(sender.tag, Object) = 0 Then
             sender.tag = 1
-            Img3.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img3_Glow)
+            Img3.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img3_Glow)
             lbl3.ForeColor = Color.DarkGoldenrod
             System.Windows.Forms.Application.DoEvents()
         End If
@@ -969,7 +977,7 @@ Public Class frmNavRole
     Private Sub Img4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img4.MouseMove
         If CType(sender.tag, Object) = 0 Then
             sender.tag = 1
-            Img4.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img4_Glow)
+            Img4.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img4_Glow)
             lbl4.ForeColor = Color.DarkGoldenrod
             System.Windows.Forms.Application.DoEvents()
         End If
@@ -979,7 +987,7 @@ Public Class frmNavRole
     Private Sub Img5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img5.MouseMove
         If CType(sender.tag, Object) = 0 Then
             sender.tag = 1
-            Img5.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img5_Glow)
+            Img5.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img5_Glow)
             lbl5.ForeColor = Color.DarkGoldenrod
             System.Windows.Forms.Application.DoEvents()
         End If
@@ -989,7 +997,7 @@ Public Class frmNavRole
     Private Sub Img6_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img6.MouseMove
         If CType(sender.tag, Object) = 0 Then
             sender.tag = 1
-            Img6.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img6_Glow)
+            Img6.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img6_Glow)
             lbl6.ForeColor = Color.DarkGoldenrod
             System.Windows.Forms.Application.DoEvents()
         End If
@@ -1001,22 +1009,22 @@ Public Class frmNavRole
             ' Only enabled tiles get their normal image back, so a greyed tile keeps its Off
             ' image. A tile whose flag is still 0 was never glowing and is not reloaded.
             If Img1.Enabled And Img1.Tag <> 0 Then
-                Img1.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img1)
+                Img1.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img1)
             End If
             If Img2.Enabled And Img2.Tag <> 0 Then
-                Img2.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img2)
+                Img2.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img2)
             End If
             If Img3.Enabled And Img3.Tag <> 0 Then
-                Img3.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img3)
+                Img3.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img3)
             End If
             If Img4.Enabled And Img4.Tag <> 0 Then
-                Img4.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img4)
+                Img4.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img4)
             End If
             If Img5.Enabled And Img5.Tag <> 0 Then
-                Img5.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img5)
+                Img5.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img5)
             End If
             If Img6.Enabled And Img6.Tag <> 0 Then
-                Img6.BackgroundImage = Image.FromFile(fs_LoadPath + fs_Img6)
+                Img6.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img6)
             End If
 
             lbl1.ForeColor = Color.DimGray

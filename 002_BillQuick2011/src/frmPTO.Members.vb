@@ -293,6 +293,24 @@ Partial Public Class frmPTO
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The picture cells: the status picture shows the request's workflow (as the Workflow tool);
+    ''' the link picture opens the folder of the files linked to the request.
+    ''' </summary>
+    Private Sub gridPTO_ClickCell(ByVal sender As Object, ByVal e As ClickCellEventArgs) Handles gridPTO.ClickCell
+        Try
+            Select Case e.Cell.Column.Key.ToUpper
+                Case "APPROVALSTATUS"
+                    TB_ToolClick(TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(TB.Tools("kWorkflow"), Nothing))
+                Case "HASLINKEDFILES"
+                    Dim ls_Folder As String = ff_PTOFilesFolder(e.Cell.Row.Cells("PTOID").Value)
+                    If Directory.Exists(ls_Folder) Then Process.Start(ls_Folder)
+            End Select
+        Catch ex As Exception
+            gp_ExceptionHandler(ex, False, False)
+        End Try
+    End Sub
+
     ''' <summary>The folder that holds the files linked to a request.</summary>
     Friend Function ff_PTOFilesFolder(ByVal pPTOID As Object) As String
         Dim ls_Base As String = If(gs_DBDir <> "", Path.GetDirectoryName(gs_DBDir.Replace("\", Path.DirectorySeparatorChar)), Application.StartupPath)

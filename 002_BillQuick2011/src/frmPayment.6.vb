@@ -413,6 +413,9 @@ Partial Public Class frmPayment
                 ' CurrencyDataFormat holds symbol|separator|decimal. Element 0 is the symbol, 1
                 ' the thousands separator and 2 the decimal mark.
                 fs_FormatArr = Split(fs_CurFormat(fi_TotRows), "|")
+            Else
+                ' Without one the local symbols stay, as the fill of a new payment shows them.
+                fs_FormatArr = New String() {fl_CurrencySymbol, fl_SeperatorSymbol, fl_DecimalSymbol}
             End If
 
             ' Swaps the local currency symbol, separator and decimal mark for the invoice

@@ -84,8 +84,9 @@ Partial Public Class frmPayment
                 lblNetBal.Text = FormatCurrency(lsNetBalance, BQGlobal.DecimalPlaces)
                 gridP.ActiveRow.Cells("Bal").Value = FormatCurrency(fs_Bal(CShort(gridP.ActiveRow.Cells("Row").Text)), BQGlobal.DecimalPlaces)
                 ' The currency format is stored as "symbol|group separator|decimal symbol". Those
-                ' three parts replace the local symbols in the formatted amount.
-                If fs_CurFormat(CShort(gridP.ActiveRow.Cells("Row").Text)).Trim <> "" Then fs_NewCur = Split(fs_CurFormat(CShort(gridP.ActiveRow.Cells("Row").Text)), "|")
+                ' three parts replace the local symbols in the formatted amount; without one the
+                ' local symbols stay, as the fill shows them.
+                If fs_CurFormat(CShort(gridP.ActiveRow.Cells("Row").Text)).Trim <> "" Then fs_NewCur = Split(fs_CurFormat(CShort(gridP.ActiveRow.Cells("Row").Text)), "|") Else fs_NewCur = New Object() {fl_CurrencySymbol, fl_SeperatorSymbol, fl_DecimalSymbol}
                 gridP.ActiveRow.Cells("Foreign").Value = FormatCurrency(fs_Foreign(CShort(gridP.ActiveRow.Cells("Row").Text)), BQGlobal.DecimalPlaces).Replace(fl_CurrencySymbol, CStr(fs_NewCur(0))).Replace(fl_SeperatorSymbol, CStr(fs_NewCur(1))).Replace(fl_DecimalSymbol, CStr(fs_NewCur(2)))
         End Select
 

@@ -377,4 +377,55 @@ Partial Public Class frmPayment
         lblRemainder.Text = FormatCurrency(CDbl(mskPayAmt.Text) - ldApplied, BQGlobal.DecimalPlaces)
     End Sub
 
+    ''' <summary>Another view picked (from the list or by its first letter): its lists and fields.</summary>
+    Private Sub cmbViewBy_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbViewBy.SelectedIndexChanged
+        ' fp_InitializeForm shows the first view itself once the lists are filled.
+        If Not Me.Created Then Exit Sub
+        lp_ViewChanged()
+    End Sub
+
+    ''' <summary>An invoice (or reference) picked: its payments listed and its row shown.</summary>
+    Private Sub cmbInv_AfterCloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbInv.AfterCloseUp
+        If cmbInv.Text.Trim = "" Then Exit Sub
+        fp_viewByInvoice()
+        cmdRefresh_Click(False)
+    End Sub
+
+    ''' <summary>A previous payment picked: it is shown, from the archive when it was voided.</summary>
+    Private Sub cmbPay_AfterCloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPay.AfterCloseUp
+        If cmbPay.Text = "" OrElse cmbPay.SelectedRow Is Nothing Then Exit Sub
+        fp_GetPayInfo((cmbPay.SelectedRow.Cells("IsVoid").Value & "") = "1")
+    End Sub
+
+    ''' <summary>
+    ''' Auto Apply ticked: the amount is spread over the invoices in the grid's order, each taking
+    ''' the smaller of its balance and what remains (as ticking its Apply To does); unticked, the
+    ''' amounts applied go back to 0.
+    ''' </summary>
+    Private Sub chkAutoApply_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAutoApply.CheckedChanged
+        Dim liRow As Short
+        Try
+            If fs_Bal Is Nothing Then Exit Sub
+            For Each loRow As Infragistics.Win.UltraWinGrid.UltraGridRow In gridP.Rows
+                liRow = CShort(loRow.Cells("Row").Text)
+                gridP.ActiveRow = loRow
+                If chkAutoApply.Checked Then
+                    If Not IsNumeric(lblRemainder.Text) OrElse CDbl(lblRemainder.Text) <= 0 Then Exit For
+                    If CDbl(fs_Bal(liRow)) <= 0 Then Continue For
+                    If CDbl(fs_Bal(liRow)) > CDbl(lblRemainder.Text) Then
+                        loRow.Cells("AmtApplied").Value = FormatCurrency(CDbl(lblRemainder.Text) + CDbl(fs_AmtApplied(liRow)), BQGlobal.DecimalPlaces)
+                    Else
+                        loRow.Cells("AmtApplied").Value = FormatCurrency(CDbl(fs_Bal(liRow)) + CDbl(fs_AmtApplied(liRow)), BQGlobal.DecimalPlaces)
+                    End If
+                    loRow.Cells("ApplyTo").Value = True
+                ElseIf CDbl(fs_AmtApplied(liRow)) <> 0 Then
+                    loRow.Cells("AmtApplied").Value = FormatCurrency(0, BQGlobal.DecimalPlaces)
+                    loRow.Cells("ApplyTo").Value = False
+                End If
+            Next
+        Catch ex As Exception
+            gp_ExceptionHandler(ex, False, False)
+        End Try
+    End Sub
+
 End Class

@@ -82,6 +82,7 @@ Public Class frmRptFilter
     Friend WithEvents lblAgingDays As New Label
     Friend WithEvents cmbAgingDays As New UltraCombo
     Private WithEvents cmdPreview As New Button
+    Private WithEvents cmdPrint As New Button
     Private WithEvents cmdClose As New Button
 
     Public Sub New()
@@ -128,8 +129,9 @@ Public Class frmRptFilter
         lo_Checks.MaximumSize = New Size(600, 0)
         lo_Main.Controls.Add(lo_Checks)
         cmdPreview.Text = "&Preview"
+        cmdPrint.Text = "P&rint"
         cmdClose.Text = "&Close"
-        lo_Main.Controls.Add(fp_Row(cmdPreview, cmdClose))
+        lo_Main.Controls.Add(fp_Row(cmdPreview, cmdPrint, cmdClose))
         Me.Controls.Add(lo_Main)
         Me.AcceptButton = cmdPreview
         Me.ClientSize = New Size(660, 400)
@@ -333,9 +335,9 @@ Public Class frmRptFilter
 
     ''' <summary>
     ''' Prints the report with the selection formula and formulas from the picks; the picks, in
-    ''' words, are the report's heading.
+    ''' words, are the report's heading. Preview shows it, Print sends it to the printer.
     ''' </summary>
-    Private Sub cmdPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPreview.Click
+    Private Sub cmdPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPreview.Click, cmdPrint.Click
         If (Opt1FromDate.Checked AndAlso cmbDate1b.Visible AndAlso dtpDate1.Value.Date > cmbDate1b.Value.Date) OrElse _
            (Opt2FromDate.Checked AndAlso dtpDate2.Value.Date > dtpDate2b.Value.Date) Then
             MessageBox.Show("The from date is after the to date.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -349,7 +351,7 @@ Public Class frmRptFilter
             ' One empty slot when there is no formula, as the other callers of gp_PrintReport pass.
             If li_Count = 0 Then ll_Names.Add("") : ll_Values.Add("")
             Dim ls_Names() As String = ll_Names.ToArray, ls_Values() As String = ll_Values.ToArray
-            gp_PrintReport("PV", fs_ReportName, ls_Formula, li_Count, ls_Names, ls_Values, "", False, "", False, Nothing, False, False, String.Join("; ", ll_Heading))
+            gp_PrintReport(If(sender Is cmdPrint, "PR", "PV"), fs_ReportName, ls_Formula, li_Count, ls_Names, ls_Values, "", False, "", False, Nothing, False, False, String.Join("; ", ll_Heading))
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, False)
         Finally

@@ -80,6 +80,17 @@ Partial Public Class frmTasks
             ' TaskNumber values. Moves are saved at once, with no separate Save.
             gGrid.UpdateData()
             f_daToDoTable.Update(f_dsToDo.Tables("ToDoTable"))
+
+            ' Read again in TaskNumber order (a grid on a DataView keeps the view's order when a row
+            ' is moved), the moved rows still selected.
+            Dim lo_IDs As New List(Of String)
+            For Each lo_Row As UltraGridRow In gGrid.Selected.Rows
+                lo_IDs.Add(lo_Row.Cells("ToDoID").Value.ToString)
+            Next
+            fp_getDetailsInGrid(False, feModuleID, fsParticularLinkedRecordID, "")
+            For Each lo_Row As UltraGridRow In gGrid.Rows
+                lo_Row.Selected = lo_IDs.Contains(lo_Row.Cells("ToDoID").Value.ToString)
+            Next
         Catch Ex As Exception
             MessageBox.Show(Ex.Message)
         End Try
@@ -292,6 +303,10 @@ Partial Public Class frmTasks
                 Me.f_dsToDo.Tables("ToDoTable").Rows(Me.cmToDoTasks.Position)("Notes") = Me.txtMemo.Rtf
                 Me.bMemoChanged = False
             End If
+            ' The bound fields' values go into the row, as EndCurrentEdit reads them on Windows (not under Mono).
+            For Each lo_Binding As Binding In Me.cmToDoTasks.Bindings
+                If lo_Binding.DataSourceUpdateMode <> DataSourceUpdateMode.Never Then lo_Binding.WriteValue()
+            Next
             Me.cmToDoTasks.EndCurrentEdit()
 
             ' LastUpdated is stored in UTC and set after EndCurrentEdit so the bound controls

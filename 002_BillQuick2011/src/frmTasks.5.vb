@@ -299,6 +299,8 @@ Partial Public Class frmTasks
 		TB.Tools("kDown").SharedProps.Visible = True
 
 		fp_getDetailsInGrid(False, feModuleID, fsParticularLinkedRecordID, pToDoID)
+		' As Activated after a reload: an open form leaves a new task it was adding.
+		fp_Cancel(False, False, False)
 
 		' Parenting and showing happen only when the form is hidden. An already open form is just
 		' brought to the front.

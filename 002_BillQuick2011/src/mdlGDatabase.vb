@@ -98,6 +98,7 @@ Public Module mdlGDatabase
         Try
             Using lo_Cmd As New OleDbCommand(ps_SQL, fp_OpenConnection(pc_Conn))
                 Dim lo_Value As Object = lo_Cmd.ExecuteScalar()
+                If TypeOf lo_Value Is Guid Then Return lo_Value.ToString ' a GUID reads as its digits (CStr takes none)
                 Return If(lo_Value Is Nothing OrElse IsDBNull(lo_Value), "", CStr(lo_Value))
             End Using
         Catch ex As Exception When Not pb_RaiseError
@@ -186,12 +187,16 @@ Public Module mdlGDatabase
         Next
     End Sub
 
-    ''' <summary>Shows the security state in the main menu and status bar (only SUPERVISOR may turn it on or off).</summary>
+    ''' <summary>Shows the security state in the main menu and status bar (only SUPERVISOR may turn it on or off) and builds the memorized, favourite and register menus.</summary>
     Public Sub gp_ModifyMainMenu(ByVal ps_Key As String)
         With frmMain.DefInstance
             .MainMenu.Tools("kTurnSecurityOnOff").SharedProps.Caption = If(gb_SecurityOn, "Turn Security Off", "Turn Security On")
             .MainMenu.Tools("kTurnSecurityOnOff").SharedProps.Enabled = gs_UserID.ToUpper = "SUPERVISOR"
             .sbFrmMain.Items(2).Text = If(gb_SecurityOn, "Security On", "Security Off")
+            ' The run-time menus follow the data file and the user logged in.
+            .fp_AddMemorizedReports()
+            .fp_AddFavoriteReports()
+            .fp_AddAccountRegisterMenuItems()
         End With
     End Sub
 

@@ -89,7 +89,7 @@ Public Module mdlGDecl
     Public gi_MessageSec As New SecurityArray(0), gi_NavigatorSec As New SecurityArray(3)
     Public gi_PaymentSec As New SecurityArray(8), gi_PJCategorySec As New SecurityArray(0)
     Public gi_ProjectControlSec As New SecurityArray(0), gi_ProjectJournalSec As New SecurityArray(0)
-    Public gi_ProjectSec As New SecurityArray(3), gi_PTOSec As New SecurityArray(0)
+    Public gi_ProjectSec As New SecurityArray(3), gi_PTOSec As New SecurityArray(6)
     Public gi_PurchaseOrder As New SecurityArray(0), gi_QuickBooksSec As New SecurityArray(5)
     Public gi_RecurringScheduleSec As New SecurityArray(0), gi_ReminderSec As New SecurityArray(1)
     Public gi_ReportsMenuStandardSec As New SecurityArray(12), gi_TimeEntrySec As New SecurityArray(3)

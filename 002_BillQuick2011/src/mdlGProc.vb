@@ -248,9 +248,12 @@ Module mdlGProc
         Return CDate(pDate).ToString("yyyy-MM-dd HH:mm:ss", fc_Inv)
     End Function
 
-    ''' <summary>A date as its OLE Automation number (days since 30 Dec 1899, time as the fraction).</summary>
-    Public Function gf_GetDecimalDate(ByVal pDate As Object) As Double
-        Return CDate(pDate).ToOADate()
+    ''' <summary>
+    ''' A date as the text of its OLE Automation number for SQL (days since 30 Dec 1899, time as the
+    ''' fraction, "." as the decimal point); the callers join it to SQL text with + as well as &amp;.
+    ''' </summary>
+    Public Function gf_GetDecimalDate(ByVal pDate As Object) As String
+        Return CDate(pDate).ToOADate().ToString(fc_Inv)
     End Function
 
     ''' <summary>
@@ -529,13 +532,15 @@ Module mdlGProc
 
     ''' <summary>
     ''' The suite's grid look, for a grid or a drop-down combo: editing and adding only where
-    ''' allowed, whole-row selection, alternate row shading and the font size.
+    ''' allowed, whole-row selection, alternate row shading and the font size. pbAllowUpdate opens
+    ''' the whole grid; without it the columns' own CellActivation decides (the reconciliation's
+    ''' Clear and the pay-bills' Pay columns are opened that way).
     ''' </summary>
     Public Sub gp_SetColorScheme(ByVal sender As Object, Optional ByVal pbAllowUpdate As Boolean = False, Optional ByVal pbAllowAddNew As Boolean = False, Optional ByVal pbRowSelect As Boolean = True, Optional ByVal pbAlternateRows As Boolean = True, Optional ByVal piFontSize As Integer = 10, Optional ByVal piBand As Integer = 0)
         Dim lo_Grid As UltraGridBase = TryCast(sender, UltraGridBase)
         If lo_Grid Is Nothing Then Exit Sub
         With lo_Grid.DisplayLayout.Override
-            .AllowUpdate = If(pbAllowUpdate, DefaultableBoolean.True, DefaultableBoolean.False)
+            .AllowUpdate = If(pbAllowUpdate, DefaultableBoolean.True, DefaultableBoolean.Default)
             .AllowAddNew = If(pbAllowAddNew, AllowAddNew.Yes, AllowAddNew.No)
             .CellClickAction = If(pbRowSelect, CellClickAction.RowSelect, CellClickAction.EditAndSelectText)
             .RowAlternateAppearance.BackColor = If(pbAlternateRows, Color.FromArgb(240, 245, 255), Color.White)
@@ -1105,11 +1110,12 @@ Module mdlGProc
         pForm.BringToFront()
     End Sub
 
-    ''' <summary>Opens the search screen for psType ("PROJECT", ...); the type goes in its Tag.</summary>
+    ''' <summary>Opens the search screen for psType ("PROJECT", ...), its type in its Tag and its type-ahead search (Find) on its records.</summary>
     Public Sub gp_LoadSearchScreen(ByVal psType As String)
         Dim lo_Search As frmSearch = frmSearch.DefInstance
         lo_Search.Tag = psType
         fp_ShowScreen(lo_Search)
+        lo_Search.fp_LoadSearch(psType)
     End Sub
 
     ''' <summary>
@@ -1341,6 +1347,8 @@ Module mdlGProc
             Catch
             End Try
             If ls.Trim <> "" Then la(li_I) = ls.Trim
+            ' Screens trim the entries they read (frmCompany.fp_DisplayCustomLabels), so an unset one is "".
+            If la(li_I) Is Nothing Then la(li_I) = ""
         Next
         If (la(0) & "").Trim = "" Then la(0) = psDefault
         Return la

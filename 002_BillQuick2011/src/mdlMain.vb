@@ -55,6 +55,10 @@ Public Module mdlMain
             If Not lo_Main.IsLoaded("frmNavRole", False) Then
                 lo_Main.mnuView(lo_Main.MainMenu, New ToolClickEventArgs(lo_Main.MainMenu.Tools("mnuViewNavigator"), Nothing))
             End If
+            ' Reminders open at login when their "Auto Load" tool was left checked (frmReminder saves
+            ' START_REMINDER on close; any value but empty or "0" is on, as frmReminder reads it).
+            Dim ls_StartReminder As String = GetRegistrySettings.gf_GetRegistryPrefs("GENERAL", "START_REMINDER") & ""
+            If ls_StartReminder <> "" AndAlso ls_StartReminder <> "0" Then lo_Main.fp_viewReminders()
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, False)
         End Try

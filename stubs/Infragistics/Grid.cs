@@ -121,6 +121,8 @@ namespace Infragistics.Win.UltraWinGrid
         }
         protected override void OnPaint(PaintEventArgs e)
         {
+            // Mono's DataGridView paints column 0 even when the list has no columns (unbound), which throws.
+            if (ColumnCount == 0) { e.Graphics.Clear(BackgroundColor); return; }
             base.OnPaint(e);
             if (owner.DrawFilter != null || CurrentCell == null || !Focused) return;
             // Without a draw filter the grid draws the same focus rectangle itself.
@@ -145,8 +147,22 @@ namespace Infragistics.Win.UltraWinGrid
             if (c != null && c.Column.ValueList != null && e.Value is string) { e.Value = c.Column.ValueOf((string)e.Value); e.ParsingApplied = !(e.Value is string) || e.DesiredType == typeof(string); }
             base.OnCellParsing(e);
         }
+        bool recommitting;
         protected override void OnDataError(bool displayErrorDialogIfNoHandler, DataGridViewDataErrorEventArgs e)
         {
+            // Mono parses the edit before CellValidating raises BeforeExitEditMode, whose handler may
+            // rewrite the text (h:mm to hours): it is raised here, and a rewritten edit committed again.
+            var g = owner as UltraGrid;
+            if (g != null && !recommitting && (e.Context & DataGridViewDataErrorContexts.Commit) != 0 && EditingControl != null)
+            {
+                var text = EditingControl.Text;
+                if (!g.RaiseBeforeExitEditMode() && EditingControl != null && EditingControl.Text != text)
+                {
+                    recommitting = true;
+                    try { if (CommitEdit(DataGridViewDataErrorContexts.Commit)) { e.ThrowException = false; return; } }
+                    finally { recommitting = false; }
+                }
+            }
             var a = new ErrorEventArgs(e.Exception == null ? "" : e.Exception.Message, e.Exception);
             owner.RaiseError(a);
             e.ThrowException = false;
@@ -235,10 +251,65 @@ namespace Infragistics.Win.UltraWinGrid
 
         internal bool On(GridEventIds id) { return !Quiet && EventManager.IsEnabled(id); }
 
+        // A DataSet table with a relation has a child band, Bands(1) (frmReminder's reminders under
+        // their groups): its rows show in a second list under the first, which follows the first's
+        // current row (master-detail binding); Selected.Rows are the child rows once one is picked there.
+        internal DataGridView ChildView;
+        internal bool ChildPicked;
+        readonly Dictionary<DataRow, UltraGridRow> childRows = new Dictionary<DataRow, UltraGridRow>();
+        internal UltraGridRow ChildRowOf(DataRowView item)
+        {
+            UltraGridRow r;
+            if (!childRows.TryGetValue(item.Row, out r)) childRows[item.Row] = r = new UltraGridRow(this, item) { ChildBand = DisplayLayout.Bands[1] };
+            r.ListObject = item;
+            return r;
+        }
+        internal DataGridViewRow ChildViewRowFor(UltraGridRow row)
+        {
+            if (ChildView == null) return null;
+            foreach (DataGridViewRow r in ChildView.Rows)
+            { var d = r.DataBoundItem as DataRowView; if (d != null && d.Row == ((DataRowView)row.ListObject).Row) return r; }
+            return null;
+        }
+        void BindChildBand(DataSet ds)
+        {
+            childRows.Clear(); ChildPicked = false;
+            DisplayLayout.Bands.SetChild(null);
+            var t = ds != null && ds.Tables.Contains(dataMember) ? ds.Tables[dataMember] : null;
+            var rel = t != null && t.ChildRelations.Count > 0 ? t.ChildRelations[0] : null;
+            if (rel == null) { if (ChildView != null) { ChildView.DataSource = null; ChildView.Visible = false; } return; }
+            var band = new UltraGridBand(DisplayLayout) { Index = 1 };
+            band.Columns.Sync(ListBindingHelper.GetListItemProperties(rel.ChildTable.DefaultView));
+            DisplayLayout.Bands.SetChild(band);
+            if (ChildView == null)
+            {
+                ChildView = new DataGridView { Dock = DockStyle.Bottom, Height = Math.Max(Height / 2, 150), ReadOnly = true, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
+                    SelectionMode = DataGridViewSelectionMode.FullRowSelect, RowHeadersVisible = false, AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill, BackgroundColor = SystemColors.Window };
+                ChildView.CellMouseDown += (s, e) => ChildPicked = true;
+                ChildView.Enter += (s, e) => ChildPicked = true;
+                View.CellMouseDown += (s, e) => ChildPicked = false;
+                ChildView.DataBindingComplete += (s, e) => ApplyChildLayout();
+                Controls.Add(ChildView);
+            }
+            ChildView.Visible = true;
+            ChildView.DataSource = ds; ChildView.DataMember = t.TableName + "." + rel.RelationName;
+        }
+        void ApplyChildLayout()
+        {
+            if (ChildView == null || DisplayLayout.Bands.Count < 2) return;
+            foreach (var c in DisplayLayout.Bands[1].Columns)
+                foreach (DataGridViewColumn d in ChildView.Columns)
+                    if (string.Equals(d.DataPropertyName, c.Key, StringComparison.OrdinalIgnoreCase))
+                    { d.Visible = !c.Hidden; if (!string.IsNullOrEmpty(c.Header.Caption)) d.HeaderText = c.Header.Caption; }
+        }
+
         /// <summary>Binds the list, makes the band's columns from its items and raises InitializeLayout and InitializeRow.</summary>
         public void SetDataBinding(object source, string member)
         {
             dataSource = ValueTable(source); dataMember = member ?? "";
+            // A DataSet bound with no member shows its first table (frmReminder's groups).
+            var ds = source as DataSet;
+            if (dataMember == "" && ds != null && ds.Tables.Count > 0) dataMember = ds.Tables[0].TableName;
             Rows.Reset();
             activeRowFallback = null;
             Quiet = true;
@@ -253,10 +324,12 @@ namespace Infragistics.Win.UltraWinGrid
                 bool direct = source is IList || source is IListSource;
                 View.DataMember = direct ? dataMember : "";
                 View.DataSource = direct ? source : List;
+                BindChildBand(ds);
                 OnDataBound();
             }
             finally { Quiet = false; }
             if (List != null && EventManager.IsEnabled(GridEventIds.InitializeLayout)) InitializeLayout?.Invoke(this, new InitializeLayoutEventArgs(DisplayLayout));
+            ApplyChildLayout();
             ApplyLayout();
             if (EventManager.IsEnabled(GridEventIds.InitializeRow)) foreach (var r in Rows) InitializeRow?.Invoke(this, new InitializeRowEventArgs(r, false));
             ApplyFilters();
@@ -398,6 +471,8 @@ namespace Infragistics.Win.UltraWinGrid
         {
             get
             {
+                if (ChildPicked && ChildView != null && ChildView.CurrentRow != null && ChildView.CurrentRow.DataBoundItem is DataRowView)
+                    return ChildRowOf((DataRowView)ChildView.CurrentRow.DataBoundItem);
                 var c = View.CurrentCell;
                 if (c != null) return View.UltraRow(c.RowIndex);
                 return activeRowFallback != null && Rows.IndexOf(activeRowFallback) >= 0 ? activeRowFallback : null;
@@ -495,11 +570,19 @@ namespace Infragistics.Win.UltraWinGrid
                 if (a.Cancel) View.CancelEdit();
             };
             View.CellEndEdit += (s, e) => { if (EventManager.AllEventsEnabled) AfterExitEditMode?.Invoke(this, EventArgs.Empty); };
+            // Mono's check box cell writes a click straight to its value, without the dirty state
+            // that raises CellChange: then the value's change raises it.
+            bool boxDirty = false, boxRaising = false;
             View.CellValueChanged += (s, e) =>
             {
                 var c = View.UltraCell(e.RowIndex, e.ColumnIndex);
                 if (c == null || writing || Quiet) return;
                 dirtyRow = e.RowIndex;
+                if (View.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn && View.CurrentCell != null && View.CurrentCell.RowIndex == e.RowIndex && View.CurrentCell.ColumnIndex == e.ColumnIndex)
+                {
+                    if (!boxDirty && !boxRaising) { boxRaising = true; try { RaiseCellChange(); } finally { boxRaising = false; } }
+                    boxDirty = false;
+                }
                 if (On(GridEventIds.AfterCellUpdate)) AfterCellUpdate?.Invoke(this, new CellEventArgs(c));
             };
             View.CurrentCellDirtyStateChanged += (s, e) =>
@@ -507,7 +590,8 @@ namespace Infragistics.Win.UltraWinGrid
                 if (!View.IsCurrentCellDirty || View.CurrentCell == null) return;
                 RaiseCellChange();
                 // Check boxes and buttons write at once, as their Infragistics cells do.
-                if (View.CurrentCell is DataGridViewCheckBoxCell) View.CommitEdit(DataGridViewDataErrorContexts.Commit);
+                boxDirty = View.CurrentCell is DataGridViewCheckBoxCell;
+                if (boxDirty) View.CommitEdit(DataGridViewDataErrorContexts.Commit);
             };
             View.EditingControlShowing += (s, e) => { e.Control.TextChanged -= EditTextChanged; e.Control.TextChanged += EditTextChanged; };
             View.RowValidating += (s, e) =>
@@ -543,6 +627,14 @@ namespace Infragistics.Win.UltraWinGrid
             return !a.Cancel;
         }
 
+        /// <summary>Raises BeforeExitEditMode for the cell in edit; true when a handler cancels.</summary>
+        internal bool RaiseBeforeExitEditMode()
+        {
+            if (!View.IsCurrentCellInEditMode || !EventManager.AllEventsEnabled) return false;
+            var x = new BeforeExitEditModeEventArgs(false, false);
+            BeforeExitEditMode?.Invoke(this, x);
+            return x.Cancel;
+        }
         protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); View.Focus(); }
         void EditTextChanged(object sender, EventArgs e) { if (View.IsCurrentCellInEditMode) RaiseCellChange(); }
         void RaiseCellChange()
@@ -760,7 +852,10 @@ namespace Infragistics.Win.UltraWinGrid
         public event BeforeEditorButtonDropDownEventHandler BeforeEditorButtonDropDown;
         public event EditorButtonEventHandler AfterEditorButtonCloseUp;
 
-        public UltraGridRow SelectedRow { get { return selectedRow; } set { Select(value); } }
+        public UltraGridRow SelectedRow { get { if (selectedRow != null && Rows.IndexOf(selectedRow) < 0) OnDataBound(); return selectedRow; } set { Select(value); } }
+        /// <summary>The row picked (by the list, Text or Value; found again by its value after the list is
+        /// refilled); while the list is open, the row the keys move to.</summary>
+        public new UltraGridRow ActiveRow { get { return IsDroppedDown ? base.ActiveRow : SelectedRow; } set { base.ActiveRow = value; } }
         public int SelectedIndex { get { return selectedRow == null ? -1 : selectedRow.Index; } set { Select(value >= 0 && value < Rows.Count ? Rows[value] : null); } }
         public bool IsItemInList() { return selectedRow != null || FindRow(DisplayMemberResolved, Text) != null; }
         public bool IsItemInList(string text) { return FindRow(DisplayMemberResolved, text) != null; }

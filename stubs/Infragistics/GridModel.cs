@@ -2,7 +2,8 @@
 // Infragistics.Win.UltraWinGrid, the data side: layout, bands, columns, rows, cells, column filters,
 // summaries and event arguments. The rows are the items of the grid's list (a DataTable shows through
 // its DefaultView); a cell's Value reads and writes the item's column. Grids show one band: group-by
-// rows and child bands are not made (ChildBands is empty, ParentRow is Nothing).
+// rows are not made; a DataSet table with a relation gets Bands(1), whose rows show in a second list
+// (UltraGridBase.ChildView), but a row's ChildBands stays empty and ParentRow is Nothing.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -138,6 +139,8 @@ namespace Infragistics.Win.UltraWinGrid
     {
         readonly List<UltraGridBand> list = new List<UltraGridBand>();
         internal BandsCollection(UltraGridBand first) { list.Add(first); }
+        /// <summary>Sets (or with null drops) the child band, Bands(1).</summary>
+        internal void SetChild(UltraGridBand band) { if (list.Count > 1) list.RemoveRange(1, list.Count - 1); if (band != null) list.Add(band); }
         public UltraGridBand this[int index] { get { return list[index]; } }
         public UltraGridBand this[string key] { get { return list[0]; } }
         public int Count { get { return list.Count; } }
@@ -169,7 +172,7 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridOverride Override { get; }
         public SummarySettingsCollection Summaries { get; } = new SummarySettingsCollection();
         public string Key { get; set; } = "";
-        public int Index { get { return 0; } }
+        public int Index { get; internal set; }
         public bool Hidden { get; set; }
         public bool ColHeadersVisible { get { return HeaderVisible; } set { HeaderVisible = value; } }
         public bool HeaderVisible { get { return headerVisible; } set { headerVisible = value; Layout.Grid.View.ColumnHeadersVisible = value; } }
@@ -313,7 +316,8 @@ namespace Infragistics.Win.UltraWinGrid
         {
             c.Visible = !hidden;
             c.HeaderText = Header.Caption;
-            if (width >= 0 && c.Width != width) c.Width = width;
+            // The grid's column takes no width below its minimum (a grid of no size asks for 0).
+            if (width >= 0 && c.Width != width) c.Width = Math.Max(width, c.MinimumWidth);
             c.ReadOnly = activation != Activation.AllowEdit;
             if (Header.VisiblePosition >= 0 && Header.VisiblePosition < c.DataGridView.Columns.Count) c.DisplayIndex = Header.VisiblePosition;
             if (format != null) c.DefaultCellStyle.Format = format;
@@ -620,7 +624,10 @@ namespace Infragistics.Win.UltraWinGrid
         internal UltraGridRow(UltraGridBase grid, object listObject) { Grid = grid; ListObject = listObject; Cells = new CellsCollection(this); }
         public object ListObject { get; internal set; }
         public CellsCollection Cells { get; }
-        public UltraGridBand Band { get { return Grid.DisplayLayout.Bands[0]; } }
+        public UltraGridBand Band { get { return ChildBand ?? Grid.DisplayLayout.Bands[0]; } }
+        /// <summary>Set on a row of the child band (shown in the grid's ChildView).</summary>
+        internal UltraGridBand ChildBand;
+        DataGridViewRow ViewRow { get { return ChildBand == null ? Grid.View.RowFor(this) : Grid.ChildViewRowFor(this); } }
         public int Index { get { return Grid.Rows.IndexOf(this); } }
         public int ListIndex { get { return Grid.List == null ? -1 : Grid.List.IndexOf(ListObject); } }
         public int VisibleIndex { get { return Grid.Rows.Where(r => !r.HiddenResolved).ToList().IndexOf(this); } }
@@ -645,8 +652,8 @@ namespace Infragistics.Win.UltraWinGrid
         }
         public bool Selected
         {
-            get { var r = Grid.View.RowFor(this); return r != null && r.Selected; }
-            set { var r = Grid.View.RowFor(this); if (r != null) r.Selected = value; }
+            get { var r = ViewRow; return r != null && r.Selected; }
+            set { var r = ViewRow; if (r != null) r.Selected = value; if (value && ChildBand != null) Grid.ChildPicked = true; }
         }
         public void Activate() { Grid.ActiveRow = this; }
         public bool Activated { get { return Grid.ActiveRow == this; } set { if (value) Activate(); } }
@@ -739,7 +746,9 @@ namespace Infragistics.Win.UltraWinGrid
                 var list = new List<SummaryValue>();
                 foreach (var s in Band.Summaries)
                 {
-                    var vals = Rows.Where(r => !r.FilteredOut).Select(r => r.Cells[s.SourceColumn].Value).Where(v => v != null && !(v is DBNull)).ToList();
+                    // By the column's key: a summary set before the list was bound again names the column of then.
+                    if (!Band.Columns.Exists(s.SourceColumn.Key)) continue;
+                    var vals = Rows.Where(r => !r.FilteredOut).Select(r => r.Cells[s.SourceColumn.Key].Value).Where(v => v != null && !(v is DBNull)).ToList();
                     var nums = vals.Select(v => { decimal d; return decimal.TryParse(Convert.ToString(v), out d) ? d : 0m; }).ToList();
                     object value;
                     switch (s.SummaryType)
@@ -790,6 +799,9 @@ namespace Infragistics.Win.UltraWinGrid
         {
             get
             {
+                // Rows of the child band when the user picked there last, else the rows of the first band.
+                if (grid.ChildPicked && grid.ChildView != null && grid.ChildView.SelectedRows.Count > 0)
+                    return grid.ChildView.SelectedRows.Cast<DataGridViewRow>().OrderBy(r => r.Index).Select(r => grid.ChildRowOf((DataRowView)r.DataBoundItem)).ToList();
                 return grid.View.SelectedRows.Cast<DataGridViewRow>().Where(r => r.Index < grid.Rows.Count).OrderBy(r => r.Index).Select(r => grid.Rows[r.Index]).ToList();
             }
         }

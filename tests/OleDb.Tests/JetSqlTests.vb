@@ -227,4 +227,20 @@ Public Class JetSqlTests
         Assert.Equal("Inactive", Scalar("SELECT ProjectStatus FROM Project WHERE ProjectID = ?", "P1:01"))
         Assert.Equal("Active", Scalar("SELECT ProjectStatus FROM Project WHERE ProjectID = ?", "P2:01"))
     End Sub
+
+    ' A quoted bare GUID compared with a GUID column is that GUID: frmPayment.6.vb:450-540, a payment
+    ' deleted by its PayID ('xxxxxxxx-...'); a text column holding bare GUID text still matches as text.
+    <Fact>
+    Public Sub QuotedBareGuidAgainstAGuidColumn()
+        Dim l_PayId = Guid.NewGuid(), other = Guid.NewGuid()
+        Exec("INSERT INTO Payment (PayID, ClientID) VALUES (?, ?)", l_PayId, "C1")
+        Exec("INSERT INTO Payment (PayID, ClientID) VALUES (?, ?)", other, "C2")
+        Exec("INSERT INTO TransactionTable (TransactionID, PayID) VALUES (?, ?)", Guid.NewGuid(), l_PayId)
+        Assert.Equal(1, Table("SELECT QBLinkID FROM TransactionTable WHERE PayID = '" & l_PayId.ToString & "';").Rows.Count)
+        Assert.Equal(1, Exec("DELETE FROM Payment " & "WHERE Payment.PayID ='" & l_PayId.ToString & "';"))
+        Assert.Equal(1, Exec("DELETE FROM TransactionTable " & "WHERE TransactionTable.PayID ='" & l_PayId.ToString & "';"))
+        Assert.Equal("C2", Scalar("SELECT ClientID FROM Payment"))
+        Exec("INSERT INTO WorkFlow (LinkedRecordID, WorkFlowType) VALUES (?, 1)", other.ToString())
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM WorkFlow WHERE LinkedRecordID = '" & other.ToString & "'")))
+    End Sub
 End Class

@@ -27,6 +27,7 @@ namespace OleDbCore
         public const string DateFormat = "yyyy-MM-dd HH:mm:ss";
         const string G = "[0-9A-Fa-f]{8}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{12}";
         static readonly Regex BracedGuid = new Regex("^\\{" + G + "\\}$");
+        static readonly Regex BareGuid = new Regex("^" + G + "$");
         static readonly Regex GuidLiteral = new Regex("\\G\\{guid\\s*\\{+\\s*(" + G + ")\\s*\\}+\\s*\\}", RegexOptions.IgnoreCase);
         static readonly Regex DateLiteral = new Regex("\\G#([0-9/:.\\- ]+(?:[AaPp][Mm])?)\\s*#");
         static readonly CultureInfo US = CultureInfo.GetCultureInfo("en-US");
@@ -44,10 +45,14 @@ namespace OleDbCore
             {
                 var k = t[i];
                 if (k.Kind == K.Str && BracedGuid.IsMatch(Unquote(k.Text))) k.Text = k.Text.ToLowerInvariant();
+                else if (k.Kind == K.Str && BareGuid.IsMatch(Unquote(k.Text)) && IsGuidColumn(t, Prev(t, i), columns))
+                    k.Text = "'{" + Unquote(k.Text).ToLowerInvariant() + "}'";
                 else if (k.Kind == K.Punct && k.Text == "?") k.Text = "@p" + markers++;
                 else if (k.Kind == K.Word && !IsText(t, Prev(t, i), ".") && (Is(k, "True") || Is(k, "False")))
                 { k.Text = Is(k, "True") ? "-1" : "0"; k.Kind = K.Num; }
                 else if (k.Kind == K.Word && Is(k, "IsNull") && IsText(t, Next(t, i), "(")) IsNullCall(t, Next(t, i));
+                // SELECT DISTINCTROW (frmReminder.5 billing due) over one table is SELECT DISTINCT.
+                else if (k.Kind == K.Word && Is(k, "DISTINCTROW") && IsWord(t, Prev(t, i), "SELECT")) k.Text = "DISTINCT";
                 else if (k.Kind == K.Punct && k.Text == "+")
                 {
                     int p = Prev(t, i), n = Next(t, i);
@@ -56,6 +61,8 @@ namespace OleDbCore
                 }
             }
             UpdateJoin(t);
+            UpdateOuterJoin(t);
+            UpdateQualifiedSet(t);
             UpdateSubquery(t);
             return string.Concat(t.ConvertAll(x => x.Text));
         }
@@ -79,6 +86,43 @@ namespace OleDbCore
             t[set - 1].Text = " ";
             if (where < 0) t[end - 1].Text += " FROM " + table + " WHERE (" + c + ")";
             else { t[where].Text = "FROM " + table + " WHERE (" + c + ") AND ("; t[end - 1].Text += ")"; }
+        }
+
+        // UPDATE a LEFT|RIGHT JOIN b ON c SET t.x=v, ... [WHERE w] (frmMain.19.vb, Utilities > Optimize:
+        // links to deleted transactions cleared) is SQLite's UPDATE t SET x=v, ... WHERE t.rowid IN
+        // (SELECT t.rowid FROM a LEFT|RIGHT JOIN b ON c [WHERE w]), t the table the SET names (else the kept side).
+        static void UpdateOuterJoin(List<Tok> t)
+        {
+            int u = Next(t, -1), a = Next(t, u), side = Next(t, a), join = Next(t, side), b = Next(t, join), on = Next(t, b);
+            if (!IsWord(t, u, "UPDATE") || a < 0 || t[a].Kind != K.Word || !(IsWord(t, side, "LEFT") || IsWord(t, side, "RIGHT"))
+                || !IsWord(t, join, "JOIN") || b < 0 || t[b].Kind != K.Word || !IsWord(t, on, "ON")) return;
+            int set = Clause(t, on, "SET"), where = Clause(t, set, "WHERE"), end = Clause(t, set, ";");
+            if (set < 0) return;
+            if (end < 0) end = t.Count;
+            int first = Next(t, set);
+            string table = first >= 0 && t[first].Kind == K.Word && IsText(t, Next(t, first), ".") ? t[first].Text : (IsWord(t, side, "LEFT") ? t[a].Text : t[b].Text);
+            string sub = "(SELECT " + table + ".rowid FROM " + Span(t, a, set) + (where < 0 ? "" : Span(t, where, end)) + ")";
+            for (int i = set; i < (where < 0 ? end : where); i++)
+                if (t[i].Kind == K.Word && Name(t, i).Equals(table.Trim('[', ']'), StringComparison.OrdinalIgnoreCase) && IsText(t, Next(t, i), ".")
+                    && IsText(t, Next(t, Next(t, Next(t, i))), "="))
+                { t[Next(t, i)].Text = ""; t[i].Text = ""; }
+            for (int i = a; i < set; i++) t[i].Text = "";
+            t[a].Text = table + " ";
+            if (where < 0) t[end - 1].Text += " WHERE " + table + ".rowid IN " + sub;
+            else { for (int i = where; i < end; i++) t[i].Text = ""; t[where].Text = "WHERE " + table + ".rowid IN " + sub; }
+        }
+
+        // UPDATE a SET a.x=v, ... (frmMain.19.vb, Utilities > Optimize) is SQLite's UPDATE a SET x=v, ...
+        static void UpdateQualifiedSet(List<Tok> t)
+        {
+            int u = Next(t, -1), a = Next(t, u), set = Next(t, a);
+            if (!IsWord(t, u, "UPDATE") || a < 0 || t[a].Kind != K.Word || !IsWord(t, set, "SET")) return;
+            int where = Clause(t, set, "WHERE"), end = Clause(t, set, ";");
+            if (end < 0) end = t.Count;
+            for (int i = set; i < (where < 0 ? end : where); i++)
+                if (t[i].Kind == K.Word && Name(t, i).Equals(Name(t, a), StringComparison.OrdinalIgnoreCase) && IsText(t, Next(t, i), ".")
+                    && IsText(t, Next(t, Next(t, Next(t, i))), "="))
+                { t[Next(t, i)].Text = ""; t[i].Text = ""; }
         }
 
         // UPDATE (SELECT ... FROM t p ...) SET x=v (006 clsBQPayment, the parent and phase status) is
@@ -287,6 +331,21 @@ namespace OleDbCore
         }
 
         static bool Is(Tok t, string word) => string.Equals(t.Text, word, StringComparison.OrdinalIgnoreCase);
+        // col = 'guid' or Table.col = 'guid' where col is declared GUID (its table named, else the one after
+        // the statement's FROM or UPDATE): frmPayment.6.vb:450-540, deleting a payment by its PayID.
+        static bool IsGuidColumn(List<Tok> t, int eq, Func<string, List<KeyValuePair<string, string>>> columns)
+        {
+            int c = Prev(t, eq), dot = Prev(t, c);
+            if (columns == null || !(IsText(t, eq, "=") || IsText(t, eq, "<>")) || c < 0 || t[c].Kind != K.Word) return false;
+            string table = null;
+            if (IsText(t, dot, ".")) table = Name(t, Prev(t, dot));
+            else for (int i = c; i >= 0 && table == null; i = Prev(t, i)) if (IsWord(t, i, "FROM") || IsWord(t, i, "UPDATE")) table = Name(t, Next(t, i));
+            if (table == null) return false;
+            foreach (var col in columns(table))
+                if (col.Key.Equals(Name(t, c), StringComparison.OrdinalIgnoreCase)) return col.Value.Equals("GUID", StringComparison.OrdinalIgnoreCase);
+            return false;
+        }
+
         static bool IsText(List<Tok> t, int i, string text) => i >= 0 && i < t.Count && t[i].Text == text;
         static bool IsWord(List<Tok> t, int i, string word) => i >= 0 && i < t.Count && t[i].Kind == K.Word && Is(t[i], word);
         static int Next(List<Tok> t, int i) { for (i++; i < t.Count; i++) if (t[i].Kind != K.Space && t[i].Text != "") return i; return -1; }

@@ -1,0 +1,186 @@
+Imports Xunit
+Imports BillQuick2011
+
+''' <summary>Company information, frmCompany (JOBS M8): save, logo, licence key, invoice message.</summary>
+Public Class CompanyTests
+
+    ''' <summary>Clicks the button with the caption in the first dialog that shows it.</summary>
+    Private Shared Function ClickWhenShown(ByVal caption As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   Dim b As Button = FindButton(f, caption)
+                                   If b IsNot Nothing Then t.Stop() : b.PerformClick() : Exit Sub
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function FindButton(ByVal c As Control, ByVal caption As String) As Button
+        For Each k As Control In c.Controls
+            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = caption Then Return DirectCast(k, Button)
+            Dim b = FindButton(k, caption)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Clicks the toolbar tool with the key, as the user clicks it on the screen.</summary>
+    Private Shared Sub ClickTool(ByVal c As Control, ByVal key As String)
+        Dim item = FindTool(c, key)
+        Assert.NotNull(item)
+        item.PerformClick()
+    End Sub
+
+    Private Shared Function FindTool(ByVal c As Control, ByVal key As String) As ToolStripItem
+        If TypeOf c Is ToolStrip Then
+            Dim i = FindItem(DirectCast(c, ToolStrip).Items, key)
+            If i IsNot Nothing Then Return i
+        End If
+        For Each k As Control In c.Controls
+            Dim i = FindTool(k, key)
+            If i IsNot Nothing Then Return i
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function FindItem(ByVal items As ToolStripItemCollection, ByVal key As String) As ToolStripItem
+        For Each i As ToolStripItem In items
+            Dim tool = TryCast(i.Tag, Infragistics.Win.UltraWinToolbars.ToolBase)
+            If tool IsNot Nothing AndAlso tool.Key = key Then Return i
+            If TypeOf i Is ToolStripDropDownItem Then
+                Dim d = FindItem(DirectCast(i, ToolStripDropDownItem).DropDownItems, key)
+                If d IsNot Nothing Then Return d
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A new data file named Acme Ltd; supervisor, security off; the company screen as View > Company opens it.</summary>
+    Private Shared Function OpenCompany() As frmCompany
+        NewDataFile()
+        gb_SecurityOn = False
+        gs_UserID = "SUPERVISOR"
+        Exec("UPDATE Company SET CoName = ?", "Acme Ltd")
+        Dim f = frmCompany.DefInstance
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Enters the box and types its new text, as the user does.</summary>
+    Private Shared Sub TypeInto(ByVal box As Control, ByVal text As String)
+        box.Focus()
+        box.Text = text
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub CloseCompany(ByVal f As frmCompany, Optional ByVal answer As String = "No")
+        Dim t = ClickWhenShown(answer)
+        f.Close()
+        t.Stop()
+        If Not f.IsDisposed Then f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesTheEditedFields()
+        Dim f = OpenCompany()
+        Try
+            Assert.Equal("Acme Ltd", f.txtCoName.Text)
+            TypeInto(f.txtCoName, "Acme Holdings")
+            TypeInto(f.txtCoCity, "Springfield")
+            TypeInto(f.mskCoPhone, "5551234")
+            ClickTool(f, "kSave")
+            Assert.Equal("Acme Holdings", Scalar("SELECT CoName FROM Company"))
+            Assert.Equal("Springfield", Scalar("SELECT CoCity FROM Company"))
+            Assert.Equal("Acme Holdings", gs_CoName)
+            CloseCompany(f)
+            f = frmCompany.DefInstance
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal("Springfield", f.txtCoCity.Text)
+            Assert.Equal("0", f.MainServiceTax.Text)
+        Finally
+            CloseCompany(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BlankCompanyNameIsRefused()
+        Dim f = OpenCompany()
+        Try
+            TypeInto(f.txtCoName, "  ")
+            Dim t = ClickWhenShown("OK")
+            ClickTool(f, "kSave")
+            t.Stop()
+            Assert.Equal("Acme Ltd", Scalar("SELECT CoName FROM Company"))
+            f.txtCoName.Text = "Acme Ltd"
+        Finally
+            CloseCompany(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogoIsRemoved()
+        Dim f = OpenCompany()
+        Try
+            Using bmp As New Drawing.Bitmap(4, 4), ms As New IO.MemoryStream
+                bmp.Save(ms, Drawing.Imaging.ImageFormat.Png)
+                Exec("UPDATE Company SET CompanyLogo = ?", ms.ToArray())
+            End Using
+            CloseCompany(f)
+            f = frmCompany.DefInstance
+            f.Show()
+            Application.DoEvents()
+            Assert.NotNull(f.LogoPic.Image)
+            ClickTool(f, "kRemove")
+            Assert.True(IsDBNull(Scalar("SELECT CompanyLogo FROM Company")))
+            Assert.Null(f.LogoPic.Image)
+        Finally
+            CloseCompany(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnUnknownLicenceKeyIsRefusedAndNotRecorded()
+        Dim f = OpenCompany()
+        Try
+            Dim before = CInt(Scalar("SELECT COUNT(*) FROM BQLicense WHERE LicKey IS NOT NULL AND LicKey <> ''"))
+            f.txtLicKey.Text = "ABCD-1234-EFGH-5678"
+            Dim t = ClickWhenShown("OK")
+            ClickTool(f, "kValidate")
+            t.Stop()
+            Assert.Equal(before, CInt(Scalar("SELECT COUNT(*) FROM BQLicense WHERE LicKey IS NOT NULL AND LicKey <> ''")))
+        Finally
+            CloseCompany(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceMessageYesFillsOnlyBlankMessages()
+        Dim f = OpenCompany()
+        Try
+            Exec("INSERT INTO Client (ClientID, ClientCompany, MessageOnInvoice) VALUES (?, ?, ?)", "C1", "One", "Keep")
+            Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C2", "Two")
+            Exec("INSERT INTO Project (ProjectID, ClientID, MessageOnInvoice) VALUES (?, ?, ?)", "P1", "C1", "Old")
+            Exec("INSERT INTO Project (ProjectID, ClientID) VALUES (?, ?)", "P2", "C2")
+            f.txtMessageOnInvoice.Text = "Thank you"
+            Dim t = ClickWhenShown("Yes")
+            f.cmdApplyMsgOnInvoice.PerformClick()
+            t.Stop()
+            Assert.Equal("Keep", Scalar("SELECT MessageOnInvoice FROM Client WHERE ClientID = ?", "C1"))
+            Assert.Equal("Thank you", Scalar("SELECT MessageOnInvoice FROM Client WHERE ClientID = ?", "C2"))
+            Assert.Equal("Old", Scalar("SELECT MessageOnInvoice FROM Project WHERE ProjectID = ?", "P1"))
+            Assert.Equal("Thank you", Scalar("SELECT MessageOnInvoice FROM Project WHERE ProjectID = ?", "P2"))
+
+            t = ClickWhenShown("No")
+            f.cmdApplyMsgOnInvoice.PerformClick()
+            t.Stop()
+            Assert.Equal("Thank you", Scalar("SELECT MessageOnInvoice FROM Project WHERE ProjectID = ?", "P1"))
+        Finally
+            CloseCompany(f)
+        End Try
+    End Sub
+
+End Class

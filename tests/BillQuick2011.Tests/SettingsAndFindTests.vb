@@ -1,0 +1,236 @@
+Imports System.Reflection
+Imports Xunit
+Imports BillQuick2011
+Imports Infragistics.Win.UltraWinToolbars
+
+''' <summary>
+''' Settings (JOBS M13), the role start page frmNavRole (M4), the billing review change dialog
+''' frmBRChange (M14) and the type-ahead search Find (M18).
+''' </summary>
+Public Class SettingsAndFindTests
+
+    ''' <summary>Clicks the button with the caption in the first dialog that shows it.</summary>
+    Private Shared Function ClickWhenShown(ByVal caption As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   Dim b As Button = FindButton(f, caption)
+                                   If b IsNot Nothing Then t.Stop() : b.PerformClick() : Exit Sub
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function FindButton(ByVal c As Control, ByVal caption As String) As Button
+        For Each k As Control In c.Controls
+            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = caption Then Return DirectCast(k, Button)
+            Dim b = FindButton(k, caption)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Clicks the toolbar tool with the key, as the user clicks it on the screen.</summary>
+    Private Shared Sub ClickTool(ByVal c As Control, ByVal key As String)
+        Dim item = FindTool(c, key)
+        Assert.NotNull(item)
+        item.PerformClick()
+    End Sub
+
+    Private Shared Function FindTool(ByVal c As Control, ByVal key As String) As ToolStripItem
+        If TypeOf c Is ToolStrip Then
+            Dim i = FindItem(DirectCast(c, ToolStrip).Items, key)
+            If i IsNot Nothing Then Return i
+        End If
+        For Each k As Control In c.Controls
+            Dim i = FindTool(k, key)
+            If i IsNot Nothing Then Return i
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function FindItem(ByVal items As ToolStripItemCollection, ByVal key As String) As ToolStripItem
+        For Each i As ToolStripItem In items
+            Dim tool = TryCast(i.Tag, ToolBase)
+            If tool IsNot Nothing AndAlso tool.Key = key Then Return i
+            If TypeOf i Is ToolStripDropDownItem Then
+                Dim d = FindItem(DirectCast(i, ToolStripDropDownItem).DropDownItems, key)
+                If d IsNot Nothing Then Return d
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A new data file; supervisor, security off; screens as separate windows (the test shows no main window).</summary>
+    Private Shared Sub NewBooks()
+        NewDataFile()
+        gb_NonMdi = True
+        gb_SecurityOn = False
+        gs_UserID = "SUPERVISOR"
+        gs_LoginID = "SUPERVISOR"
+    End Sub
+
+    ''' <summary>Closes every window but the main one.</summary>
+    Private Shared Sub CloseScreens()
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) Not TypeOf x Is frmMain).ToList()
+            f.Close()
+            If Not f.IsDisposed Then f.Dispose()
+        Next
+        Application.DoEvents()
+        gb_NonMdi = False
+    End Sub
+
+    <Fact>
+    Public Sub SettingsOpensPagesThroughItsTreeAndCloses()
+        NewBooks()
+        Dim main = frmMain.DefInstance
+        Try
+            main.mnuSettings(main.MainMenu, New ToolClickEventArgs(main.MainMenu.Tools("mnuSettingsSystem"), Nothing))
+            Application.DoEvents()
+            Dim f = frmSettings.DefInstance
+            Assert.Contains(f, Application.OpenForms.Cast(Of Form)())
+            For Each key In {"Time/Exp", "Templates", "Reminders"}
+                f.trvSettings.ActiveNode = f.trvSettings.GetNodeByKey(key)
+                Application.DoEvents()
+                Assert.Equal(key, f.tabSettings.SelectedTab.Key)
+            Next
+            ClickTool(f, "kClose")
+            Assert.True(f.IsDisposed)
+        Finally
+            CloseScreens()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BillingStartPageTileOpensBillingReview()
+        NewBooks()
+        Dim nav As New frmNavRole("Billing")
+        ' The start page sits in the main window's client area (frmMain.fp_LoadNavigator).
+        Dim host As New Form With {.IsMdiContainer = True, .Width = 1000, .Height = 700}
+        ' The main window takes tool clicks once its loading is done.
+        Dim ignoring = frmMain.DefInstance.fb_IgnoreToolClick
+        frmMain.DefInstance.fb_IgnoreToolClick = False
+        Try
+            host.Show()
+            nav.MdiParent = host
+            nav.Show()
+            Application.DoEvents()
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(nav.Img1, New Object() {EventArgs.Empty})
+            Application.DoEvents()
+            Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(x) TypeOf x Is frmBillRev)
+        Finally
+            CloseScreens()
+            host.Dispose()
+            frmMain.DefInstance.fb_IgnoreToolClick = ignoring
+        End Try
+    End Sub
+
+    ''' <summary>The change dialog as frmBillRev's Change opens it, not yet shown modally.</summary>
+    Private Shared Function OpenChange() As frmBRChange
+        NewBooks()
+        Dim f As New frmBRChange
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ApplyWithNothingEditedDoesNothing()
+        Dim f = OpenChange()
+        Try
+            ClickTool(f, "kApply")
+            Assert.Equal(DialogResult.None, f.DialogResult)
+            ClickTool(f, "kSelectAll")
+            Assert.True(f.chkInvNum.Checked AndAlso f.chkJValue.Checked AndAlso f.chkSecondMemo.Checked)
+            ClickTool(f, "kClearAll")
+            Assert.False(f.chkInvNum.Checked OrElse f.chkJValue.Checked OrElse f.chkSecondMemo.Checked)
+        Finally
+            f.blnIsDirty = False
+            CloseScreens()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApplyRefusesABadPercentAndABlankJValue()
+        Dim f = OpenChange()
+        Try
+            f.txtPercent.Text = "abc"
+            Assert.True(f.chkPercent.Checked)
+            Dim t = ClickWhenShown("OK")
+            ClickTool(f, "kApply")
+            t.Stop()
+            Assert.Equal(DialogResult.None, f.DialogResult)
+            f.txtPercent.Text = "50"
+            f.chkJValue.Checked = True
+            t = ClickWhenShown("OK")
+            ClickTool(f, "kApply")
+            t.Stop()
+            Assert.Equal(DialogResult.None, f.DialogResult)
+        Finally
+            f.blnIsDirty = False
+            CloseScreens()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApplyHandsTheTickedValuesAndTheBoldMemoToBillingReview()
+        Dim f = OpenChange()
+        Dim review = frmBillRev.DefInstance
+        Try
+            Exec("INSERT INTO Project (ProjectID, ProjectName) VALUES (?, ?)", "P1", "Plant")
+            review.Show()
+            review.cmdBegin_Click()
+            review.gridBR.ActiveRow = review.gridBR.Rows(0)
+            f.txtPercent.Text = "40"
+            f.txtMemo.Focus()
+            f.txtMemo.Text = "Hello"
+            f.txtMemo.SelectAll()
+            ClickTool(f, "kBold")
+            Assert.True(f.txtMemo.SelectionFont.Bold)
+            ClickTool(f, "kApply")
+            Assert.Equal(DialogResult.Yes, f.DialogResult)
+            Dim row = review.gridBR.Rows(0)
+            Assert.Equal("40", row.Cells("% Complete").Text)
+            Assert.Equal("Hello", row.Cells("Memo").Text)
+            Assert.Contains("\b", row.Cells("MemoRtf").Text)
+            Assert.Equal("", row.Cells("Discount").Text)
+        Finally
+            f.blnIsDirty = False
+            CloseScreens()
+        End Try
+    End Sub
+
+    ''' <summary>Types the text into the tool's box and lets the key go, as the user does.</summary>
+    Private Shared Sub TypeInTool(ByVal item As ToolStripTextBox, ByVal text As String)
+        item.Text = text
+        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item.TextBox, New Object() {New KeyEventArgs(Keys.D1)})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub FindNarrowsTheListAndSelectsThePickedRow()
+        NewBooks()
+        For Each id In {"P100", "P200", "P201"}
+            Exec("INSERT INTO Project (ProjectID, ProjectName) VALUES (?, ?)", id, "Job " & id)
+        Next
+        Dim main = frmMain.DefInstance
+        Try
+            main.mnuEdit(main.MainMenu, New ToolClickEventArgs(main.MainMenu.Tools("mnuEditFind"), Nothing))
+            Application.DoEvents()
+            Dim f = frmSearch.DefInstance
+            Assert.Equal(3, f.gridDetails.Rows.Count)
+            TypeInTool(DirectCast(FindTool(f, "kSearch"), ToolStripTextBox), "p2")
+            Dim list = f.Controls.OfType(Of Infragistics.Win.UltraWinGrid.UltraGrid)().First(Function(g) g IsNot f.gridDetails)
+            Assert.True(list.Visible)
+            Assert.Equal(2, list.Rows.FilteredInRowCount)
+            list.ActiveRow = list.Rows.GetRowAtVisibleIndex(1)
+            GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("P201", f.gridDetails.ActiveRow.Cells("ProjectID").Text)
+            Assert.False(list.Visible)
+        Finally
+            CloseScreens()
+        End Try
+    End Sub
+
+End Class
