@@ -183,7 +183,7 @@ Public Class frmLogin
             blnLogin = checkLogin(gs_UserID, txtPassword.Text.Trim)
             If blnLogin Then
                 'Log
-                iResult = gf_UserLog(txtUserID.Text.Trim, "LOGON")
+                iResult = gf_UserLog(gs_UserID, "LOGON")
                 ' A result of 0 from the logon record aborts an otherwise valid login and restores
                 ' both globals.
                 If iResult = 0 Then

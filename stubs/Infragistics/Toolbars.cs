@@ -669,9 +669,25 @@ namespace Infragistics.Win.UltraWinToolbars
                     items.Add(i);
                 }
                 tb.Strip.Visible = tb.Visible;
+                tb.Strip.ContextMenuStrip = ToolbarsList();
             }
             foreach (var c in contextMenus.ToList()) SetContextMenuUltra(c.Key, c.Value);
             Arrange();
+        }
+
+        /// <summary>The toolbars' own right-click menu: the toolbars of the list, ticked when shown; a click shows or hides one.</summary>
+        ContextMenuStrip ToolbarsList()
+        {
+            var cm = new ContextMenuStrip();
+            menus.Add(cm);
+            cm.Opening += (s, e) =>
+            {
+                cm.Items.Clear();
+                foreach (var t in Toolbars.Where(t => t.ShowInToolbarList && !t.IsMainMenuBar).ToList())
+                    cm.Items.Add(new ToolStripMenuItem(t.Text ?? t.Key, null, (o, a) => t.Visible = !t.Visible) { Checked = t.Visible });
+                e.Cancel = cm.Items.Count == 0;
+            };
+            return cm;
         }
 
         /// <summary>Puts each toolbar's ToolStrip in the dock area of its position (or straight on the container).</summary>
