@@ -1,16 +1,16 @@
 Imports System.Data.OleDb
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinToolbars
-Imports Infragistics.Win.UltraWinEditors
 
 ''' <summary>
-''' The expense log: the expense entries of one employee (or project) over a date range. The
-''' navigator links (M4: submit or view expenses) set the filters, refresh, select all and submit;
-''' the reminders (M12) fill f_dsExpenseLog through f_daExpenseLog with their own query. The rest
-''' of the screen is not designed here.
+''' The expense log: the expense entries of one employee (or project) over a date range, on the
+''' time card's filters and actions (frmEntryList, in frmTimeCard.vb). The navigator links (M4:
+''' submit or view expenses) set the filters, refresh, select all and submit; the reminders (M12)
+''' fill f_dsExpenseLog through f_daExpenseLog with their own query. The rest of the screen is not
+''' designed here.
 ''' </summary>
 Public Class frmExpLog
-    Inherits System.Windows.Forms.Form
+    Inherits frmEntryList
 
     Private Shared m_vb6FormDefInstance As frmExpLog
 
@@ -27,122 +27,18 @@ Public Class frmExpLog
         End Get
     End Property
 
-    Friend WithEvents TB As New UltraToolbarsManager
     Friend WithEvents tbrEL As New UltraToolbarsManager
     Friend WithEvents gridEl As New UltraGrid
-    Friend WithEvents cmbViewBy As New ComboBox
-    Friend WithEvents cmbEmp As New UltraCombo
-    Friend WithEvents cmbProj As New UltraCombo
     Friend WithEvents cmbTimeFrame1 As New ComboBox
-    Friend WithEvents dateFrom As New UltraDateTimeEditor
-    Friend WithEvents dateTo As New UltraDateTimeEditor
     ''' <summary>The entries the grid shows, in the table "DataEL".</summary>
     Friend f_dsExpenseLog As New DataSet
     Friend f_daExpenseLog As New OleDbDataAdapter(New OleDbCommand())
-    Private WithEvents pnlFilter As New FlowLayoutPanel
-    Private WithEvents cmdRefresh As New Button
-    Private WithEvents cmdSelAll As New Button
-    Private WithEvents cmdSubmit As New Button
 
     Public Sub New()
         MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Private Sub InitializeComponent()
-        Me.TB.Tools.Add(New StateButtonTool("kAutoRefresh"))
-        Me.tbrEL.Tools.Add(New ButtonTool("Excel"))
-        Me.cmbViewBy.Items.AddRange(New Object() {gs_Employee_CusLabels(0), gs_Vendor_CusLabels(0), gs_Project_CusLabels(0)})
-        Me.cmbViewBy.Text = gs_Employee_CusLabels(0)
-        Me.cmbEmp.DataSource = gf_GetDataTable("SELECT EmployeeID, EmpFName, EmpLName FROM Employee ORDER BY EmployeeID;", cnGlobal)
-        Me.cmbEmp.ValueMember = "EmployeeID"
-        Me.cmbEmp.DisplayMember = "EmployeeID"
-        Me.cmbProj.DataSource = gf_GetDataTable("SELECT ProjectID, ProjectName FROM Project ORDER BY ProjectID;", cnGlobal)
-        Me.cmbProj.ValueMember = "ProjectID"
-        Me.cmbProj.DisplayMember = "ProjectID"
-        ' "All" drops the date range; "Custom" uses dateFrom to dateTo.
-        Me.cmbTimeFrame1.Items.AddRange(New Object() {"Custom", "All"})
-        Me.cmbTimeFrame1.Text = "Custom"
-        Me.dateFrom.Value = Today.AddMonths(-1)
-        Me.dateTo.Value = Today
-        Me.cmdRefresh.Text = "&Refresh"
-        Me.cmdSelAll.Text = "Select &All"
-        Me.cmdSubmit.Text = "&Submit"
-        Me.pnlFilter.Controls.AddRange(New Control() {Me.cmbViewBy, Me.cmbEmp, Me.cmbProj, Me.cmbTimeFrame1, Me.dateFrom, Me.dateTo, _
-                                                      Me.cmdRefresh, Me.cmdSelAll, Me.cmdSubmit})
-        Me.pnlFilter.Dock = DockStyle.Top
-        Me.pnlFilter.Height = 32
-        Me.f_dsExpenseLog.Tables.Add("DataEL")
-        Me.gridEl.DataSource = Me.f_dsExpenseLog.Tables("DataEL")
-        Me.gridEl.Dock = DockStyle.Fill
-        Me.Controls.Add(Me.gridEl)
-        Me.Controls.Add(Me.pnlFilter)
+        fp_InitList(Me.gridEl, Me.tbrEL, Me.cmbTimeFrame1, Me.f_dsExpenseLog, Me.f_daExpenseLog, "ExpenseLog", "EL", "DataEL", 7)
         Me.Name = "frmExpLog"
         Me.Text = "Expense Log"
-    End Sub
-
-    ''' <summary>
-    ''' Reads the expense entries of the employee in cmbEmp (or, viewed by project, of the project in
-    ''' cmbProj) dated dateFrom to dateTo, or of any date when the time frame is "All".
-    ''' </summary>
-    Friend Sub cmdRefresh_Click()
-        Dim lb_ByProject As Boolean = (cmbViewBy.Text = gs_Project_CusLabels(0))
-        Dim ls_SQL As String = "SELECT * FROM ExpenseLog WHERE " & If(lb_ByProject, "ProjectID", "EmployeeID") & " = ?"
-        With f_daExpenseLog.SelectCommand
-            .Parameters.Clear()
-            .Parameters.AddWithValue("ID", If(lb_ByProject, cmbProj.Text, cmbEmp.Text).Trim)
-            If cmbTimeFrame1.Text <> "All" AndAlso dateFrom.Value IsNot Nothing AndAlso dateTo.Value IsNot Nothing Then
-                ls_SQL &= " AND ELDate >= ? AND ELDate < ?"
-                .Parameters.AddWithValue("FromDate", dateFrom.DateTime.Date)
-                .Parameters.AddWithValue("ToDate", dateTo.DateTime.Date.AddDays(1))
-            End If
-            .CommandText = ls_SQL & " ORDER BY ELDate;"
-            .Connection = cnGlobal
-        End With
-        f_dsExpenseLog.Tables("DataEL").Clear()
-        f_daExpenseLog.Fill(f_dsExpenseLog, "DataEL")
-        f_daExpenseLog.SelectCommand.Parameters.Clear()
-    End Sub
-
-    ''' <summary>Selects every row that the grid's filters leave in.</summary>
-    Friend Sub cmdSelAll_Click()
-        For li_Row As Integer = 0 To gridEl.Rows.FilteredInRowCount - 1
-            gridEl.Rows.GetRowAtVisibleIndex(li_Row).Selected = True
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' Submits the selected entries that are not submitted yet (ApprovalStatus 0 or empty): each
-    ''' becomes ApprovalStatus 1 and gets a workflow row (EntryType 7, action 1) sent to the
-    ''' employee's manager, which is what the approver's reminders list. The list is then read
-    ''' again.
-    ''' </summary>
-    Friend Sub cmdSubmit_Click()
-        gp_cnGlobal(True)
-        For Each lRow As UltraGridRow In gridEl.Selected.Rows
-            If CInt("0" & lRow.Cells("ApprovalStatus").Text) <> 0 Then Continue For
-            Dim lg_ELID As Guid = New Guid(lRow.Cells("ELID").Value.ToString)
-            Using cmd As New OleDbCommand("UPDATE ExpenseLog SET ApprovalStatus = 1 WHERE ELID = ?;", cnGlobal)
-                cmd.Parameters.AddWithValue("ELID", lg_ELID)
-                cmd.ExecuteNonQuery()
-            End Using
-            Using cmd As New OleDbCommand("INSERT INTO WorkFlow (LinkedRecordID, EntryType, WorkFlowType, WorkFlowAction, SentTo, LastUpdated) " & _
-                                          "SELECT ?, 7, 'Billing and Payroll', 1, EmpManager, ? FROM Employee WHERE EmployeeID = ?;", cnGlobal)
-                cmd.Parameters.AddWithValue("LinkedRecordID", lg_ELID.ToString)
-                cmd.Parameters.AddWithValue("LastUpdated", Now)
-                cmd.Parameters.AddWithValue("EmployeeID", lRow.Cells("EmployeeID").Text)
-                cmd.ExecuteNonQuery()
-            End Using
-        Next
-        cmdRefresh_Click()
-    End Sub
-
-    ''' <summary>
-    ''' Called by frmMain's refresh timer while this is the active screen: the list is read again
-    ''' when the toolbar's auto refresh (kAutoRefresh) is on.
-    ''' </summary>
-    Friend Sub fp_RefreshData()
-        If CType(TB.Tools("kAutoRefresh"), StateButtonTool).Checked Then cmdRefresh_Click()
     End Sub
 
     ''' <summary>
@@ -158,18 +54,6 @@ Public Class frmExpLog
 
     ''' <summary>Edit, Paste Special on the main menu; see fp_CopyEntries.</summary>
     Friend Sub fp_PasteSpecial()
-    End Sub
-
-    Private Sub cmdRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRefresh.Click
-        cmdRefresh_Click()
-    End Sub
-
-    Private Sub cmdSelAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSelAll.Click
-        cmdSelAll_Click()
-    End Sub
-
-    Private Sub cmdSubmit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSubmit.Click
-        cmdSubmit_Click()
     End Sub
 
 End Class
