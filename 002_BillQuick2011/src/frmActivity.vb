@@ -1,5 +1,4 @@
 Imports Infragistics.Win.UltraWinGrid
-Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Win.UltraWinTabControl
 
 ''' <summary>
@@ -7,7 +6,7 @@ Imports Infragistics.Win.UltraWinTabControl
 ''' control (tab "Activity"), its grid and its refresh; its content is not designed here.
 ''' </summary>
 Public Class frmActivity
-    Inherits System.Windows.Forms.Form
+    Inherits frmTabGrids
 
     Private Shared m_vb6FormDefInstance As frmActivity
 
@@ -24,23 +23,12 @@ Public Class frmActivity
         End Get
     End Property
 
-    Friend WithEvents TB As New UltraToolbarsManager
     Friend WithEvents TabActivity As New UltraTabControl
     Friend WithEvents gridActivity As New UltraGrid
 
     Public Sub New()
         MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Private Sub InitializeComponent()
-        Me.TB.Tools.Add(New ButtonTool("Export"))
-        Me.TabActivity.Dock = DockStyle.Fill
-        Me.TabActivity.Tabs.Add("Activity", "Activity")
-        Me.gridActivity.Dock = DockStyle.Fill
-        Me.TabActivity.Tabs("Activity").TabPage.Controls.Add(Me.gridActivity)
-        Me.TabActivity.SelectedTab = Me.TabActivity.Tabs(0)
-        Me.Controls.Add(Me.TabActivity)
+        fp_InitTabs(Me.TabActivity, New String() {"Activity"}, New UltraGrid() {Me.gridActivity})
         Me.Name = "frmActivity"
         Me.Text = "Activity Codes"
     End Sub

@@ -3,12 +3,36 @@ Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Win.UltraWinTabControl
 
 ''' <summary>
+''' What the budgets, estimates, activity codes and expense codes screens share: a toolbar with
+''' the export tool "Export" and a tab control filling the form, whose tabs each hold one grid.
+''' Each form hands its tab control, tab keys and grids to fp_InitTabs.
+''' </summary>
+Public MustInherit Class frmTabGrids
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TB As New UltraToolbarsManager
+
+    Protected Sub fp_InitTabs(ByVal pTab As UltraTabControl, ByVal psKeys() As String, ByVal pGrids() As UltraGrid)
+        Me.TB.Tools.Add(New ButtonTool("Export"))
+        pTab.Dock = DockStyle.Fill
+        For li As Integer = 0 To psKeys.Length - 1
+            pTab.Tabs.Add(psKeys(li), psKeys(li))
+            pGrids(li).Dock = DockStyle.Fill
+            pTab.Tabs(psKeys(li)).TabPage.Controls.Add(pGrids(li))
+        Next
+        pTab.SelectedTab = pTab.Tabs(0)
+        Me.Controls.Add(pTab)
+    End Sub
+
+End Class
+
+''' <summary>
 ''' The budgets screen. frmMain reaches its toolbar (export tool "Export"), its tab control
 ''' (tabs "Service" and "Expense"), the grid of each tab and its refresh; its content is not
 ''' designed here.
 ''' </summary>
 Public Class frmBudg
-    Inherits System.Windows.Forms.Form
+    Inherits frmTabGrids
 
     Private Shared m_vb6FormDefInstance As frmBudg
 
@@ -25,27 +49,13 @@ Public Class frmBudg
         End Get
     End Property
 
-    Friend WithEvents TB As New UltraToolbarsManager
     Friend WithEvents tabBudget As New UltraTabControl
     Friend WithEvents gridBudgetActivity As New UltraGrid
     Friend WithEvents gridBudgetExpense As New UltraGrid
 
     Public Sub New()
         MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Private Sub InitializeComponent()
-        Me.TB.Tools.Add(New ButtonTool("Export"))
-        Me.tabBudget.Dock = DockStyle.Fill
-        Me.tabBudget.Tabs.Add("Service", "Service")
-        Me.gridBudgetActivity.Dock = DockStyle.Fill
-        Me.tabBudget.Tabs("Service").TabPage.Controls.Add(Me.gridBudgetActivity)
-        Me.tabBudget.Tabs.Add("Expense", "Expense")
-        Me.gridBudgetExpense.Dock = DockStyle.Fill
-        Me.tabBudget.Tabs("Expense").TabPage.Controls.Add(Me.gridBudgetExpense)
-        Me.tabBudget.SelectedTab = Me.tabBudget.Tabs(0)
-        Me.Controls.Add(Me.tabBudget)
+        fp_InitTabs(Me.tabBudget, New String() {"Service", "Expense"}, New UltraGrid() {Me.gridBudgetActivity, Me.gridBudgetExpense})
         Me.Name = "frmBudg"
         Me.Text = "Budgets"
     End Sub

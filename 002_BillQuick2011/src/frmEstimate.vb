@@ -1,5 +1,4 @@
 Imports Infragistics.Win.UltraWinGrid
-Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Win.UltraWinTabControl
 
 ''' <summary>
@@ -8,7 +7,7 @@ Imports Infragistics.Win.UltraWinTabControl
 ''' designed here.
 ''' </summary>
 Public Class frmEstimate
-    Inherits System.Windows.Forms.Form
+    Inherits frmTabGrids
 
     Private Shared m_vb6FormDefInstance As frmEstimate
 
@@ -25,27 +24,13 @@ Public Class frmEstimate
         End Get
     End Property
 
-    Friend WithEvents TB As New UltraToolbarsManager
     Friend WithEvents tabBudget As New UltraTabControl
     Friend WithEvents gridBudgetActivity As New UltraGrid
     Friend WithEvents gridBudgetExpense As New UltraGrid
 
     Public Sub New()
         MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Private Sub InitializeComponent()
-        Me.TB.Tools.Add(New ButtonTool("Export"))
-        Me.tabBudget.Dock = DockStyle.Fill
-        Me.tabBudget.Tabs.Add("Service", "Service")
-        Me.gridBudgetActivity.Dock = DockStyle.Fill
-        Me.tabBudget.Tabs("Service").TabPage.Controls.Add(Me.gridBudgetActivity)
-        Me.tabBudget.Tabs.Add("Expense", "Expense")
-        Me.gridBudgetExpense.Dock = DockStyle.Fill
-        Me.tabBudget.Tabs("Expense").TabPage.Controls.Add(Me.gridBudgetExpense)
-        Me.tabBudget.SelectedTab = Me.tabBudget.Tabs(0)
-        Me.Controls.Add(Me.tabBudget)
+        fp_InitTabs(Me.tabBudget, New String() {"Service", "Expense"}, New UltraGrid() {Me.gridBudgetActivity, Me.gridBudgetExpense})
         Me.Name = "frmEstimate"
         Me.Text = "Estimates"
     End Sub

@@ -1,5 +1,4 @@
 Imports Infragistics.Win.UltraWinGrid
-Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Win.UltraWinTabControl
 
 ''' <summary>
@@ -7,7 +6,7 @@ Imports Infragistics.Win.UltraWinTabControl
 ''' control (tab "Expense"), its grid and its refresh; its content is not designed here.
 ''' </summary>
 Public Class frmExpense
-    Inherits System.Windows.Forms.Form
+    Inherits frmTabGrids
 
     Private Shared m_vb6FormDefInstance As frmExpense
 
@@ -24,23 +23,12 @@ Public Class frmExpense
         End Get
     End Property
 
-    Friend WithEvents TB As New UltraToolbarsManager
     Friend WithEvents SSTab1 As New UltraTabControl
     Friend WithEvents gridExpense As New UltraGrid
 
     Public Sub New()
         MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Private Sub InitializeComponent()
-        Me.TB.Tools.Add(New ButtonTool("Export"))
-        Me.SSTab1.Dock = DockStyle.Fill
-        Me.SSTab1.Tabs.Add("Expense", "Expense")
-        Me.gridExpense.Dock = DockStyle.Fill
-        Me.SSTab1.Tabs("Expense").TabPage.Controls.Add(Me.gridExpense)
-        Me.SSTab1.SelectedTab = Me.SSTab1.Tabs(0)
-        Me.Controls.Add(Me.SSTab1)
+        fp_InitTabs(Me.SSTab1, New String() {"Expense"}, New UltraGrid() {Me.gridExpense})
         Me.Name = "frmExpense"
         Me.Text = "Expense Codes"
     End Sub
