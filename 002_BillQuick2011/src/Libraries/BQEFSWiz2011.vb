@@ -2,55 +2,14 @@ Namespace Global.BQEFSWiz2011
 
     ''' <summary>
     ''' The Expense Fee Schedule Wizard (sets up expense fee schedules), opened by the main
-    ''' program's Wizards menu and explorer bar (frmMain.8.vb, frmMain.26.vb). Its content is not
-    ''' designed here.
+    ''' program's Wizards menu and explorer bar (frmMain.8.vb, frmMain.26.vb), on what it shares
+    ''' with the Service Fee Schedule Wizard (BQSFSWiz2011.vb). Its content is not designed here.
     ''' </summary>
     Public Class FrmEFSWiz
-        Inherits System.Windows.Forms.Form
-
-        ''' <summary>The data file's connection string.</summary>
-        Public Property ConnectString As String = ""
+        Inherits Global.BQSFSWiz2011.FrmFeeSchedWiz
 
         Public Sub New()
-            Me.Text = "Expense Fee Schedule Wizard"
-            Me.StartPosition = FormStartPosition.CenterScreen
-            Me.ClientSize = New Size(560, 380)
-        End Sub
-
-        Public Property FormBackColor As Color
-            Get
-                Return Me.BackColor
-            End Get
-            Set(ByVal value As Color)
-                If Not value.IsEmpty Then Me.BackColor = value
-            End Set
-        End Property
-
-        ''' <summary>
-        ''' Opens the wizard, modal when pbShowModal, for the user psUserID (pbSecurityOn: the
-        ''' main program's security is on); psRegApp, psRegKey: its registry settings; psHelpFile:
-        ''' the help file. One wizard at a time: an open one is brought to the front, and cannot
-        ''' be shown modal.
-        ''' </summary>
-        Public Sub LaunchMe(ByVal pbShowModal As Boolean, ByVal pbSecurityOn As Boolean, ByVal psUserID As String, _
-                            ByVal psRegApp As String, ByVal psRegKey As String, ByVal psHelpFile As String)
-            For Each lOpen As Form In Application.OpenForms
-                If TypeOf lOpen Is FrmEFSWiz AndAlso lOpen IsNot Me Then
-                    If pbShowModal Then Throw New InvalidOperationException(Global.BillQuick2011.frmLibraryScreen.ALREADY_VISIBLE)
-                    lOpen.BringToFront()
-                    Me.Dispose()
-                    Exit Sub
-                End If
-            Next
-            If pbShowModal Then
-                Try
-                    Me.ShowDialog()
-                Finally
-                    Me.Dispose()
-                End Try
-            Else
-                Me.Show()
-            End If
+            MyBase.New("Expense Fee Schedule Wizard")
         End Sub
 
     End Class
