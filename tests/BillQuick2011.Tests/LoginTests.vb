@@ -21,15 +21,6 @@ Public Class LoginTests
         End Sub
     End Class
 
-    Private Shared Function FindButton(ByVal c As Control, ByVal caption As String) As Button
-        For Each k As Control In c.Controls
-            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = caption Then Return DirectCast(k, Button)
-            Dim b = FindButton(k, caption)
-            If b IsNot Nothing Then Return b
-        Next
-        Return Nothing
-    End Function
-
     ''' <summary>A new data file of Acme Ltd with Jane (E1, login ID given, password "secret", a user) and Bob (E2, not a user).</summary>
     Private Shared Function NewCompany(ByVal loginID As String) As String
         Dim file = NewDataFile()

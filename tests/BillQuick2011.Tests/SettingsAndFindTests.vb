@@ -9,59 +9,6 @@ Imports Infragistics.Win.UltraWinToolbars
 ''' </summary>
 Public Class SettingsAndFindTests
 
-    ''' <summary>Clicks the button with the caption in the first dialog that shows it.</summary>
-    Private Shared Function ClickWhenShown(ByVal caption As String) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   Dim b As Button = FindButton(f, caption)
-                                   If b IsNot Nothing Then t.Stop() : b.PerformClick() : Exit Sub
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    Private Shared Function FindButton(ByVal c As Control, ByVal caption As String) As Button
-        For Each k As Control In c.Controls
-            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = caption Then Return DirectCast(k, Button)
-            Dim b = FindButton(k, caption)
-            If b IsNot Nothing Then Return b
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>Clicks the toolbar tool with the key, as the user clicks it on the screen.</summary>
-    Private Shared Sub ClickTool(ByVal c As Control, ByVal key As String)
-        Dim item = FindTool(c, key)
-        Assert.NotNull(item)
-        item.PerformClick()
-    End Sub
-
-    Private Shared Function FindTool(ByVal c As Control, ByVal key As String) As ToolStripItem
-        If TypeOf c Is ToolStrip Then
-            Dim i = FindItem(DirectCast(c, ToolStrip).Items, key)
-            If i IsNot Nothing Then Return i
-        End If
-        For Each k As Control In c.Controls
-            Dim i = FindTool(k, key)
-            If i IsNot Nothing Then Return i
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function FindItem(ByVal items As ToolStripItemCollection, ByVal key As String) As ToolStripItem
-        For Each i As ToolStripItem In items
-            Dim tool = TryCast(i.Tag, ToolBase)
-            If tool IsNot Nothing AndAlso tool.Key = key Then Return i
-            If TypeOf i Is ToolStripDropDownItem Then
-                Dim d = FindItem(DirectCast(i, ToolStripDropDownItem).DropDownItems, key)
-                If d IsNot Nothing Then Return d
-            End If
-        Next
-        Return Nothing
-    End Function
-
     ''' <summary>A new data file; supervisor, security off; screens as separate windows (the test shows no main window).</summary>
     Private Shared Sub NewBooks()
         NewDataFile()

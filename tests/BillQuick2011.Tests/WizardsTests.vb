@@ -9,20 +9,6 @@ Imports Infragistics.Win.UltraWinToolbars
 ''' </summary>
 Public Class WizardsTests
 
-    ''' <summary>Clicks the button with the given caption on an open form once it shows.</summary>
-    Private Shared Function ClickWhenShown(ByVal caption As String) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   For Each b As Button In f.Controls.OfType(Of Button)()
-                                       If b.Text = caption Then t.Stop() : b.PerformClick() : Exit Sub
-                                   Next
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     Private Shared Function Start() As frmMain
         NewDataFile()
         gvi_NumOfPaidUsers = 0
@@ -47,7 +33,7 @@ Public Class WizardsTests
     Public Sub InvoiceWizardGetsTheSettingsAndOpensBillReview()
         Dim lo_Main As frmMain = Start()
         Try
-            Using ClickWhenShown("&Finish")
+            Using ClickWhenShown("Finish")
                 lo_Main.mnuWizards(Nothing, New ToolClickEventArgs(New ButtonTool("mnuBAWWiz")))
             End Using
             Assert.Equal(gs_ConnectString, clsBAWiz.ConnectionString)
@@ -75,7 +61,7 @@ Public Class WizardsTests
     <Fact>
     Public Sub CancelledInvoiceWizardOpensNoBillReview()
         Dim lo_Main As frmMain = Start()
-        Using ClickWhenShown("&Cancel")
+        Using ClickWhenShown("Cancel")
             lo_Main.mnuWizards(Nothing, New ToolClickEventArgs(New ButtonTool("mnuBAWWiz")))
         End Using
         Assert.Null(Application.OpenForms("frmBillRev"))
