@@ -152,15 +152,15 @@ Public Class LoginTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub EmployeeNotABillQuickUserIsRefused()
+    ''' <summary>OK on the login typed with the user ID and password is refused with a message of this caption.</summary>
+    Private Shared Sub AssertRefused(ByVal userID As String, ByVal password As String, ByVal caption As String)
         NewCompany("jdoe")
-        Dim f = TypeLogin("bob", "")
+        Dim f = TypeLogin(userID, password)
         Dim answer As New DialogAnswer("OK", f)
         f.cmdOK.PerformClick()
         answer.Timer.Stop()
         Try
-            Assert.Equal("Warning", answer.Caption)
+            Assert.Equal(caption, answer.Caption)
             Assert.False(f.LoginSuccess)
             Assert.Equal(0, LogCount())
         Finally
@@ -169,16 +169,23 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub EmployeeNotABillQuickUserIsRefused()
+        AssertRefused("bob", "", "Warning")
+    End Sub
+
+    <Fact>
     Public Sub BlankUserIDIsRefused()
-        NewCompany("jdoe")
-        Dim f = TypeLogin("", "secret")
-        Dim answer As New DialogAnswer("OK", f)
+        AssertRefused("", "secret", "Login Failed")
+    End Sub
+
+    ''' <summary>OK on the login typed with the user ID and password (Jane's login ID given) logs on as the employee.</summary>
+    Private Shared Sub AssertLogsOn(ByVal loginID As String, ByVal userID As String, ByVal password As String, ByVal employeeID As String)
+        NewCompany(loginID)
+        Dim f = TypeLogin(userID, password)
         f.cmdOK.PerformClick()
-        answer.Timer.Stop()
         Try
-            Assert.Equal("Login Failed", answer.Caption)
-            Assert.False(f.LoginSuccess)
-            Assert.Equal(0, LogCount())
+            Assert.True(f.LoginSuccess)
+            Assert.Equal(employeeID, gs_UserID)
         Finally
             CloseLogin(f)
         End Try
@@ -186,28 +193,12 @@ Public Class LoginTests
 
     <Fact>
     Public Sub EmployeeIDLogsOnWhenTheEmployeeHasNoLoginID()
-        NewCompany("")
-        Dim f = TypeLogin("E1", "secret")
-        f.cmdOK.PerformClick()
-        Try
-            Assert.True(f.LoginSuccess)
-            Assert.Equal("E1", gs_UserID)
-        Finally
-            CloseLogin(f)
-        End Try
+        AssertLogsOn("", "E1", "secret", "E1")
     End Sub
 
     <Fact>
     Public Sub SupervisorWithBlankPasswordLogsOnToANewFile()
-        NewCompany("jdoe")
-        Dim f = TypeLogin("supervisor", "")
-        f.cmdOK.PerformClick()
-        Try
-            Assert.True(f.LoginSuccess)
-            Assert.Equal("SUPERVISOR", gs_UserID)
-        Finally
-            CloseLogin(f)
-        End Try
+        AssertLogsOn("jdoe", "supervisor", "", "SUPERVISOR")
     End Sub
 
     <Fact>
