@@ -53,9 +53,10 @@ Public Class frmRptFilter
     Public strBillable, strBilled, strApproved, strOT As String
 #End Region
 
-    Private WithEvents cmbFilter1 As New UltraCombo
-    Private WithEvents cmbFilter2 As New UltraCombo
-    Private WithEvents cmbFilter3 As New UltraCombo
+    ' The pick lists: the user ticks one or more values of each.
+    Private WithEvents cmbFilter1 As New CheckedListBox
+    Private WithEvents cmbFilter2 As New CheckedListBox
+    Private WithEvents cmbFilter3 As New CheckedListBox
     Private lblFilter(2) As Label
     Private pnlFilter(2) As FlowLayoutPanel
     Private WithEvents pnlDate1 As New FlowLayoutPanel
@@ -92,10 +93,12 @@ Public Class frmRptFilter
 
     Private Sub InitializeComponent()
         Dim lo_Main As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown, .WrapContents = False, .AutoScroll = True}
-        Dim lo_Combos() As UltraCombo = {cmbFilter1, cmbFilter2, cmbFilter3}
+        Dim lo_Combos() As CheckedListBox = {cmbFilter1, cmbFilter2, cmbFilter3}
         For li As Integer = 0 To 2
             lblFilter(li) = New Label With {.Width = 160, .TextAlign = ContentAlignment.MiddleLeft}
             lo_Combos(li).Width = 300
+            lo_Combos(li).Height = 64
+            lo_Combos(li).CheckOnClick = True
             pnlFilter(li) = fp_Row(lblFilter(li), lo_Combos(li))
             lo_Main.Controls.Add(pnlFilter(li))
         Next
@@ -181,11 +184,10 @@ Public Class frmRptFilter
     ''' first column when the query has none of that name). An empty pick means all.
     ''' </summary>
     Private Sub fp_ShowFilter(ByVal pi As Integer, ByVal pbVisible As Boolean, ByVal psCaption As String, ByVal psSQL As String, _
-                              ByVal psKey As String, ByVal po_Combo As UltraCombo)
+                              ByVal psKey As String, ByVal po_Combo As CheckedListBox)
         pnlFilter(pi).Visible = pbVisible
         lblFilter(pi).Text = psCaption & ""
         po_Combo.DataSource = Nothing
-        po_Combo.Text = ""
         If Not pbVisible OrElse psSQL & "" = "" Then Exit Sub
         Dim ldt_List As DataTable = gf_GetDataTable(psSQL, cnGlobal)
         If ldt_List Is Nothing OrElse ldt_List.Columns.Count = 0 Then Exit Sub
@@ -193,7 +195,6 @@ Public Class frmRptFilter
         po_Combo.DataSource = ldt_List
         po_Combo.ValueMember = psKey
         po_Combo.DisplayMember = If(bCustomValues AndAlso ldt_List.Columns(0).ColumnName <> psKey, ldt_List.Columns(0).ColumnName, psKey)
-        po_Combo.Text = ""
     End Sub
 
     ''' <summary>Unticks every check box.</summary>
@@ -279,26 +280,30 @@ Public Class frmRptFilter
     End Function
 
     ''' <summary>
-    ''' The selection formula from the picks: each pick list with a pick (a text key in quotes, a
-    ''' number as it is), the date ranges, the ticked boxes; joined with AND.
+    ''' The selection formula from the picks: each pick list with picks (a text key in quotes, a
+    ''' number as it is; several picks as "IN [...]"), the date ranges, the ticked boxes; joined with AND.
     ''' </summary>
     Private Function fp_SelectionFormula(ByVal pl_Names As List(Of String), ByVal pl_Values As List(Of String), ByVal pl_Heading As List(Of String)) As String
         Dim ll_Parts As New List(Of String)
-        Dim lo_Combos() As UltraCombo = {cmbFilter1, cmbFilter2, cmbFilter3}
+        Dim lo_Combos() As CheckedListBox = {cmbFilter1, cmbFilter2, cmbFilter3}
         Dim lb_Visible() As Boolean = {filterVisible1, filterVisible2, filterVisible3}
         Dim ls_Fields() As String = {filterField1, filterField2, filterField3}
         Dim ls_Captions() As String = {filterCaption1, filterCaption2, filterCaption3}
         For li As Integer = 0 To 2
-            Dim lo_Combo As UltraCombo = lo_Combos(li)
-            If Not lb_Visible(li) OrElse ls_Fields(li) & "" = "" OrElse lo_Combo.Text.Trim = "" Then Continue For
-            Dim lo_Value As Object = lo_Combo.Text.Trim
-            If lo_Combo.SelectedRow IsNot Nothing Then lo_Value = lo_Combo.SelectedRow.Cells(lo_Combo.ValueMember).Value
-            pl_Heading.Add(fp_Subject(ls_Captions(li)) & ": " & lo_Combo.Text.Trim)
-            If TypeOf lo_Value Is String OrElse TypeOf lo_Value Is Guid Then
-                ll_Parts.Add("{" & ls_Fields(li) & "} = '" & lo_Value.ToString.Replace("'", "''") & "'")
-            Else
-                ll_Parts.Add("{" & ls_Fields(li) & "} = " & Convert.ToString(lo_Value, Globalization.CultureInfo.InvariantCulture))
-            End If
+            Dim lo_Combo As CheckedListBox = lo_Combos(li)
+            If Not lb_Visible(li) OrElse ls_Fields(li) & "" = "" OrElse lo_Combo.CheckedItems.Count = 0 Then Continue For
+            Dim ll_Values As New List(Of String), ll_Texts As New List(Of String)
+            For Each lo_Item As Object In lo_Combo.CheckedItems
+                Dim lo_Value As Object = CType(lo_Item, DataRowView)(lo_Combo.ValueMember)
+                ll_Texts.Add(lo_Combo.GetItemText(lo_Item))
+                If TypeOf lo_Value Is String OrElse TypeOf lo_Value Is Guid Then
+                    ll_Values.Add("'" & lo_Value.ToString.Replace("'", "''") & "'")
+                Else
+                    ll_Values.Add(Convert.ToString(lo_Value, Globalization.CultureInfo.InvariantCulture))
+                End If
+            Next
+            pl_Heading.Add(fp_Subject(ls_Captions(li)) & ": " & String.Join(", ", ll_Texts))
+            ll_Parts.Add("{" & ls_Fields(li) & "}" & If(ll_Values.Count = 1, " = " & ll_Values(0), " IN [" & String.Join(", ", ll_Values) & "]"))
         Next
         fp_DateFilter(dateVisible1, Opt1FromDate.Checked, dateField1, dtpDate1.Value.Date, cmbDate1b.Value.Date, cmbDate1b.Visible, ll_Parts, pl_Names, pl_Values)
         fp_DateFilter(dateVisible2, Opt2FromDate.Checked, dateField2, dtpDate2.Value.Date, dtpDate2b.Value.Date, True, ll_Parts, pl_Names, pl_Values)

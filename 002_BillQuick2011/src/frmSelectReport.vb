@@ -74,8 +74,12 @@ Public Class frmSelectReport
         Me.DialogResult = DialogResult.OK
     End Sub
 
+    ''' <summary>
+    ''' Any report file; a name typed that is not on disk is taken too (no report files ship: the
+    ''' report engine says the file is not found and shows what it was handed).
+    ''' </summary>
     Private Sub cmdBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
-        Using lo_Open As New OpenFileDialog With {.Filter = "Reports (*.rpt)|*.rpt|All files (*.*)|*.*", .Title = "Select Report"}
+        Using lo_Open As New OpenFileDialog With {.Filter = "Reports (*.rpt)|*.rpt|All files (*.*)|*.*", .Title = "Select Report", .CheckFileExists = False}
             Dim ls_Dir As String = gs_ReportDir.Replace("\"c, IO.Path.DirectorySeparatorChar)
             If ls_Dir <> "" AndAlso IO.Directory.Exists(ls_Dir) Then lo_Open.InitialDirectory = ls_Dir
             If lo_Open.ShowDialog(Me) <> DialogResult.OK Then Exit Sub

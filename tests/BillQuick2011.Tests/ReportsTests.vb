@@ -39,16 +39,17 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
-    Public Sub ClientListFilterPrintsTheReportWithTheFormulaOfThePicks()
+    Public Sub ClientListFilterPrintsTheFormulaOfTwoPickedClientsAndADateRange()
         Dim ls_Out As String = Start()
         Dim lo_Main As frmMain = frmMain.DefInstance
         Try
             lo_Main.mnuClientReports(Nothing, New ToolClickEventArgs(New ButtonTool("mnuClient1")))
             Dim lo_Filter As frmRptFilter = frmRptFilter.DefInstance
             Assert.True(lo_Filter.Visible)
-            Dim lo_Combo As UltraCombo = AllControls(lo_Filter).OfType(Of UltraCombo)().First()
-            Assert.Equal(2, lo_Combo.Rows.Count)
-            lo_Combo.Value = "C2"
+            Dim lo_List As CheckedListBox = AllControls(lo_Filter).OfType(Of CheckedListBox)().First()
+            Assert.Equal(2, lo_List.Items.Count)
+            lo_List.SetItemChecked(0, True)
+            lo_List.SetItemChecked(1, True)
             Dim lo_Dates = lo_Filter.Opt1FromDate.Parent.Controls.OfType(Of DateTimePicker)().ToList()
             lo_Dates(0).Value = New Date(2011, 1, 1)
             lo_Dates(1).Value = New Date(2011, 3, 31)
@@ -56,8 +57,8 @@ Public Class ReportsTests
 
             Dim ls_Text As String = IO.File.ReadAllText(IO.Directory.GetFiles(ls_Out).Single())
             Assert.Contains("Report: Reports\Client\Client List.rpt", ls_Text)
-            Assert.Contains("Selection formula: {Client.ClientID} = 'C2' AND {Client.ClientSince} >= Date(2011,1,1) AND {Client.ClientSince} <= Date(2011,3,31)", ls_Text)
-            Assert.Contains("Parameters = 'Clients: C2; Dates: ", ls_Text)
+            Assert.Contains("Selection formula: {Client.ClientID} IN ['C1', 'C2'] AND {Client.ClientSince} >= Date(2011,1,1) AND {Client.ClientSince} <= Date(2011,3,31)", ls_Text)
+            Assert.Contains("Parameters = 'Clients: C1, C2; Dates: ", ls_Text)
         Finally
             CloseForms("frmRptFilter")
             gb_NonMdi = False
