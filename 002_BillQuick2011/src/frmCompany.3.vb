@@ -233,8 +233,10 @@ Partial Public Class frmCompany
                 Me.mskCoFax.DataBindings.Add("Text", dsCompany.Tables("Comp"), "CoFax")
                 Me.mskCoPhone.DataBindings.Add("Text", dsCompany.Tables("Comp"), "CoPhone")
                 Me.mskCoTaxID.DataBindings.Add("Text", dsCompany.Tables("Comp"), "CoTaxID")
-                Me.txtCoFYBeginDate.DataBindings.Add("Text", dsCompany.Tables("Comp"), "CoFYBeginDate")
-                Me.txtCoFYEndDate.DataBindings.Add("Text", dsCompany.Tables("Comp"), "CoFYEndDate")
+                ' The fiscal year pickers take the date as their Value (their Text takes only the
+                ' "dd MMMM" they show); a DBNull date shows the picker's own date.
+                Me.txtCoFYBeginDate.DataBindings.Add("Value", dsCompany.Tables("Comp"), "CoFYBeginDate", False, DataSourceUpdateMode.OnValidation, Me.txtCoFYBeginDate.Value)
+                Me.txtCoFYEndDate.DataBindings.Add("Value", dsCompany.Tables("Comp"), "CoFYEndDate", False, DataSourceUpdateMode.OnValidation, Me.txtCoFYEndDate.Value)
                 Me.txtCoCountry.DataBindings.Add("Text", dsCompany.Tables("Comp"), "CoCountry")
                 Me.txtOther1.DataBindings.Add("Text", dsCompany.Tables("Comp"), "Other1")
                 Me.txtOther2.DataBindings.Add("Text", dsCompany.Tables("Comp"), "Other2")
@@ -384,6 +386,10 @@ Partial Public Class frmCompany
 
 
 
+        ' The focused box's edit goes into the row first (Mono's EndCurrentEdit below does not read
+        ' the control, and the row's change shows the row's values again in the other boxes).
+        If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.DataBindings.Count > 0 Then Me.ActiveControl.DataBindings(0).WriteValue()
+
         Try
         ' A blank tax rate becomes 0 here, because fp_AsssignFieldValues skips blank rates and
         ' would otherwise keep the old value.
@@ -451,7 +457,7 @@ Partial Public Class frmCompany
 
             gs_CoName = Me.txtCoName.Text.Trim() & ""
             gs_ClosingDate = dtpClosingDate.Text & ""
-            gs_CoFYBeginDate = gf_GetCurrentFiscalYearStartDate(txtCoFYBeginDate.Text)
+            gs_CoFYBeginDate = gf_GetCurrentFiscalYearStartDate(txtCoFYBeginDate.Value.ToShortDateString)
 
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, False)
@@ -573,10 +579,10 @@ Partial Public Class frmCompany
             ' LastUpdated is stored in UTC.
             drMain("LastUpdated") = TimeZone.CurrentTimeZone.ToUniversalTime(Now)
 
-            ' Fiscal year dates go in as the entered text. A value the column cannot convert
-            ' raises an error that is caught below.
-            drMain("CoFYBeginDate") = txtCoFYBeginDate.Text
-            drMain("CoFYEndDate") = txtCoFYEndDate.Text
+            ' Fiscal year dates go in as the pickers' dates (their text, "15 December", holds no
+            ' year and was read back as another date).
+            drMain("CoFYBeginDate") = txtCoFYBeginDate.Value
+            drMain("CoFYEndDate") = txtCoFYEndDate.Value
 
             drMain("ClosingDate") = dtpClosingDate.Value
 
