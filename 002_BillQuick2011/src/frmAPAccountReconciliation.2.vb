@@ -355,7 +355,8 @@ Partial Public Class frmAPAccountReconciliation
             End If
             lPrevReconDate = gf_ExecuteQueryScalar("SELECT StatementDate FROM Reconciliation WHERE AccountID='" & lAccountIDSql & "' AND ReconSerial=" & CStr(fCurrentReconNumber - 1) & ";", Nothing, False)
             If lPrevReconDate <> "" Then
-              lblPrevReconDate.Text = CStr(CDate(lReader("StatementDate")).Date)
+              ' The last reconciled date is the previous serial's (it showed the draft's own date).
+              lblPrevReconDate.Text = CStr(CDate(lPrevReconDate).Date)
             Else
               lblPrevReconDate.Text = "Never"
             End If

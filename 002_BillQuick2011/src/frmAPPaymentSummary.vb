@@ -50,6 +50,7 @@ Public Class frmAPPaymentSummary
         cmdClose.Text = "Close"
         cmdClose.DialogResult = DialogResult.No
         cmdPrint.Text = "&Print Checks"
+        cmdPrint.AutoSize = True
         cmdPrint.DialogResult = DialogResult.Yes
         lo_Buttons.Controls.AddRange(New Control() {cmdClose, cmdPrint})
         Me.Controls.Add(lo_Split)

@@ -34,7 +34,7 @@ Public Class frmAPWriteChecks
         Me.Controls.Add(gridLines)
         Me.Controls.Add(lblCheck)
         Me.Controls.Add(lo_Top)
-        Me.ClientSize = New Size(600, 350)
+        Me.ClientSize = New Size(700, 350)
         Me.Name = "frmAPWriteChecks"
         Me.Text = "Write Checks"
     End Sub

@@ -506,7 +506,7 @@ Module mdlGProc
         Dim le_Compare As StringComparison = If(pbCaseSensitive, StringComparison.Ordinal, StringComparison.OrdinalIgnoreCase)
         Dim lo_Found As UltraGridRow = Nothing
         For Each lo_Row As UltraGridRow In lo_Grid.Rows
-            Dim ls As String = lo_Row.Cells(psColumn).Value & ""
+            Dim ls As String = Convert.ToString(lo_Row.Cells(psColumn).Value)
             If String.Equals(ls.Trim, (psValue & "").Trim, le_Compare) Then
                 lo_Found = lo_Row
                 Exit For

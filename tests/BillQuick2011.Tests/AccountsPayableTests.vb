@@ -92,7 +92,7 @@ Public Class AccountsPayableTests
         Exec("INSERT INTO Employee (EmployeeID, EmpFName, EmpLName, IsSub, Status) VALUES (?, ?, ?, ?, ?)", "V1", "Vic", "Vendor", True, "Active")
         AddBill("V1", "B-1", 100)
         AddBill("V1", "B-2", 50)
-        Dim f As New frmAPPayVendorBill
+        Dim f As New frmAPPayVendorBill, w As frmAPWriteChecks = Nothing
         Try
             f.Show()
             f.optShowAll.Checked = True
@@ -115,6 +115,28 @@ Public Class AccountsPayableTests
             Assert.Equal(150.0, CDbl(Scalar("SELECT SUM(DebitAmount) FROM APTransactionDetails WHERE VendorBillID IS NOT NULL")))
             Assert.Equal(150.0, CDbl(Scalar("SELECT CreditAmount FROM APTransactionDetails WHERE CreditAccountID=?", "1000")))
             Assert.Equal("1", Scalar("SELECT CheckNumber FROM CheckDetails WHERE Amount=150"))
+            ' View Payment on a previous payment by check opens that check in Write Checks.
+            f.utcPayBills.Tabs(1).Selected = True
+            ClickTool(f, "kViewBill")
+            w = frmMain.DefInstance.MdiChildren.OfType(Of frmAPWriteChecks)().First()
+            Assert.Equal(New Guid(Scalar("SELECT APTransactionID FROM APTransactionTable").ToString), w.cmbPreviousChecks.Value)
+        Finally
+            f.Dispose()
+            If w IsNot Nothing Then w.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DraftReconciliationShowsTheLastReconciledDate()
+        NewBooks()
+        Const ls_SQL As String = "INSERT INTO Reconciliation (ReconID, AccountID, ReconSerial, StatementDate, EndingBalance, IsDraftRecon) VALUES (?, ?, ?, ?, ?, ?)"
+        Exec(ls_SQL, Guid.NewGuid().ToString("B"), "1000", 1, #11/30/2026#, 0, 0)
+        Exec(ls_SQL, Guid.NewGuid().ToString("B"), "1000", 2, #12/31/2026#, -30, -1)
+        Dim f As New frmAPAccountReconciliation
+        Try
+            f.Show()
+            f.cmbAccounts.Value = "1000"
+            Assert.Equal(CStr(#11/30/2026#), f.lblPrevReconDate.Text)
         Finally
             f.Dispose()
         End Try
