@@ -71,10 +71,9 @@ Public Class BQMessageShow
             Dim lbl As New Label
             lbl.Text = strMessage
             lbl.Location = New Point(56, 12)
-            lbl.MaximumSize = New Size(400, 0)
-            lbl.AutoSize = True
+            lbl.Size = TextRenderer.MeasureText(strMessage, lbl.Font, New Size(400, 0), TextFormatFlags.WordBreak)
             frm.Controls.AddRange(New Control() {pic, lbl})
-            Dim top As Integer = Math.Max(lbl.PreferredSize.Height, 32) + 24
+            Dim top As Integer = Math.Max(lbl.Height, 32) + 24
             For i As Integer = 0 To results.Length - 1
                 Dim cmd As New Button
                 cmd.Name = "cmdButton" & (i + 1)

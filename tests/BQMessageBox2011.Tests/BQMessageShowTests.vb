@@ -28,4 +28,20 @@ Public Class BQMessageShowTests
         Assert.Equal(DialogResult.Retry, r)
     End Sub
 
+    <Fact>
+    Public Sub ALongMessageWrapsAboveTheButtons()
+        Dim lbl As Label = Nothing, cmd As Button = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   lbl = f.Controls.OfType(Of Label)().First()
+                                   cmd = f.Controls.OfType(Of Button)().First()
+                                   t.Stop() : cmd.PerformClick() : Exit Sub
+                               Next
+                           End Sub
+        t.Start()
+        BQMessageShow.Show(String.Join(" ", Enumerable.Repeat("The statement and the cleared balance differ.", 8)), "Reconcile", BQMessageShow.BQButtonType.OK, BQMessageShow.BQIconType.BQInformation, BQMessageShow.BQDefaultSelectedButton.BQFirstButton)
+        Assert.True(lbl.Height >= 3 * lbl.Font.Height AndAlso lbl.Width <= 400 AndAlso lbl.Bottom <= cmd.Top)
+    End Sub
+
 End Class
