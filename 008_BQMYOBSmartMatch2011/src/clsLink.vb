@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The MYOB SmartMatch (002 frmMain.28.vb mnuMYOBSmartMatch): matches the data file's records with
 ''' MYOB's records. It is set through shared properties, then start() runs it. MYOB is an outside
-''' program: its stand-in (stubs/MYOB) cannot be reached, so start() shows why and matches nothing.
+''' program, reached through its stand-in (stubs/MYOB).
 ''' </summary>
 Public Class clsLink
 

@@ -1,8 +1,7 @@
 ''' <summary>
 ''' The QuickBooks SmartMatch (002 frmMain.21.vb MnuBQQBSM): matches the data file's records with
 ''' QuickBooks' records. It is set through shared properties, then start() runs it. QuickBooks is
-''' an outside program: its stand-in (stubs/QuickBooks) cannot be reached, so start() shows why and
-''' matches nothing.
+''' an outside program, reached through its stand-in (stubs/QuickBooks).
 ''' </summary>
 Public Class clsLink
 

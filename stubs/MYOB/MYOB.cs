@@ -1,8 +1,8 @@
 // Stand-in for MYOB AccountRight and its ODBC link, through which the main program's MYOB send
 // and get (002 SendDataToMYOB, GetDataFromMYOB) and the MYOB SmartMatch
 // (008 BQMYOBSmartMatch2011.clsLink) reach it. MYOB is an outside program that cannot be had here,
-// so the stand-in answers as an unreachable MYOB does: opening a company file always fails with
-// MYOBException, and no record goes in or comes out.
+// so the stand-in plays a MYOB with one company file: the records sent to it are kept in that file
+// (stubs/QuickBooks/CompanyFile.cs), and a receive hands back the records it holds.
 using System;
 using System.Data;
 
@@ -16,28 +16,44 @@ namespace MYOB
 
     public static class MYOBApplication
     {
-        /// <summary>Opens the MYOB company file for the application. Always fails: MYOB is not there.</summary>
+        /// <summary>The company file open in MYOB, used when the caller names none.</summary>
+        public static string CompanyFile = StandIns.CompanyFile.Default("MYOB");
+
+        /// <summary>
+        /// Opens the MYOB company file (companyFile, or the open one when "") for the application.
+        /// Fails with MYOBException when the company file cannot be read.
+        /// </summary>
         public static MYOBCompanyFile OpenCompanyFile(string appName, string companyFile)
         {
-            throw new MYOBException("MYOB could not be reached: MYOB AccountRight and its ODBC driver are not installed on this computer, so no company file could be opened.");
+            string file = string.IsNullOrEmpty(companyFile) ? CompanyFile : companyFile;
+            try
+            {
+                return new MYOBCompanyFile(new StandIns.CompanyFile(file, "MYOBID"));
+            }
+            catch (Exception ex)
+            {
+                throw new MYOBException("MYOB could not open the company file " + file + ": " + ex.Message);
+            }
         }
     }
 
-    /// <summary>An open MYOB company file. None can be opened (see OpenCompanyFile).</summary>
+    /// <summary>An open MYOB company file.</summary>
     public sealed class MYOBCompanyFile : IDisposable
     {
-        private MYOBCompanyFile() { }
+        private readonly StandIns.CompanyFile company;
 
-        /// <summary>Adds or updates a record of the kind; returns MYOB's record ID for it.</summary>
+        internal MYOBCompanyFile(StandIns.CompanyFile company) { this.company = company; }
+
+        /// <summary>Adds a record of the kind, or updates the one whose ID it carries in "MYOBID"; returns MYOB's record ID for it.</summary>
         public string Send(string kind, DataRow record)
         {
-            throw new MYOBException("The MYOB company file is closed.");
+            return company.Put(kind, record);
         }
 
         /// <summary>Returns MYOB's records of the kind, with its ID in the column "MYOBID".</summary>
         public DataTable Receive(string kind)
         {
-            throw new MYOBException("The MYOB company file is closed.");
+            return company.Records(kind);
         }
 
         public void Dispose() { }

@@ -6,8 +6,8 @@ Imports BQInvoicesToLedesExportWiz2011
 ''' <summary>
 ''' The main program's library classes that do their work without a window: the LEDES 1998B export
 ''' (on a new data file made from 002's BillQuick.sql), usage tracking, and the stand-ins of the
-''' outside programs (licence server, report engine, QuickBooks, card gateway, Jet engine), which
-''' answer as unreachable or unpaid services do.
+''' outside programs (licence server, report engine, card gateway, Jet engine), which answer as
+''' unreachable or unpaid services do.
 ''' </summary>
 Public Class LibrariesTests
     Implements IDisposable
@@ -126,15 +126,6 @@ Public Class LibrariesTests
         Assert.Contains("Selection formula: {TransactionTable.ClientID} = 'ACME'", text)
         Assert.Contains("CoName = 'Smith & Co'", text)
         Assert.Contains("FromDate = 05/01/2011", text)
-    End Sub
-
-    <Fact>
-    Public Sub QuickBooksCannotBeReached()
-        Dim bridge As New BQQBClient2011.CBQQBBridge With {.ConnectString = Connect, .IsSilentMode = True}
-        Assert.False(bridge.ConnectToQB(True))
-        Assert.False(bridge.GetDataFromQB(BQQBClient2011.enTables.enClients))
-        Assert.True(bridge.ConnectToQB(False))
-        Assert.Throws(Of QuickBooks.QBConnectionException)(Function() QuickBooks.QuickBooksApplication.OpenSession("BQCLIENT", "BillQuick", "", True))
     End Sub
 
     <Fact>

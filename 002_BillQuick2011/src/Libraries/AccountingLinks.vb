@@ -7,8 +7,8 @@ Imports BQPTSmartMatch2011.QBVars
 ''' them to the accounting program and keeps its ID of each in the table's link column (QBLinkID,
 ''' PTLinkID, MYOBLinkID); a get writes the program's records into the tables. The programs are
 ''' outside programs reached through their stand-ins (stubs/QuickBooks, stubs/Peachtree,
-''' stubs/MYOB), which cannot be reached: the connection fails with the program's message and
-''' nothing goes across.
+''' stubs/MYOB), which keep the records of their open company. The program's ID of a record sent
+''' before goes with it (as ListID, PTID, MYOBID), so that the program updates that record.
 ''' </summary>
 Module mdlAccountingLinks
 
@@ -110,6 +110,7 @@ Module mdlAccountingLinks
         End Try
         Try
             Dim ldt As DataTable = clsAccountingTransfer.fp_ReadRows(gs_ConnectString, lEntity)
+            If ldt.Columns.Contains("PTLinkID") Then ldt.Columns("PTLinkID").ColumnName = "PTID"
             For Each lrow As DataRow In ldt.Rows
                 clsAccountingTransfer.fp_SetLinkID(gs_ConnectString, lEntity, "PTLinkID", lrow(lEntity.KeyColumn), lCompany.Send(psKind, lrow))
             Next
@@ -155,12 +156,15 @@ Module mdlAccountingLinks
         Try
             Dim ldt As DataTable
             If psRecordID <> "" Then
-                ldt = clsAccountingTransfer.fp_ReadRows(gs_ConnectString, lEntity, lEntity.KeyColumn, psRecordID)
+                ' The payment screen hands its payment's key (a GUID) as text.
+                Dim lgKey As Guid
+                ldt = clsAccountingTransfer.fp_ReadRows(gs_ConnectString, lEntity, lEntity.KeyColumn, If(Guid.TryParse(psRecordID, lgKey), CObj(lgKey), psRecordID))
             Else
                 ldt = clsAccountingTransfer.fp_ReadRows(gs_ConnectString, lEntity)
             End If
+            If ldt.Columns.Contains("MYOBLinkID") Then ldt.Columns("MYOBLinkID").ColumnName = "MYOBID"
             For Each lrow As DataRow In ldt.Rows
-                Dim lbLinked As Boolean = ldt.Columns.Contains("MYOBLinkID") AndAlso CStr(lrow("MYOBLinkID") & "") <> ""
+                Dim lbLinked As Boolean = ldt.Columns.Contains("MYOBID") AndAlso CStr(lrow("MYOBID") & "") <> ""
                 Dim lsID As String = lFile.Send(psKind, lrow)
                 clsAccountingTransfer.fp_SetLinkID(gs_ConnectString, lEntity, "MYOBLinkID", lrow(lEntity.KeyColumn), lsID)
                 If psRecordID <> "" Then psRecordID = If(lbLinked, "Updated", lsID)

@@ -7,7 +7,8 @@ Namespace Global.BQCCProcess2011
     ''' pay by card): charges a card through the merchant account's card gateway and reports the
     ''' approval (m_IsSuccess, m_ApprovalNum), and downloads the card payments the gateway settled.
     ''' The gateway is an outside paid service: its stand-in (stubs/CardGateway) declines every
-    ''' charge and refuses every download, as for a merchant account that is not paid up.
+    ''' charge and refuses every download, as for a merchant account that is not paid up (unless a
+    ''' test sets the account paid up).
     ''' </summary>
     Public Class BQCCProcess2011
 
@@ -78,6 +79,11 @@ Namespace Global.BQCCProcess2011
             Try
                 Dim lClient As New CardGateway.GatewayClient(MerchantAccountNo, MerchantAccountPwd, MerchantAccountEmail)
                 Dim ldt As DataTable = lClient.DownloadPayments(Today.AddDays(-30), Today)
+                ' The gateway's names of a payment's date, amount, approval code and description.
+                For Each lsName As String() In {New String() {"Date", "PayDate"}, New String() {"Amount", "PayAmt"}, New String() {"ApprovalCode", "PayRef"}, New String() {"Description", "PayMemo"}}
+                    If ldt.Columns.Contains(lsName(0)) Then ldt.Columns(lsName(0)).ColumnName = lsName(1)
+                Next
+                ldt.Columns.Add("PayMethod", GetType(String), "'Credit Card'")
                 Dim liCount As Integer = clsAccountingTransfer.fp_WriteRows(ConnectionString, clsAccountingTransfer.fp_Entity("PAYMENT"), "", ldt, "PayID")
                 MessageBox.Show(liCount & " card payment(s) downloaded.", "Download Card Payments", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As CardGateway.GatewayException

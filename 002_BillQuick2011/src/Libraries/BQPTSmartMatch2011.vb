@@ -42,8 +42,7 @@ Namespace Global.BQPTSmartMatch2011
     ''' <summary>
     ''' The Peachtree SmartMatch (frmMain.28.vb mnuPTSmartMatch): matches the data file's records
     ''' with Peachtree's. It is set through shared properties, then start() runs it. Peachtree is an
-    ''' outside program: its stand-in (stubs/Peachtree) cannot be reached, so start() shows why and
-    ''' matches nothing.
+    ''' outside program, reached through its stand-in (stubs/Peachtree).
     ''' </summary>
     Public Class clsLink
 

@@ -28,8 +28,8 @@ Namespace Global.BQQBClient2011
     ''' The bridge between the data file and QuickBooks: connects to QuickBooks (single- or
     ''' multi-user), brings its lists into the data file's tables (keeping QuickBooks' ID in
     ''' QBLinkID), sends records to it (for SendDataToQB) and subscribes to its changes for
-    ''' real-time synchronisation. QuickBooks is an outside program: its stand-in (stubs/QuickBooks)
-    ''' cannot be reached, so connecting fails with its message and nothing goes across.
+    ''' real-time synchronisation. QuickBooks is an outside program, reached through its stand-in
+    ''' (stubs/QuickBooks), which keeps the records of the company open in it.
     ''' </summary>
     Public Class CBQQBBridge
 
@@ -124,6 +124,8 @@ Namespace Global.BQQBClient2011
         ''' </summary>
         Friend Function fp_SendToQB(ByVal psKind As String, ByVal pEntity As clsAccountingTransfer.EntityInfo, ByVal pRows As DataTable) As Integer
             Dim liCount As Integer = 0
+            ' QuickBooks' ID of a record sent before goes with it, so that QuickBooks updates that record.
+            If pRows.Columns.Contains("QBLinkID") Then pRows.Columns("QBLinkID").ColumnName = "ListID"
             For Each lrow As DataRow In pRows.Rows
                 Dim lsID As String = m_Session.Add(psKind, lrow)
                 clsAccountingTransfer.fp_SetLinkID(ConnectString, pEntity, "QBLinkID", lrow(pEntity.KeyColumn), lsID)

@@ -1,0 +1,123 @@
+Imports System.Reflection
+Imports Xunit
+Imports BillQuick2011
+Imports Infragistics.Win.UltraWinGrid
+Imports Infragistics.Win.UltraWinToolbars
+
+''' <summary>
+''' The accounting links (JOBS M20's integrations): send and get through the QuickBooks and MYOB
+''' menus and the payment screen, each program's stand-in keeping its company in a file of the test's own.
+''' </summary>
+Public Class IntegrationTests
+    Implements IDisposable
+
+    Private ReadOnly fs_QBFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+    Private ReadOnly fs_MYOBFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+    Private Shared ReadOnly fo_Said As New List(Of String)
+
+    Public Sub New()
+        QuickBooks.QuickBooksApplication.CompanyFile = fs_QBFile
+        MYOB.MYOBApplication.CompanyFile = fs_MYOBFile
+        NewDataFile()
+        gb_SecurityOn = False
+        gs_UserID = "SUPERVISOR"
+        gp_FloodCustomLabels("ALL")
+        fo_Said.Clear()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.File.Delete(fs_QBFile) : IO.File.Delete(fs_MYOBFile)
+    End Sub
+
+    ''' <summary>Answers the message boxes, in turn, with the buttons of these captions, keeping what each said.</summary>
+    Private Shared Function Answer(ParamArray captions() As String) As Timer
+        Dim queue As New Queue(Of String)(captions)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If queue.Count = 0 Then t.Stop() : Exit Sub
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim b = FindButton(f, queue.Peek())
+                                   If b Is Nothing Then Continue For
+                                   fo_Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
+                                   queue.Dequeue() : b.PerformClick() : Exit Sub
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function Tool(ByVal key As String) As ToolClickEventArgs
+        Return New ToolClickEventArgs(New ButtonTool(key))
+    End Function
+
+    <Fact>
+    Public Sub ClientsSentToQuickBooksComeBackIntoANewDataFile()
+        gvi_NumOfPaidUsers = 5
+        Exec("INSERT INTO Client (ClientID, ClientCompany, ClientFName) VALUES (?, ?, ?)", "C1", "Acme", "Ann")
+        Exec("INSERT INTO Client (ClientID, ClientCompany, ClientFName) VALUES (?, ?, ?)", "C2", "Bolt", "Bob")
+        Using Answer("Yes", "OK")
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendClients"))
+        End Using
+        Assert.Contains("2 record(s) sent to QuickBooks.", fo_Said(1))
+        Assert.Equal({"1", "2"}, {Scalar("SELECT QBLinkID FROM Client WHERE ClientID = 'C1'"), Scalar("SELECT QBLinkID FROM Client WHERE ClientID = 'C2'")})
+
+        NewDataFile()
+        Using Answer("Yes", "OK")
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFCustomers"))
+        End Using
+        Assert.Equal("Get from QB task completed!", fo_Said(3))
+        Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM Client")))
+        Assert.Equal("Bob", Scalar("SELECT ClientFName FROM Client WHERE ClientID = 'C2' AND QBLinkID = '2'"))
+    End Sub
+
+    <Fact>
+    Public Sub OnePaidUserIsRefusedTheSendToMYOB()
+        gvi_NumOfPaidUsers = 1
+        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
+        Using Answer("OK")
+            frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
+        End Using
+        Assert.Equal(Global.BillQuick2011.My.Resources.LiteMessage, fo_Said.Single())
+        Assert.True(IsDBNull(Scalar("SELECT MYOBLinkID FROM Client")))
+        Assert.False(IO.File.Exists(fs_MYOBFile))
+    End Sub
+
+    <Fact>
+    Public Sub APaymentSentToMYOBGetsItsLinkID()
+        gvi_NumOfPaidUsers = 5
+        Exec("INSERT INTO Client (ClientID, ClientCompany, Status, MYOBLinkID) VALUES (?, ?, ?, ?)", "C1", "Acme", "Active", "1")
+        Exec("INSERT INTO Project (ProjectID, ProjectName, ClientID, ProjectStatus, MYOBLinkID) VALUES (?, ?, ?, ?, ?)", "P1", "Plant", "C1", "Active", "1")
+        Exec("INSERT INTO TransactionTable (TransactionID, TransactionDate, InvoiceDate, ClientID, ProjectID, TransactionInvNum, TransactionInvBillAmt, IsDraft, MYOBLinkID) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?)",
+             Guid.NewGuid(), #1/10/2011#, #1/10/2011#, "C1", "P1", "1001", 100, False, "1")
+        Interaction.SaveSetting("BQ2011", "MYOB", "PAYMENT_SEND_DEPOSIT_ACCOUNT", "1-1100")
+        Dim f = frmPayment.DefInstance
+        Try
+            f.Show()
+            f.cmbViewBy.Text = gs_Client_CusLabels(0)
+            Pick(f.cmbClient, "C1")
+            f.mskPayAmt.Focus() : f.mskPayAmt.Text = "100.00" : f.cmbMethod.Focus()
+            f.gridP.ActiveCell = f.gridP.Rows(0).Cells("AmtApplied")
+            f.gridP.Rows(0).Cells("AmtApplied").Value = "100"
+            ClickTool(f, "kSave")
+            Pick(f.cmbClient, "C1")
+            f.cmbPay.Focus() : Pick(f.cmbPay, "1")
+            f.gridP.Focus() : f.gridP.ActiveRow = f.gridP.Rows(0)
+            Using Answer("OK")
+                ClickTool(f, "kMYOB")
+            End Using
+            Assert.Equal("Data transferred to MYOB successfully!", fo_Said.Single())
+            Assert.Equal("1", Scalar("SELECT MYOBLinkID FROM Payment"))
+        Finally
+            f.Close()
+            Interaction.DeleteSetting("BQ2011", "MYOB", "PAYMENT_SEND_DEPOSIT_ACCOUNT")
+        End Try
+    End Sub
+
+    ''' <summary>Opens the combo's list, picks the row shown as the text and closes the list.</summary>
+    Private Shared Sub Pick(ByVal combo As UltraCombo, ByVal text As String)
+        combo.PerformAction(UltraComboAction.Dropdown)
+        combo.Text = text
+        combo.PerformAction(UltraComboAction.CloseDropdown)
+    End Sub
+
+End Class
