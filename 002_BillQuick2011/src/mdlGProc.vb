@@ -1782,10 +1782,8 @@ Module mdlGProc
         Try
             Dim ls_File As String = gf_GetRegSetting("BQ2011", "QB", "CompanyFile", "") & ""
             Using lo_Session As QuickBooks.QBSession = QuickBooks.QuickBooksApplication.OpenSession("BQ2011", My.Resources.ApplicationName, ls_File, False)
-                ' The SDK's delete request (late bound: the QuickBooks stand-in offers no delete).
-                Dim lo_SDK As Object = lo_Session
                 Dim la_Kinds() As String = {"Employee", "Vendor", "Customer", "Job", "Account", "Activity", "Expense", "JobExpense", "TimeTracking", "Invoice", "ReceivePayment", "Bill"}
-                lo_SDK.Delete(la_Kinds(Math.Max(0, Math.Min(piEntity, la_Kinds.Length - 1))), psLinkID)
+                lo_Session.Delete(la_Kinds(Math.Max(0, Math.Min(piEntity, la_Kinds.Length - 1))), psLinkID)
             End Using
             Return True
         Catch ex As Exception
