@@ -1,7 +1,8 @@
 // Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
 // Infragistics.Documents.Excel and the grid's Excel exporter: a workbook of plain cells, saved as an
 // XML Spreadsheet 2003 file (which spreadsheet programs open), and an exporter that writes a grid's
-// visible columns (in display order, with their captions) and visible rows to one.
+// visible columns (in display order, with their captions) and visible rows to one, each row of a
+// grid with a child band followed by its child rows.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -96,20 +97,26 @@ namespace Infragistics.Win.UltraWinGrid.ExcelExport
         }
         public void Export(UltraGrid grid, Worksheet sheet)
         {
-            var cols = grid.DisplayLayout.Bands[0].Columns.Where(c => !c.Hidden)
-                .OrderBy(c => { var d = grid.View.ColumnFor(c); return d == null ? c.Index : d.DisplayIndex; }).ToList();
-            var head = sheet.GetRow(0);
-            for (int i = 0; i < cols.Count; i++) head.SetCellValue(i, cols[i].Header.Caption);
-            int r = 1;
-            foreach (var row in grid.Rows)
+            int r = 0;
+            Export(grid, sheet, grid.DisplayLayout.Bands[0], grid.Rows.Where(x => !x.Hidden), 0, ref r);
+        }
+        /// <summary>Writes a band's captions and rows from the column indent; under each row of the first band, its child band's rows one column in.</summary>
+        void Export(UltraGrid grid, Worksheet sheet, UltraGridBand band, IEnumerable<UltraGridRow> rows, int indent, ref int r)
+        {
+            var cols = band.Columns.Where(c => !c.Hidden)
+                .OrderBy(c => { var d = band.Index == 0 ? grid.View.ColumnFor(c) : null; return d == null ? c.Index : d.DisplayIndex; }).ToList();
+            var head = sheet.GetRow(r++);
+            for (int i = 0; i < cols.Count; i++) head.SetCellValue(indent + i, cols[i].Header.Caption);
+            foreach (var row in rows)
             {
-                if (row.Hidden) continue;
                 var x = sheet.GetRow(r++);
                 for (int i = 0; i < cols.Count; i++)
                 {
                     var cell = row.Cells[cols[i]];
-                    x.SetCellValue(i, cols[i].ValueList != null ? (object)cell.Text : cell.Value);
+                    x.SetCellValue(indent + i, cols[i].ValueList != null ? (object)cell.Text : cell.Value);
                 }
+                var children = band.Index == 0 ? grid.ChildRowsOf(row).ToList() : null;
+                if (children != null && children.Count > 0) Export(grid, sheet, grid.DisplayLayout.Bands[1], children, indent + 1, ref r);
             }
         }
     }

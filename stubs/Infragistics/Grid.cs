@@ -14,8 +14,27 @@ using Infragistics.Win.UltraWinEditors;
 
 namespace Infragistics.Win.UltraWinGrid
 {
+    /// <summary>
+    /// A DataGridView bound to a source and member at once. Mono's DataGridView, once its handle is made,
+    /// drops the DataMember when a DataSource is set, and stays hooked to the source's own list when the
+    /// member is set again (a later change there then throws): here both are set with no binding
+    /// context, then bound once.
+    /// </summary>
+    internal class BoundView : DataGridView
+    {
+        bool unbound;
+        public override BindingContext BindingContext { get { return unbound ? null : base.BindingContext; } set { base.BindingContext = value; } }
+        internal void Bind(object source, string member)
+        {
+            DataSource = null;
+            unbound = true;
+            try { DataMember = member; DataSource = source; } finally { unbound = false; }
+            OnBindingContextChanged(EventArgs.Empty);
+        }
+    }
+
     /// <summary>The DataGridView that shows a grid's rows; it calls the grid's draw filter for every cell.</summary>
-    internal class GridView : DataGridView
+    internal class GridView : BoundView
     {
         readonly UltraGridBase owner;
         internal GridView(UltraGridBase owner)
@@ -254,7 +273,7 @@ namespace Infragistics.Win.UltraWinGrid
         // A DataSet table with a relation has a child band, Bands(1) (frmReminder's reminders under
         // their groups): its rows show in a second list under the first, which follows the first's
         // current row (master-detail binding); Selected.Rows are the child rows once one is picked there.
-        internal DataGridView ChildView;
+        internal BoundView ChildView;
         internal bool ChildPicked;
         readonly Dictionary<DataRow, UltraGridRow> childRows = new Dictionary<DataRow, UltraGridRow>();
         internal UltraGridRow ChildRowOf(DataRowView item)
@@ -264,6 +283,14 @@ namespace Infragistics.Win.UltraWinGrid
             r.ListObject = item;
             return r;
         }
+        /// <summary>The child band's rows under a row of the first band (none when there is no child band).</summary>
+        internal IEnumerable<UltraGridRow> ChildRowsOf(UltraGridRow row)
+        {
+            var d = row.ListObject as DataRowView;
+            var rel = d != null && DisplayLayout.Bands.Count > 1 && d.Row.Table.ChildRelations.Count > 0 ? d.Row.Table.ChildRelations[0] : null;
+            return rel == null ? Enumerable.Empty<UltraGridRow>() : d.CreateChildView(rel).Cast<DataRowView>().Select(ChildRowOf).ToList();
+        }
+        internal virtual void ChildDoubleClicked(UltraGridCell cell) { }
         internal DataGridViewRow ChildViewRowFor(UltraGridRow row)
         {
             if (ChildView == null) return null;
@@ -283,16 +310,22 @@ namespace Infragistics.Win.UltraWinGrid
             DisplayLayout.Bands.SetChild(band);
             if (ChildView == null)
             {
-                ChildView = new DataGridView { Dock = DockStyle.Bottom, Height = Math.Max(Height / 2, 150), ReadOnly = true, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
+                ChildView = new BoundView { Dock = DockStyle.Bottom, Height = Math.Max(Height / 2, 150), ReadOnly = true, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
                     SelectionMode = DataGridViewSelectionMode.FullRowSelect, RowHeadersVisible = false, AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill, BackgroundColor = SystemColors.Window };
                 ChildView.CellMouseDown += (s, e) => ChildPicked = true;
                 ChildView.Enter += (s, e) => ChildPicked = true;
                 View.CellMouseDown += (s, e) => ChildPicked = false;
                 ChildView.DataBindingComplete += (s, e) => ApplyChildLayout();
+                ChildView.CellDoubleClick += (s, e) =>
+                {
+                    var item = e.RowIndex < 0 ? null : ChildView.Rows[e.RowIndex].DataBoundItem as DataRowView;
+                    var col = item == null || e.ColumnIndex < 0 ? null : DisplayLayout.Bands[1].Columns.Find(ChildView.Columns[e.ColumnIndex].DataPropertyName);
+                    if (col != null) ChildDoubleClicked(ChildRowOf(item).Cells[col]);
+                };
                 Controls.Add(ChildView);
             }
             ChildView.Visible = true;
-            ChildView.DataSource = ds; ChildView.DataMember = t.TableName + "." + rel.RelationName;
+            ChildView.Bind(ds, t.TableName + "." + rel.RelationName);
         }
         void ApplyChildLayout()
         {
@@ -322,8 +355,7 @@ namespace Infragistics.Win.UltraWinGrid
                 foreach (var c in DisplayLayout.Bands[0].Columns) if (!c.IsBound) View.AddUnbound(c);
                 // The view binds to the source itself, so it shares the form's current row (CurrencyManager).
                 bool direct = source is IList || source is IListSource;
-                View.DataMember = direct ? dataMember : "";
-                View.DataSource = direct ? source : List;
+                View.Bind(direct ? source : List, direct ? dataMember : "");
                 BindChildBand(ds);
                 OnDataBound();
             }
@@ -511,8 +543,13 @@ namespace Infragistics.Win.UltraWinGrid
             base.OnBindingContextChanged(e);
             var bc = BindingContext;
             if (this is UltraDropDownBase || bc == null || View.BindingContext == bc) return;
-            View.BindingContext = bc;
-            if (dataSource != null) Relist();
+            // A grid bound before it is on the form is unbound under its old context first: Mono's
+            // DataGridView stays hooked to the old context's list otherwise (and throws once unbound).
+            object source = View.DataSource; string member = View.DataMember;
+            Quiet = true;
+            try { View.DataSource = null; View.BindingContext = bc; if (source != null) View.Bind(source, member); }
+            finally { Quiet = false; }
+            if (dataSource != null) { Relist(); ApplyFilters(); }
         }
         protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); OnBindingContextChanged(e); }
 
@@ -616,6 +653,13 @@ namespace Infragistics.Win.UltraWinGrid
                 e.Cancel = !ConfirmDelete(rows);
             };
             View.UserDeletedRow += (s, e) => { if (EventManager.AllEventsEnabled) AfterRowsDeleted?.Invoke(this, EventArgs.Empty); };
+        }
+
+        internal override void ChildDoubleClicked(UltraGridCell cell)
+        {
+            if (!EventManager.AllEventsEnabled) return;
+            DoubleClickCell?.Invoke(this, new DoubleClickCellEventArgs(cell));
+            DoubleClickRow?.Invoke(this, new DoubleClickRowEventArgs(cell.Row));
         }
 
         bool ConfirmDelete(UltraGridRow[] rows)

@@ -21,6 +21,12 @@ Public Class ReminderTests
 
     ''' <summary>Opens Reminders as the View menu does and returns the open form.</summary>
     Private Shared Function OpenReminders() As frmReminder
+        Assert.Null(Dialogs(Sub() frmMain.DefInstance.fp_viewReminders()))
+        Return frmReminder.DefInstance
+    End Function
+
+    ''' <summary>Does the action, clicking OK on any message it shows; returns the messages' titles (Nothing when none).</summary>
+    Private Shared Function Dialogs(ByVal act As Action) As String
         Dim seen As String = Nothing
         Using t As New Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()
@@ -31,11 +37,10 @@ Public Class ReminderTests
                                    Next
                                End Sub
             t.Start()
-            frmMain.DefInstance.fp_viewReminders()
+            act()
             Application.DoEvents()
         End Using
-        Assert.Null(seen)
-        Return frmReminder.DefInstance
+        Return seen
     End Function
 
     Private Shared Function FindButton(ByVal c As Control, ByVal caption As String) As Button
@@ -245,28 +250,58 @@ Public Class ReminderTests
     End Sub
 
     <Fact>
-    Public Sub ExportToExcelWritesTheGroupsListed()
+    Public Sub ExportToExcelWritesTheGroupsAndTheirReminders()
         NewCompany()
         Exec("INSERT INTO Project (ProjectID, ProjectStatus, DueDate) VALUES (?, ?, ?)", "P-NEAR", "Active", Today.AddDays(1))
         Dim f = OpenReminders()
         Dim before = New HashSet(Of String)(IO.Directory.GetFiles(IO.Path.GetTempPath(), "frmReminder_*.xls"))
         Try
-            Using t As New Timer With {.Interval = 200}
-                AddHandler t.Tick, Sub()
-                                       For Each d As Form In Application.OpenForms
-                                           If TypeOf d Is frmMain OrElse TypeOf d Is frmReminder Then Continue For
-                                           Dim b = FindButton(d, "OK")
-                                           If b IsNot Nothing Then b.PerformClick() : Exit For
-                                       Next
-                                   End Sub
-                t.Start()
-                ClickTool(f, "kExcel")
-            End Using
+            Dialogs(Sub() ClickTool(f, "kExcel"))
             Dim made = IO.Directory.GetFiles(IO.Path.GetTempPath(), "frmReminder_*.xls").Where(Function(x) Not before.Contains(x)).ToList()
             Assert.Single(made)
-            Assert.Contains("Project Reminders (1)", IO.File.ReadAllText(made(0)))
+            Dim text = IO.File.ReadAllText(made(0))
+            Assert.True(text.IndexOf("Project Reminders (1)") < text.IndexOf("Project P-NEAR is due on."))
             IO.File.Delete(made(0))
         Finally
+            CloseReminders(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RefreshAndViewByRebuildTheOpenList()
+        NewCompany()
+        GetRegistrySettings.gf_SaveRegSetting("BQ2011", "frmReminder", "ViewByPrjEmp", "0")
+        Dim te As Guid = Guid.NewGuid()
+        Exec("INSERT INTO TimeEntry (TEID, EmployeeID, ProjectID, aHours) VALUES (?, ?, ?, ?)", te, "E2", "P1", 2.5)
+        Dim f = OpenReminders()
+        Try
+            Exec("INSERT INTO WorkFlow (LinkedRecordID, EntryType, WorkFlowType, WorkFlowAction, SentTo, LastUpdated) VALUES (?, ?, ?, ?, ?, ?)",
+                 te.ToString("D"), 8, "Manager", 3, "E1", Now)
+            Dim list = f.gridReminder.Controls.OfType(Of DataGridView)().First(Function(v) v.Dock = DockStyle.Fill)
+            Assert.Null(Dialogs(Sub() ClickTool(f, "kRefresh")))
+            Assert.True(Listed(f, "TimeEntry", "P1"))
+            Assert.Null(Dialogs(Sub() ClickTool(f, "kViewByPrjEmp")))
+            Assert.True(Listed(f, "TimeEntry", "E2"))
+            Assert.Equal(Details(f).DataSet.Tables("ReminderSummary").Rows.Count, list.Rows.Count)
+            Assert.True(list.Columns.Count > 0)
+        Finally
+            CloseReminders(f)
+            GetRegistrySettings.gf_SaveRegSetting("BQ2011", "frmReminder", "ViewByPrjEmp", "0")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickingAReminderOpensIt()
+        NewCompany()
+        Exec("INSERT INTO Project (ProjectID, ProjectStatus, DueDate) VALUES (?, ?, ?)", "P-NEAR", "Active", Today.AddDays(1))
+        Dim f = OpenReminders()
+        Try
+            PickReminder(f, "P-NEAR")
+            Dim list = f.gridReminder.Controls.OfType(Of DataGridView)().First(Function(v) v.Dock = DockStyle.Bottom)
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New DataGridViewCellEventArgs(0, list.CurrentCell.RowIndex)})
+            Assert.Contains(frmProject.DefInstance, frmMain.DefInstance.MdiChildren)
+        Finally
+            frmProject.DefInstance.Close()
             CloseReminders(f)
         End Try
     End Sub
