@@ -166,6 +166,9 @@ Partial Class frmPTO
         Dim PopupMenuTool12 As Infragistics.Win.UltraWinToolbars.PopupMenuTool = New Infragistics.Win.UltraWinToolbars.PopupMenuTool("Select")
         Dim ButtonTool59 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kWorkflow")
         Dim ButtonTool60 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kWorkflow")
+        Dim ButtonTool61 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kUnapprove")
+        Dim ButtonTool62 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kUnapprove")
+        Dim ButtonTool63 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kForward")
         Dim Appearance48 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
         Me.frmPTO_Fill_Panel = New System.Windows.Forms.Panel
         Me.Panel3 = New System.Windows.Forms.Panel
@@ -1043,7 +1046,7 @@ Partial Class frmPTO
         Appearance45.Image = My.Resources.Resources.oK
         PopupMenuTool9.SharedPropsInternal.AppearancesSmall.Appearance = Appearance45
         PopupMenuTool9.SharedPropsInternal.Caption = "Action"
-        PopupMenuTool9.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool56, ButtonTool57})
+        PopupMenuTool9.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool56, ButtonTool61, ButtonTool57, ButtonTool63})
         Appearance46.Image = My.Resources.Resources.ForwardMsg
         ButtonTool58.SharedPropsInternal.AppearancesSmall.Appearance = Appearance46
         ButtonTool58.SharedPropsInternal.Caption = "Forward"
@@ -1054,7 +1057,8 @@ Partial Class frmPTO
         Appearance48.Image = My.Resources.Resources.WorkFlow
         ButtonTool60.SharedPropsInternal.AppearancesSmall.Appearance = Appearance48
         ButtonTool60.SharedPropsInternal.Caption = "Workflow"
-        Me.TB.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool32, ButtonTool33, ButtonTool34, ButtonTool35, ButtonTool36, ButtonTool37, ButtonTool38, PopupMenuTool3, StateButtonTool12, StateButtonTool13, PopupMenuTool4, StateButtonTool15, ButtonTool46, StateButtonTool16, PopupMenuTool8, ButtonTool50, ButtonTool51, ButtonTool52, ButtonTool53, ButtonTool54, ButtonTool55, PopupMenuTool9, ButtonTool58, PopupMenuTool10, ButtonTool60})
+        ButtonTool62.SharedPropsInternal.Caption = "&Unapprove"
+        Me.TB.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool32, ButtonTool33, ButtonTool34, ButtonTool35, ButtonTool36, ButtonTool37, ButtonTool38, PopupMenuTool3, StateButtonTool12, StateButtonTool13, PopupMenuTool4, StateButtonTool15, ButtonTool46, StateButtonTool16, PopupMenuTool8, ButtonTool50, ButtonTool51, ButtonTool52, ButtonTool53, ButtonTool54, ButtonTool55, PopupMenuTool9, ButtonTool58, PopupMenuTool10, ButtonTool60, ButtonTool62})
         '
         '_frmPTO_Toolbars_Dock_Area_Left
         '

@@ -174,6 +174,21 @@ Partial Public Class frmTasks
         ' binding can be longer.
         txtSubject.MaxLength = 255
 
+        AddHandler f_dsToDo.Tables("ToDoTable").RowChanged, AddressOf fp_UnchangedRow
+
+    End Sub
+
+    ''' <summary>
+    ''' Mono's bindings write each bound control's value back whenever it is validated (at a focus
+    ''' change and at closing), changed or not, so a row was left Modified with its values as read
+    ''' and the save prompts came without an edit: such a row is set back to unchanged.
+    ''' </summary>
+    Private Sub fp_UnchangedRow(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+        If e.Action <> DataRowAction.Change OrElse e.Row.RowState <> DataRowState.Modified Then Exit Sub
+        For Each lo_Col As DataColumn In e.Row.Table.Columns
+            If Not Object.Equals(e.Row(lo_Col, DataRowVersion.Original), e.Row(lo_Col)) Then Exit Sub
+        Next
+        e.Row.AcceptChanges()
     End Sub
 
 

@@ -78,7 +78,7 @@ Public Class PTOAndTasksTests
     End Function
 
     <Fact>
-    Public Sub PTORequestAddedApprovedAndDeleted()
+    Public Sub PTORequestAddedApprovedUnapprovedAndDeleted()
         AsSupervisor()
         Dim f As frmPTO = OpenPTO()
         Dim yes As Timer = Nothing
@@ -92,6 +92,8 @@ Public Class PTOAndTasksTests
             ClickTool(f, "kApprove")
             Assert.Equal(2L, CLng(Scalar("SELECT ApprovalStatus FROM PTORequests WHERE EmployeeID = ?", "E1")))
             Assert.Equal("SUPERVISOR", Scalar("SELECT ApprovedBy FROM PTORequests WHERE EmployeeID = ?", "E1"))
+            ClickTool(f, "kUnapprove")
+            Assert.Equal(1L, CLng(Scalar("SELECT ApprovalStatus FROM PTORequests WHERE EmployeeID = ?", "E1")))
 
             yes = Answer("Yes")
             ClickTool(f, "kDelete")
@@ -190,11 +192,20 @@ Public Class PTOAndTasksTests
             ClickTool(f, "kDelete")
             Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM ToDoTable WHERE Subject = ?", "two")))
             Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM ToDoTable")))
+            yes.Dispose()
+
+            ' Nothing was edited: closing asks nothing (the timer stops once it answers a prompt).
+            Using no As Timer = ClickWhenShown("No")
+                f.Close()
+                Assert.True(no.Enabled)
+            End Using
         Finally
             If yes IsNot Nothing Then yes.Dispose()
-            Using no As Timer = Answer("No")
-                f.Close()
-            End Using
+            If Not f.IsDisposed Then
+                Using no As Timer = Answer("No")
+                    f.Close()
+                End Using
+            End If
             f.Dispose()
         End Try
 
