@@ -363,7 +363,10 @@ namespace Infragistics.Win.UltraWinGrid
             if (List != null && EventManager.IsEnabled(GridEventIds.InitializeLayout)) InitializeLayout?.Invoke(this, new InitializeLayoutEventArgs(DisplayLayout));
             ApplyChildLayout();
             ApplyLayout();
-            if (EventManager.IsEnabled(GridEventIds.InitializeRow)) foreach (var r in Rows) InitializeRow?.Invoke(this, new InitializeRowEventArgs(r, false));
+            // The rows of both bands, each group's child rows after it.
+            if (EventManager.IsEnabled(GridEventIds.InitializeRow))
+                foreach (var r in Rows) foreach (var x in new[] { r }.Concat(ChildRowsOf(r))) InitializeRow?.Invoke(this, new InitializeRowEventArgs(x, false));
+            ApplyChildLayout();
             ApplyFilters();
         }
 

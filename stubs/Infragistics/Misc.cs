@@ -77,6 +77,8 @@ namespace Infragistics.Win.Misc
             if (drop == null)
             {
                 drop = new ToolStripDropDown { Padding = Padding.Empty };
+                // Mono's drop-down leaves the hosted control at its place on the form, off the drop-down's corner.
+                drop.Opened += (s, e) => PopupControl.Location = Point.Empty;
                 if (!PreferredDropDownSize.IsEmpty) PopupControl.Size = PreferredDropDownSize;
                 drop.Items.Add(new ToolStripControlHost(PopupControl) { Margin = Padding.Empty, Padding = Padding.Empty, AutoSize = false, Size = PopupControl.Size });
             }
