@@ -123,6 +123,15 @@ namespace Infragistics.Win.UltraWinGrid
         protected override void OnCellPainting(DataGridViewCellPaintingEventArgs e)
         {
             base.OnCellPainting(e);
+            if (!e.Handled && e.RowIndex >= 0 && e.ColumnIndex >= 0 && Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn && e.Value != null && !(e.Value is bool) && !(e.Value is CheckState)
+                && !(IsCurrentCellInEditMode && CurrentCell.RowIndex == e.RowIndex && CurrentCell.ColumnIndex == e.ColumnIndex))
+            {
+                // Mono ticks a check box only for a Boolean value: a Yes/No number (-1 or 1) is drawn here as its truth.
+                e.Paint(e.ClipBounds, e.PaintParts & ~DataGridViewPaintParts.ContentForeground);
+                bool on = !(e.Value is DBNull) && Convert.ToDecimal(e.Value) != 0;
+                CheckBoxRenderer.DrawCheckBox(e.Graphics, new Point(e.CellBounds.X + (e.CellBounds.Width - 13) / 2, e.CellBounds.Y + (e.CellBounds.Height - 13) / 2), on ? System.Windows.Forms.VisualStyles.CheckBoxState.CheckedNormal : System.Windows.Forms.VisualStyles.CheckBoxState.UncheckedNormal);
+                e.Handled = true;
+            }
             var filter = owner.DrawFilter;
             if (e.Handled || filter == null || e.RowIndex < 0 || e.ColumnIndex < 0) return;
             var el = new CellUIElement(owner, UltraCell(e.RowIndex, e.ColumnIndex), e.CellBounds);
@@ -625,6 +634,17 @@ namespace Infragistics.Win.UltraWinGrid
                 }
                 if (On(GridEventIds.AfterCellUpdate)) AfterCellUpdate?.Invoke(this, new CellEventArgs(c));
             };
+            // Mono's check box only marks its click as an edit in progress, and toggles a Yes/No number
+            // (-1 or 1) as if it were unticked: the click is written at once, a number as its opposite.
+            View.CellContentClick += (s, e) =>
+            {
+                var box = View.CurrentCell as DataGridViewCheckBoxCell;
+                if (box == null || !View.IsCurrentCellInEditMode) return;
+                if (box.Value == null || box.Value is bool || box.Value is CheckState) { View.CommitEdit(DataGridViewDataErrorContexts.Commit); return; }
+                bool on = !(box.Value is DBNull) && Convert.ToDecimal(box.Value) != 0;
+                View.CancelEdit(); View.EndEdit();
+                box.Value = Convert.ChangeType(on ? box.FalseValue ?? 0 : box.TrueValue ?? 1, Nullable.GetUnderlyingType(box.ValueType) ?? box.ValueType);
+            };
             View.CurrentCellDirtyStateChanged += (s, e) =>
             {
                 if (!View.IsCurrentCellDirty || View.CurrentCell == null) return;
@@ -1042,6 +1062,8 @@ namespace Infragistics.Win.UltraWinGrid
             box.SetBounds(3, Math.Max((Height - box.PreferredHeight) / 2, 1), Math.Max(x - 4, 1), box.PreferredHeight);
         }
         protected override void OnResize(EventArgs e) { base.OnResize(e); LayoutParts(); }
+        // Mono's autoscale moves the parts after a resize; placing them again on layout keeps the button in the combo.
+        protected override void OnLayout(LayoutEventArgs e) { base.OnLayout(e); LayoutParts(); }
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);
