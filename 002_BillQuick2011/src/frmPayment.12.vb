@@ -36,15 +36,16 @@ Partial Public Class frmPayment
                 fs_WhereVoid(2) = " WHERE TransactionArchive.TransactionInvNum = '" & cmbInv.Text.Replace("'", "''") & "' "
 
             End If
-            strSql = fs_Select(2) & fs_From(2) & fs_Where(2) & fs_Orderby(2)
+            strSql = fs_Select(2) & fs_From(2) & fs_Where(2)
             ' Voided payments come from TransactionArchive and are appended with UNION only when
-            ' the box is checked.
+            ' the box is checked. The order comes after the UNION (it stood before it, where it is
+            ' not valid SQL).
             If chkShowVoid.Checked = True Then
                 strSql = strSql & " UNION "
                 strSql = strSql & fs_SelectVoid(2) & fs_FromVoid(2) & fs_WhereVoid(2)
-                strSql = strSql & ";"
+                strSql = strSql & fs_Orderby(2) & ";"
             Else
-                strSql = strSql & ";"
+                strSql = strSql & fs_Orderby(2) & ";"
             End If
 
             cmdPayment.CommandText = strSql
@@ -246,9 +247,9 @@ Partial Public Class frmPayment
         End If
     End Sub
 
-    Private Sub cmbProj_BeforeDropDown(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbProj.BeforeDropDown
+    Private Sub cmbProj_BeforeDropDown(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbProj.BeforeDropDown, cmbInv.BeforeDropDown, cmbMethod.BeforeDropDown
         ' The drop-down is kept as wide as the combo itself.
-        cmbProj.DropDownWidth = cmbProj.Width
+        sender.DropDownWidth = sender.Width
     End Sub
 
     Private Sub gridP_BeforeColumnChooserDisplayed(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.BeforeColumnChooserDisplayedEventArgs) Handles gridP.BeforeColumnChooserDisplayed

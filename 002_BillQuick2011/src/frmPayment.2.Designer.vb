@@ -133,6 +133,7 @@ Partial Class frmPayment
         Dim ButtonTool49 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kSave")
         Dim ButtonTool50 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kRefresh")
         Dim ButtonTool51 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kClose")
+        Dim ButtonTool52 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kNew")
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPayment))
         Me.chkShowVoid = New System.Windows.Forms.CheckBox
         Me.cmdCC = New System.Windows.Forms.Button
@@ -1042,7 +1043,7 @@ Partial Class frmPayment
         PopupMenuTool1.InstanceProps.IsFirstInGroup = True
         PopupMenuTool2.InstanceProps.IsFirstInGroup = True
         ButtonTool27.InstanceProps.IsFirstInGroup = True
-        UltraToolbar2.NonInheritedTools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool25, ButtonTool26, PopupMenuTool1, PopupMenuTool2, ButtonTool27, ButtonTool28, ButtonTool29, ButtonTool30, ButtonTool31})
+        UltraToolbar2.NonInheritedTools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool25, ButtonTool26, PopupMenuTool1, PopupMenuTool2, ButtonTool27, ButtonTool52, ButtonTool28, ButtonTool29, ButtonTool30, ButtonTool31})
         UltraToolbar2.Settings.AllowDockLeft = Infragistics.Win.DefaultableBoolean.[False]
         UltraToolbar2.Settings.AllowDockRight = Infragistics.Win.DefaultableBoolean.[False]
         UltraToolbar2.Settings.AllowFloating = Infragistics.Win.DefaultableBoolean.[False]

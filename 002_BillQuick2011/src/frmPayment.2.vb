@@ -21,7 +21,9 @@ Partial Public Class frmPayment
         ls_SQLString = "SELECT TransactionTable.TransactionInvNum, Payment.ClientID, Payment.PayDate, "
         ls_SQLString = ls_SQLString & "Payment.PayAmt, Payment.PayMethod, Payment.PayRef, Payment.PayMemo, "
         ls_SQLString = ls_SQLString & "Payment.PayRetainer, TransactionTable.ProjectID, Payment.PayID, TransactionTable.TransactionPayAmtApplied "
-        fs_Select(2) = ls_SQLString
+        ' Kept to itself: fs_Select(2) is the first half of fp_viewByInvoice's UNION with the
+        ' voided payments, which has two columns (IsVoid, Linked) more than this select.
+        Dim ls_Select As String = ls_SQLString
 
         ls_SQLString = "FROM Payment INNER JOIN TransactionTable ON Payment.PayID = TransactionTable.PayID "
         fs_From(2) = ls_SQLString
@@ -48,7 +50,7 @@ Partial Public Class frmPayment
         End Select
 
         ' Drop the dataset's Schema and table before it's filled again.
-        ls_SQLString = fs_Select(2) & fs_From(2) & fs_Where(2) & fs_Orderby(2) & ";"
+        ls_SQLString = ls_Select & fs_From(2) & fs_Where(2) & fs_Orderby(2) & ";"
         f_ObjCmd.CommandText = ls_SQLString
         f_daPayment.SelectCommand = f_ObjCmd
 

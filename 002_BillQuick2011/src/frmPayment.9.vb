@@ -191,7 +191,9 @@ Partial Public Class frmPayment
 
             Else
 
-                strSQL = "SELECT TransactionTable.TransactionInvNum, Payment.ClientID, Payment.PayDate, "
+                ' IsVoid added: fs_Select(2) is also the first half of fp_viewByInvoice's UNION with
+                ' the voided payments, which has one column more without it.
+                strSQL = "SELECT '0' AS IsVoid,TransactionTable.TransactionInvNum, Payment.ClientID, Payment.PayDate, "
                 strSQL = strSQL & "Payment.PayAmt, Payment.PayMethod, Payment.PayRef, Payment.PayMemo, "
                 strSQL = strSQL & "Payment.PayRetainer, TransactionTable.ProjectID, Payment.PayID, TransactionTable.TransactionPayAmtApplied "
 

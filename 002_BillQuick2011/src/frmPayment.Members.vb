@@ -56,9 +56,8 @@ Partial Public Class frmPayment
             End If
             fs_From(2) = "FROM Payment INNER JOIN TransactionTable ON Payment.PayID = TransactionTable.PayID "
             fs_Where(2) = String.Empty
-            ' fp_viewByInvoice puts this before its UNION with the voided payments, where an ORDER BY
-            ' may not stand, so it starts empty.
-            fs_Orderby(2) = String.Empty
+            ' The payments in date order, as the lists with voided payments order them (after the UNION).
+            fs_Orderby(2) = " ORDER BY PayDate"
             fs_SelectVoid(2) = "SELECT '1' AS IsVoid,TransactionArchive.TransactionInvNum, PaymentArchive.ClientID, PaymentArchive.PayDate, " &
                                "PaymentArchive.PayAmt, PaymentArchive.PayMethod, PaymentArchive.PayRef, PaymentArchive.PayMemo, " &
                                "PaymentArchive.PayRetainer, TransactionArchive.ProjectID, PaymentArchive.PayID, TransactionArchive.TransactionPayAmtApplied,0 as Linked "
@@ -316,19 +315,24 @@ Partial Public Class frmPayment
             gp_ShowConfirmMessage("Payment Deleted Successfully!", True, True)
 
             ' The previous payments of the current view, without the deleted one.
-            Select Case cmbViewBy.Text.Trim
-                Case gs_Project_CusLabels(0)
-                    fp_viewByProjects()
-                Case "Invoice", "Reference No"
-                    fp_viewByInvoice()
-                Case Else
-                    fp_viewByClients()
-            End Select
+            fp_ViewPayments()
             cmbPay.Text = ""
             cmdCancel_Click()
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, False)
         End Try
+    End Sub
+
+    ''' <summary>Lists the previous payments of the current view.</summary>
+    Private Sub fp_ViewPayments()
+        Select Case cmbViewBy.Text.Trim
+            Case gs_Project_CusLabels(0)
+                fp_viewByProjects()
+            Case "Invoice", "Reference No"
+                fp_viewByInvoice()
+            Case Else
+                fp_viewByClients()
+        End Select
     End Sub
 
     ''' <summary>The Auto Fit tool: columns fill the grid's width; it and Best Fit exclude each other.</summary>
@@ -395,6 +399,80 @@ Partial Public Class frmPayment
     Private Sub cmbPay_AfterCloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPay.AfterCloseUp
         If cmbPay.Text = "" OrElse cmbPay.SelectedRow Is Nothing Then Exit Sub
         fp_GetPayInfo((cmbPay.SelectedRow.Cells("IsVoid").Value & "") = "1")
+        fs_GotFocus = cmbPay.Text
+    End Sub
+
+    ''' <summary>
+    ''' Entering the Previous Payments list: it is listed again for the view, so that payments saved
+    ''' since show in it.
+    ''' </summary>
+    Private Sub cmbPay_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPay.Enter
+        fp_ViewPayments()
+        fs_GotFocus = cmbPay.Text
+    End Sub
+
+    ''' <summary>A payment typed rather than picked (its number or its PayID) is shown on leaving the list.</summary>
+    Private Sub cmbPay_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPay.Leave
+        If cmbPay.Text = "" OrElse cmbPay.Text = fs_GotFocus Then Exit Sub
+        ' The typed entry, trimmed, picks its row of the list.
+        cmbPay.Text = cmbPay.Text.Trim
+        fp_GetPayInfo(cmbPay.SelectedRow IsNot Nothing AndAlso (cmbPay.SelectedRow.Cells("IsVoid").Value & "") = "1")
+    End Sub
+
+    ''' <summary>Entering the project: the one an unknown entry reverts to.</summary>
+    Private Sub cmbProj_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbProj.Enter
+        fs_LastProjID = cmbProj.Text.Trim
+    End Sub
+
+    ''' <summary>A project typed rather than picked is taken as picked, and its invoices listed.</summary>
+    Private Sub cmbProj_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbProj.Validating
+        If cmbProj.Text.Trim = fs_LastProjID Then Exit Sub
+        cmbProj_AfterCloseUp(sender, e)
+        cmdRefresh_Click(False)
+    End Sub
+
+    ''' <summary>Entering the amount selects it, so that typing replaces it.</summary>
+    Private Sub mskPayAmt_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskPayAmt.Enter
+        mskPayAmt.SelectAll()
+    End Sub
+
+    ''' <summary>The amount box takes only digits, the decimal separator and a minus sign.</summary>
+    Private Sub mskPayAmt_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles mskPayAmt.KeyPress
+        e.Handled = Not (Char.IsDigit(e.KeyChar) OrElse Char.IsControl(e.KeyChar) OrElse e.KeyChar = "-"c OrElse e.KeyChar = fl_DecimalSymbol)
+    End Sub
+
+    ''' <summary>
+    ''' The lists' columns: the custom labels and plain captions; the keys and memos hidden. The
+    ''' method list shows its one column without a header.
+    ''' </summary>
+    Private Sub cmbALL_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) _
+            Handles cmbClient.InitializeLayout, cmbProj.InitializeLayout, cmbInv.InitializeLayout, cmbPay.InitializeLayout, cmbMethod.InitializeLayout
+        gp_SetColorScheme(sender, False, False, True, True, 10, 0)
+        With e.Layout.Bands(0)
+            .ColHeadersVisible = sender IsNot cmbMethod
+            For Each lo_Col As Infragistics.Win.UltraWinGrid.UltraGridColumn In .Columns
+                Select Case lo_Col.Key
+                    Case "ClientMemo", "EmployeeID", "PayID", "PayRetainer", "IsVoid", "Linked" : lo_Col.Hidden = True
+                    Case "ClientID", "ClntID" : lo_Col.Header.Caption = gs_Client_CusLabels(0) & " ID"
+                    Case "ProjectID", "InvProjectID" : lo_Col.Header.Caption = gs_Project_CusLabels(0) & " ID"
+                    Case "TransactionInvNum" : lo_Col.Header.Caption = "Invoice #"
+                    Case "PaymentID" : lo_Col.Header.Caption = "#"
+                    Case "ClientCompany" : lo_Col.Header.Caption = "Company"
+                    Case "ClientFName" : lo_Col.Header.Caption = "First Name"
+                    Case "ClientLName" : lo_Col.Header.Caption = "Last Name"
+                    Case "ProjectName" : lo_Col.Header.Caption = "Name"
+                    Case "ProjectStatus" : lo_Col.Header.Caption = "Status"
+                    Case "PayDate", "InvDate" : lo_Col.Header.Caption = "Date"
+                    Case "PayAmt" : lo_Col.Header.Caption = "Amount"
+                    Case "PayMethod" : lo_Col.Header.Caption = "Method"
+                    Case "PayRef", "ReferenceNo" : lo_Col.Header.Caption = "Reference"
+                    Case "PayMemo" : lo_Col.Header.Caption = "Memo"
+                    Case "AmtBilled" : lo_Col.Header.Caption = "Billed"
+                    Case "AmtApplied" : lo_Col.Header.Caption = "Paid"
+                    Case "TransactionPayAmtApplied" : lo_Col.Header.Caption = "Applied"
+                End Select
+            Next
+        End With
     End Sub
 
     ''' <summary>
