@@ -321,9 +321,9 @@ namespace Infragistics.Win.UltraWinGrid
                 DisplayLayout.Bands[0].Columns.Sync(List == null ? null : ListBindingHelper.GetListItemProperties(List));
                 foreach (var c in DisplayLayout.Bands[0].Columns) if (!c.IsBound) View.AddUnbound(c);
                 // The view binds to the source itself, so it shares the form's current row (CurrencyManager).
-                bool direct = source is IList || source is IListSource;
+                bool direct = dataSource is IList || dataSource is IListSource;
                 View.DataMember = direct ? dataMember : "";
-                View.DataSource = direct ? source : List;
+                View.DataSource = direct ? dataSource : List;
                 BindChildBand(ds);
                 OnDataBound();
             }
