@@ -5,8 +5,7 @@ Imports Infragistics.Win.UltraWinGrid
 ''' <summary>The payment screen (JOBS M9): receive a payment, apply it to invoices, save, void, delete.</summary>
 Public Class PaymentTests
 
-    ''' <summary>Clicks the button with the caption in the first dialog that shows it.</summary>
-    ' The caption of the last dialog answered.
+    ''' <summary>Clicks the button with the caption in the first dialog that shows it, and keeps the dialog's caption.</summary>
     Private Shared s_LastCaption As String
 
     Private Shared Function ClickWhenShown(ByVal caption As String) As Timer
@@ -19,46 +18,6 @@ Public Class PaymentTests
                            End Sub
         t.Start()
         Return t
-    End Function
-
-    Private Shared Function FindButton(ByVal c As Control, ByVal caption As String) As Button
-        For Each k As Control In c.Controls
-            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = caption Then Return DirectCast(k, Button)
-            Dim b = FindButton(k, caption)
-            If b IsNot Nothing Then Return b
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>Clicks the toolbar tool with the key, as the user clicks it on the screen.</summary>
-    Private Shared Sub ClickTool(ByVal c As Control, ByVal key As String)
-        Dim item = FindTool(c, key)
-        Assert.NotNull(item)
-        item.PerformClick()
-    End Sub
-
-    Private Shared Function FindTool(ByVal c As Control, ByVal key As String) As ToolStripItem
-        If TypeOf c Is ToolStrip Then
-            Dim i = FindItem(DirectCast(c, ToolStrip).Items, key)
-            If i IsNot Nothing Then Return i
-        End If
-        For Each k As Control In c.Controls
-            Dim i = FindTool(k, key)
-            If i IsNot Nothing Then Return i
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function FindItem(ByVal items As ToolStripItemCollection, ByVal key As String) As ToolStripItem
-        For Each i As ToolStripItem In items
-            Dim tool = TryCast(i.Tag, Infragistics.Win.UltraWinToolbars.ToolBase)
-            If tool IsNot Nothing AndAlso tool.Key = key Then Return i
-            If TypeOf i Is ToolStripDropDownItem Then
-                Dim d = FindItem(DirectCast(i, ToolStripDropDownItem).DropDownItems, key)
-                If d IsNot Nothing Then Return d
-            End If
-        Next
-        Return Nothing
     End Function
 
     ''' <summary>A new data file with client C1, its project P1 and three open invoices of 100 each; supervisor, security off.</summary>
@@ -125,17 +84,18 @@ Public Class PaymentTests
         End Try
     End Sub
 
-    ''' <summary>Saves a payment of 150 applied 100 to 1001 and 50 to 1002, and lists it under the client.</summary>
+    ''' <summary>Saves a new payment of 150 applied 100 to 1001 and 50 to 1002.</summary>
     Private Shared Sub SavePayment(ByVal f As frmPayment)
+        ClickTool(f, "kNew")
         EnterAmount(f, "150.00")
         Apply(f, "1001", "100")
         Apply(f, "1002", "50")
         ClickTool(f, "kSave")
     End Sub
 
-    ''' <summary>Picks the first payment of the Previous Payments list, as the user does.</summary>
+    ''' <summary>Picks the first payment of the Previous Payments list (listed again on entering it), as the user does.</summary>
     Private Shared Sub PickPayment(ByVal f As frmPayment)
-        Pick(f.cmbClient, "C1")
+        f.cmbPay.Focus()
         Pick(f.cmbPay, "1")
     End Sub
 
@@ -184,10 +144,13 @@ Public Class PaymentTests
         Dim f = OpenForClient()
         Try
             SavePayment(f)
-            PickPayment(f)
+            Dim t = ClickWhenShown("OK")
+            ' The payment's number typed rather than picked, then the list left.
+            f.cmbPay.Focus()
+            f.cmbPay.Text = "1"
+            f.cmbMethod.Focus()
             Assert.Equal(150.0, CDbl(f.mskPayAmt.Text))
             ClickWhenShown("Yes")
-            Dim t = ClickWhenShown("OK")
             ClickTool(f, "kDelete")
             t.Stop()
             Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Payment")))
@@ -214,6 +177,28 @@ Public Class PaymentTests
             Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM PaymentArchive")))
             Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM TransactionArchive")))
             Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM TransactionTable WHERE PayID IS NOT NULL")))
+            ' Voided payments listed by invoice.
+            f.chkShowVoid.Checked = True
+            f.cmbViewBy.SelectedIndex = 2
+            t = ClickWhenShown("OK")
+            Pick(f.cmbInv, "1001")
+            t.Stop()
+            Assert.Equal("1", f.f_PayComboTable.Rows(0)("IsVoid"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATypedProjectIsTakenAsPicked()
+        NewBooks()
+        Dim f = OpenForClient()
+        Try
+            f.cmbProj.Focus()
+            f.cmbProj.Text = "P1"
+            f.cmbMethod.Focus()
+            Assert.Equal("Plant", f.lblProjName.Text)
+            Assert.Equal(3, f.gridP.Rows.Count)
         Finally
             f.Close()
         End Try
