@@ -245,7 +245,7 @@ Partial Class frmPayment
         Me.Label5.BackColor = System.Drawing.Color.Transparent
         Me.Label5.Location = New System.Drawing.Point(368, 146)
         Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(107, 12)
+        Me.Label5.Size = New System.Drawing.Size(107, 14)
         Me.Label5.TabIndex = 707
         Me.Label5.Text = "Previous Payments:"
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -255,7 +255,7 @@ Partial Class frmPayment
         Me.Label10.BackColor = System.Drawing.Color.Transparent
         Me.Label10.Location = New System.Drawing.Point(130, 146)
         Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(60, 12)
+        Me.Label10.Size = New System.Drawing.Size(60, 14)
         Me.Label10.TabIndex = 706
         Me.Label10.Text = "Memo:"
         Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -298,7 +298,7 @@ Partial Class frmPayment
         Me.lblPR.BackColor = System.Drawing.Color.Transparent
         Me.lblPR.Location = New System.Drawing.Point(370, 196)
         Me.lblPR.Name = "lblPR"
-        Me.lblPR.Size = New System.Drawing.Size(286, 12)
+        Me.lblPR.Size = New System.Drawing.Size(286, 14)
         Me.lblPR.TabIndex = 722
         Me.lblPR.Text = "Project Retainer Available:"
         Me.lblPR.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -419,7 +419,7 @@ Partial Class frmPayment
         Me.Label6.BackColor = System.Drawing.Color.Transparent
         Me.Label6.Location = New System.Drawing.Point(12, 96)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(44, 12)
+        Me.Label6.Size = New System.Drawing.Size(44, 14)
         Me.Label6.TabIndex = 701
         Me.Label6.Text = "Date:"
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -439,7 +439,7 @@ Partial Class frmPayment
         Me.Label7.BackColor = System.Drawing.Color.Transparent
         Me.Label7.Location = New System.Drawing.Point(130, 96)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(92, 12)
+        Me.Label7.Size = New System.Drawing.Size(92, 14)
         Me.Label7.TabIndex = 704
         Me.Label7.Text = "Pay Method:"
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -460,7 +460,7 @@ Partial Class frmPayment
         Me.Label8.BackColor = System.Drawing.Color.Transparent
         Me.Label8.Location = New System.Drawing.Point(368, 96)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(120, 12)
+        Me.Label8.Size = New System.Drawing.Size(120, 14)
         Me.Label8.TabIndex = 705
         Me.Label8.Text = "Amount:"
         Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -502,7 +502,7 @@ Partial Class frmPayment
         Me.Label9.BackColor = System.Drawing.Color.Transparent
         Me.Label9.Location = New System.Drawing.Point(12, 146)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(76, 12)
+        Me.Label9.Size = New System.Drawing.Size(76, 14)
         Me.Label9.TabIndex = 702
         Me.Label9.Text = "Reference:"
         Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
