@@ -558,6 +558,8 @@ namespace Infragistics.Win.UltraWinGrid
                 var v = row.Grid.View;
                 var c = v.CellFor(this);
                 if (c != null && v.IsCurrentCellInEditMode && v.CurrentCell == c && v.EditingControl != null) return v.EditingControl.Text;
+                // A check box being clicked (CellChange): its new state, as the Infragistics cell's text is.
+                if (c is DataGridViewCheckBoxCell && v.CurrentCell == c && v.IsCurrentCellDirty) return Convert.ToString(c.EditedFormattedValue);
                 return Column.TextOf(Value);
             }
         }
