@@ -5,9 +5,10 @@ Imports Infragistics.Win.UltraWinGrid
 ''' <summary>The payment screen (JOBS M9): receive a payment, apply it to invoices, save, void, delete.</summary>
 Public Class PaymentTests
 
-    ''' <summary>Clicks the button with the caption in the first dialog that shows it, and keeps the dialog's caption.</summary>
+    ' The caption of the last dialog answered.
     Private Shared s_LastCaption As String
 
+    ''' <summary>UiHelpers' ClickWhenShown that also keeps the dialog's caption.</summary>
     Private Shared Function ClickWhenShown(ByVal caption As String) As Timer
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
