@@ -12,6 +12,8 @@ export MONO_IOMAP=all
 dotnet build BillQuickSuite.sln -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/xunit.runner.console/*/tools/net48/xunit.console.exe | tail -n 1)
 out=$(mktemp -d)
+# The tests keep their settings (Mono's registry, under $HOME) apart from the user's.
+export HOME="$out"
 pass=0; fail=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   name=$(basename "$dll" .dll)
