@@ -464,7 +464,9 @@ namespace Infragistics.Win.UltraWinToolbars
         public int DockedColumn { get; set; }
         public int DockedRow { get; set; }
         public Size FloatingSize { get; set; }
-        public Point FloatingLocation { get; set; }
+        Point floating;
+        /// <summary>Where a floating toolbar stands, in screen coordinates.</summary>
+        public Point FloatingLocation { get { return floating; } set { floating = value; if (Manager != null) Manager.Arrange(); } }
         public bool ShowInToolbarList { get; set; } = true;
         public DockedPosition DockedPosition { get { return position; } set { position = value; if (Manager != null) Manager.Arrange(); } }
         public bool Visible { get { return visible; } set { visible = value; if (Strip != null) Strip.Visible = value; if (Manager != null) Manager.Arrange(); } }
@@ -697,7 +699,17 @@ namespace Infragistics.Win.UltraWinToolbars
             foreach (var tb in Toolbars.OrderByDescending(t => t.DockedRow).ThenByDescending(t => t.DockedColumn))
             {
                 if (tb.Strip == null) continue;
-                var pos = tb.DockedPosition == DockedPosition.Floating ? DockedPosition.Top : tb.DockedPosition;
+                if (tb.DockedPosition == DockedPosition.Floating)
+                {
+                    // A floating toolbar stands over the container at its floating location (kept inside it).
+                    tb.Strip.Dock = DockStyle.None;
+                    if (tb.Strip.Parent != container) container.Controls.Add(tb.Strip);
+                    var at = container.IsHandleCreated ? container.PointToClient(tb.FloatingLocation) : tb.FloatingLocation;
+                    tb.Strip.Location = new Point(Math.Max(0, Math.Min(at.X, container.ClientSize.Width - tb.Strip.Width)), Math.Max(0, Math.Min(at.Y, container.ClientSize.Height - tb.Strip.Height)));
+                    tb.Strip.BringToFront();
+                    continue;
+                }
+                var pos = tb.DockedPosition;
                 var area = Areas.FirstOrDefault(a => a.DockedPosition == pos && !a.IsDisposed);
                 bool vertical = pos == DockedPosition.Left || pos == DockedPosition.Right;
                 tb.Strip.LayoutStyle = vertical ? ToolStripLayoutStyle.VerticalStackWithOverflow : ToolStripLayoutStyle.HorizontalStackWithOverflow;
