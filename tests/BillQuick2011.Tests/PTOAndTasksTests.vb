@@ -198,6 +198,7 @@ Public Class PTOAndTasksTests
             Using no As Timer = ClickWhenShown("No")
                 f.Close()
                 Assert.True(no.Enabled)
+                Assert.True(f.IsDisposed)
             End Using
         Finally
             If yes IsNot Nothing Then yes.Dispose()
