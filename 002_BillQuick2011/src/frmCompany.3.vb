@@ -252,6 +252,11 @@ Partial Public Class frmCompany
                 'Bind the format object
                 Dim fmServiceTaxFrom As New Binding("Text", dsCompany.Tables("Comp"), "MainServiceTax")
                 Dim fmMainExpenseTaxFrom As New Binding("Text", dsCompany.Tables("Comp"), "MainExpenseTax")
+                ' The rates only show through their bindings; fp_AsssignFieldValues writes them on save.
+                ' (Mono's binding cannot read a blank rate back as a number, and that failed
+                ' validation kept the screen from closing.)
+                fmServiceTaxFrom.DataSourceUpdateMode = DataSourceUpdateMode.Never
+                fmMainExpenseTaxFrom.DataSourceUpdateMode = DataSourceUpdateMode.Never
                 'Bind the controls to their column
                 Me.MainServiceTax.DataBindings.Add(fmServiceTaxFrom)
                 Me.MainExpenseTax.DataBindings.Add(fmMainExpenseTaxFrom)
@@ -347,7 +352,9 @@ Partial Public Class frmCompany
 
         Try
 
-
+            ' Closing validates every box, and under Mono each box's write shows the row again in the
+            ' others: the focused box's edit goes into the row first, or it would be lost.
+            If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.DataBindings.Count > 0 Then Me.ActiveControl.DataBindings(0).WriteValue()
             Me.Close()
 
 

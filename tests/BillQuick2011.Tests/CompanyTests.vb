@@ -58,6 +58,18 @@ Public Class CompanyTests
     End Sub
 
     <Fact>
+    Public Sub CloseAsksAndSavesTheEditWithBlankTaxRates()
+        Dim f = OpenCompany()
+        gi_CompanySec(1) = 1
+        TypeInto(f.txtCoCity, "Springfield")
+        Using t = ClickWhenShown("Yes")
+            ClickTool(f, "kClose")
+        End Using
+        Assert.True(f.IsDisposed)
+        Assert.Equal("Springfield", Scalar("SELECT CoCity FROM Company"))
+    End Sub
+
+    <Fact>
     Public Sub BlankCompanyNameIsRefused()
         Dim f = OpenCompany()
         Try
