@@ -53,19 +53,7 @@ Public Class frmAPBillCCPayment
         If cmbPreviousCCPayments.SelectedRow Is Nothing Then Exit Sub
         Dim lg_ID As New Guid(cmbPreviousCCPayments.SelectedRow.Cells("APTransactionID").Value.ToString)
         Dim ldt_Check As New DataTable, ldt_Lines As New DataTable
-        Using lda As New OleDbDataAdapter("SELECT APTransactionTable.PayeeID, APTransactionTable.TransactionDate, APTransactionTable.TransactionAmount, " & _
-            "APTransactionTable.TransactionMemo, CheckDetails.CheckNumber, CheckDetails.PayeeFullName FROM APTransactionTable " & _
-            "LEFT JOIN CheckDetails ON CheckDetails.CheckID = APTransactionTable.CheckID WHERE APTransactionTable.APTransactionID = ?;", cnGlobal)
-            lda.SelectCommand.Parameters.AddWithValue("ID", lg_ID)
-            lda.Fill(ldt_Check)
-        End Using
-        Using lda As New OleDbDataAdapter("SELECT VendorBill.BillNumber AS [Bill Number], APTransactionDetails.ThisAccountID AS Account, " & _
-            "APTransactionDetails.DebitAmount AS Debit, APTransactionDetails.CreditAmount AS Credit, APTransactionDetails.TransactionMemo AS Memo " & _
-            "FROM APTransactionDetails LEFT JOIN VendorBill ON VendorBill.VendorBillID = APTransactionDetails.VendorBillID " & _
-            "WHERE APTransactionDetails.APTransactionID = ?;", cnGlobal)
-            lda.SelectCommand.Parameters.AddWithValue("ID", lg_ID)
-            lda.Fill(ldt_Lines)
-        End Using
+        frmAPWriteChecks.fp_ReadPayment(lg_ID, ldt_Check, ldt_Lines)
         If ldt_Check.Rows.Count > 0 Then
             With ldt_Check.Rows(0)
                 lblPayment.Text = "Card payment to " & .Item("PayeeID").ToString & _

@@ -69,6 +69,19 @@ Public Class frmAPWriteChecks
         If cmbPreviousChecks.SelectedRow Is Nothing Then Exit Sub
         Dim lg_ID As New Guid(cmbPreviousChecks.SelectedRow.Cells("APTransactionID").Value.ToString)
         Dim ldt_Check As New DataTable, ldt_Lines As New DataTable
+        fp_ReadPayment(lg_ID, ldt_Check, ldt_Lines)
+        If ldt_Check.Rows.Count > 0 Then
+            With ldt_Check.Rows(0)
+                lblCheck.Text = "Check " & .Item("CheckNumber").ToString & " to " & .Item("PayeeID").ToString & " " & .Item("PayeeFullName").ToString & _
+                    ControlChars.NewLine & "Date: " & .Item("TransactionDate").ToString & "   Amount: " & .Item("TransactionAmount").ToString & _
+                    ControlChars.NewLine & .Item("TransactionMemo").ToString
+            End With
+        End If
+        gridLines.DataSource = ldt_Lines
+    End Sub
+
+    ''' <summary>Reads a payment (payee, date, amount, memo, check) and its lines; the card payments' screen shows them too.</summary>
+    Friend Shared Sub fp_ReadPayment(ByVal lg_ID As Guid, ByVal ldt_Check As DataTable, ByVal ldt_Lines As DataTable)
         Using lda As New OleDbDataAdapter("SELECT APTransactionTable.PayeeID, APTransactionTable.TransactionDate, APTransactionTable.TransactionAmount, " & _
             "APTransactionTable.TransactionMemo, CheckDetails.CheckNumber, CheckDetails.PayeeFullName FROM APTransactionTable " & _
             "LEFT JOIN CheckDetails ON CheckDetails.CheckID = APTransactionTable.CheckID WHERE APTransactionTable.APTransactionID = ?;", cnGlobal)
@@ -82,14 +95,6 @@ Public Class frmAPWriteChecks
             lda.SelectCommand.Parameters.AddWithValue("ID", lg_ID)
             lda.Fill(ldt_Lines)
         End Using
-        If ldt_Check.Rows.Count > 0 Then
-            With ldt_Check.Rows(0)
-                lblCheck.Text = "Check " & .Item("CheckNumber").ToString & " to " & .Item("PayeeID").ToString & " " & .Item("PayeeFullName").ToString & _
-                    ControlChars.NewLine & "Date: " & .Item("TransactionDate").ToString & "   Amount: " & .Item("TransactionAmount").ToString & _
-                    ControlChars.NewLine & .Item("TransactionMemo").ToString
-            End With
-        End If
-        gridLines.DataSource = ldt_Lines
     End Sub
 
 End Class
