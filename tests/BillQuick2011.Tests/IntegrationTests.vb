@@ -113,6 +113,25 @@ Public Class IntegrationTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ASecondCardDownloadAddsNoPaymentAgain()
+        gvi_NumOfPaidUsers = 5
+        gs_CCAccountID = "M-1"
+        CardGateway.GatewayClient.MerchantAccountActive = True
+        frmMain.DefInstance.fb_IgnoreToolClick = False
+        Try
+            Dim code = New CardGateway.GatewayClient("M-1", "", "").Charge("Ann", "4111111111111111", "12/30", 40D, "Invoice 1001").ApprovalCode
+            Using Answer("OK", "OK")
+                frmMain.DefInstance.mnuBilling(Nothing, Tool("kDownloadCCPayments"))
+                frmMain.DefInstance.mnuBilling(Nothing, Tool("kDownloadCCPayments"))
+            End Using
+            Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM Payment WHERE PayRef = ?", code)))
+        Finally
+            CardGateway.GatewayClient.MerchantAccountActive = False
+            gs_CCAccountID = ""
+        End Try
+    End Sub
+
     ''' <summary>Opens the combo's list, picks the row shown as the text and closes the list.</summary>
     Private Shared Sub Pick(ByVal combo As UltraCombo, ByVal text As String)
         combo.PerformAction(UltraComboAction.Dropdown)

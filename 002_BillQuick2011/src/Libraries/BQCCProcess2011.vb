@@ -72,7 +72,8 @@ Namespace Global.BQCCProcess2011
 
         ''' <summary>
         ''' Downloads the card payments that the gateway settled in the last 30 days into the
-        ''' data file's payments, and says how many came. psRegApp, psRegKey, psHelpFile: the
+        ''' data file's payments (one per approval code, so a second download adds none again),
+        ''' and says how many came. psRegApp, psRegKey, psHelpFile: the
         ''' caller's registry settings and help file.
         ''' </summary>
         Public Sub DownloadPayments(ByVal psRegApp As String, ByVal psRegKey As String, ByVal psHelpFile As String)
@@ -84,7 +85,7 @@ Namespace Global.BQCCProcess2011
                     If ldt.Columns.Contains(lsName(0)) Then ldt.Columns(lsName(0)).ColumnName = lsName(1)
                 Next
                 ldt.Columns.Add("PayMethod", GetType(String), "'Credit Card'")
-                Dim liCount As Integer = clsAccountingTransfer.fp_WriteRows(ConnectionString, clsAccountingTransfer.fp_Entity("PAYMENT"), "", ldt, "PayID")
+                Dim liCount As Integer = clsAccountingTransfer.fp_WriteRows(ConnectionString, clsAccountingTransfer.fp_Entity("PAYMENT"), "PayRef", ldt, "PayRef")
                 MessageBox.Show(liCount & " card payment(s) downloaded.", "Download Card Payments", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As CardGateway.GatewayException
                 MessageBox.Show(ex.Message, "Download Card Payments", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
