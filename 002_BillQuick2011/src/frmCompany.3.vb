@@ -260,6 +260,12 @@ Partial Public Class frmCompany
                 'Bind the controls to their column
                 Me.MainServiceTax.DataBindings.Add(fmServiceTaxFrom)
                 Me.MainExpenseTax.DataBindings.Add(fmMainExpenseTaxFrom)
+                ' Mono writes every box back when the screen validates them at closing, edited or not
+                ' (a NULL as ""), and each write shows the row again in the boxes not yet written; so
+                ' the boxes write as they change instead.
+                For Each lo_Binding As Binding In Me.BindingContext(dsCompany.Tables("Comp")).Bindings
+                    If lo_Binding.DataSourceUpdateMode = DataSourceUpdateMode.OnValidation Then lo_Binding.DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged
+                Next
                 ' With no company row, Rows(0) throws and the empty Catch ends the method
                 ' silently. The bindings above are kept but no logo is shown.
                 If IsDBNull(dsCompany.Tables("Comp").Rows(0)("CompanyLogo")) = False Then
@@ -352,9 +358,7 @@ Partial Public Class frmCompany
 
         Try
 
-            ' Closing validates every box, and under Mono each box's write shows the row again in the
-            ' others: the focused box's edit goes into the row first, or it would be lost.
-            If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.DataBindings.Count > 0 Then Me.ActiveControl.DataBindings(0).WriteValue()
+
             Me.Close()
 
 
@@ -392,10 +396,6 @@ Partial Public Class frmCompany
         End If
 
 
-
-        ' The focused box's edit goes into the row first (Mono's EndCurrentEdit below does not read
-        ' the control, and the row's change shows the row's values again in the other boxes).
-        If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.DataBindings.Count > 0 Then Me.ActiveControl.DataBindings(0).WriteValue()
 
         Try
         ' A blank tax rate becomes 0 here, because fp_AsssignFieldValues skips blank rates and

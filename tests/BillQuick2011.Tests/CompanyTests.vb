@@ -70,6 +70,24 @@ Public Class CompanyTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheWindowAsksOnlyAfterAnEditAndKeepsTheFocusedOne()
+        Dim f = OpenCompany()
+        gi_CompanySec(1) = 1
+        Using t = ClickWhenShown("Yes")
+            f.Close()
+            Assert.True(t.Enabled)
+        End Using
+        Assert.True(f.IsDisposed)
+        f = frmCompany.DefInstance
+        f.Show()
+        TypeInto(f.txtCoCity, "Springfield")
+        Using t = ClickWhenShown("Yes")
+            f.Close()
+        End Using
+        Assert.Equal("Springfield", Scalar("SELECT CoCity FROM Company"))
+    End Sub
+
+    <Fact>
     Public Sub BlankCompanyNameIsRefused()
         Dim f = OpenCompany()
         Try
