@@ -322,18 +322,7 @@ Partial Public Class frmPTO
         Dim lo_Row As DataRow = ff_ActiveRequest()
         If lo_Row Is Nothing Then Exit Sub
         Dim lo_TC As frmTimeCard = frmTimeCard.DefInstance
-        If lo_TC Is Nothing Then Exit Sub
-        Dim lo_Form As Form = lo_TC
-        frmMain.DefInstance.fp_AssignParent(lo_Form)
-        lo_TC.Show()
-        lo_TC.BringToFront()
-        lo_TC.cmbViewBy.Text = ff_EmpLabel(lo_Row("EmployeeID") & "")
-        lo_TC.cmbEmp.Value = lo_Row("EmployeeID") & ""
-        lo_TC.cmbTimeFrame.Text = "Custom"
-        lo_TC.dateFrom.Text = FormatDateTime(CDate(lo_Row("StartDate")), DateFormat.ShortDate)
-        lo_TC.dateTo.Text = FormatDateTime(CDate(lo_Row("EndDate")), DateFormat.ShortDate)
-        lo_TC.dateTo.Visible = True
-        lo_TC.cmdRefresh_Click()
+        If lo_TC IsNot Nothing Then fp_ShowEntries(lo_TC, lo_TC.cmbTimeFrame, lo_Row)
     End Sub
 
     ''' <summary>Opens the expense log of the active request's employee over the request's dates.</summary>
@@ -341,18 +330,22 @@ Partial Public Class frmPTO
         Dim lo_Row As DataRow = ff_ActiveRequest()
         If lo_Row Is Nothing Then Exit Sub
         Dim lo_EL As frmExpLog = frmExpLog.DefInstance
-        If lo_EL Is Nothing Then Exit Sub
-        Dim lo_Form As Form = lo_EL
+        If lo_EL IsNot Nothing Then fp_ShowEntries(lo_EL, lo_EL.cmbTimeFrame1, lo_Row)
+    End Sub
+
+    ''' <summary>Shows the entry list on the request's employee over the request's dates (a Custom time frame).</summary>
+    Private Sub fp_ShowEntries(ByVal po_List As frmEntryList, ByVal po_TimeFrame As ComboBox, ByVal po_Row As DataRow)
+        Dim lo_Form As Form = po_List
         frmMain.DefInstance.fp_AssignParent(lo_Form)
-        lo_EL.Show()
-        lo_EL.BringToFront()
-        lo_EL.cmbViewBy.Text = ff_EmpLabel(lo_Row("EmployeeID") & "")
-        lo_EL.cmbEmp.Value = lo_Row("EmployeeID") & ""
-        lo_EL.cmbTimeFrame1.Text = "Custom"
-        lo_EL.dateFrom.Text = FormatDateTime(CDate(lo_Row("StartDate")), DateFormat.ShortDate)
-        lo_EL.dateTo.Text = FormatDateTime(CDate(lo_Row("EndDate")), DateFormat.ShortDate)
-        lo_EL.dateTo.Visible = True
-        lo_EL.cmdRefresh_Click()
+        po_List.Show()
+        po_List.BringToFront()
+        po_List.cmbViewBy.Text = ff_EmpLabel(po_Row("EmployeeID") & "")
+        po_List.cmbEmp.Value = po_Row("EmployeeID") & ""
+        po_TimeFrame.Text = "Custom"
+        po_List.dateFrom.Text = FormatDateTime(CDate(po_Row("StartDate")), DateFormat.ShortDate)
+        po_List.dateTo.Text = FormatDateTime(CDate(po_Row("EndDate")), DateFormat.ShortDate)
+        po_List.dateTo.Visible = True
+        po_List.cmdRefresh_Click()
     End Sub
 
 #Region " Helpers of the request actions "
