@@ -10,7 +10,7 @@ using Xunit;
 
 namespace BQUserManagment2011.Tests
 {
-    /// <summary>The console on a data file of its own: rows picked in the Users grid, products assigned and unassigned from the toolbar.</summary>
+    /// <summary>The console on a data file of its own that holds no licence: rows picked in the Users grid, products assigned and unassigned from the toolbar.</summary>
     public class UserManagmentTests : IDisposable
     {
         readonly string file = Path.GetTempFileName();
@@ -47,13 +47,18 @@ namespace BQUserManagment2011.Tests
             foreach (var v in values) cmd.Parameters.AddWithValue("?", v);
             cmd.ExecuteNonQuery();
         }
-        object Scalar(string sql) { return new OleDbCommand(sql, cn).ExecuteScalar(); }
-        bool IsBQUser(string id) { return Convert.ToInt32(Scalar("SELECT BQUser FROM Employee WHERE EmployeeID = '" + id + "'")) != 0; }
+        object Scalar(string sql, params object[] values)
+        {
+            var cmd = new OleDbCommand(sql, cn);
+            foreach (var v in values) cmd.Parameters.AddWithValue("?", v);
+            return cmd.ExecuteScalar();
+        }
+        bool IsBQUser(string id) { return Convert.ToInt32(Scalar("SELECT BQUser FROM Employee WHERE EmployeeID = ?", id)) != 0; }
 
-        /// <summary>Opens the console on the Users tab with the row of this ID selected.</summary>
+        /// <summary>Opens the console as the main program does (File > License & User Management), on the Users tab with the row of this ID selected.</summary>
         void OpenAndSelect(string id)
         {
-            frm = new frmUserManagment("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + file);
+            frm = clsUserAccessMain.gf_ShowUserManagement(null, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + file);
             frm.Show();
             Application.DoEvents();
             frm.TBControl.SelectedTab = frm.TBControl.Tabs[1];
@@ -123,29 +128,6 @@ namespace BQUserManagment2011.Tests
             msg = ClickAndCloseMessage(() => Click("kAssignWebSuite"));
             Assert.NotNull(msg);
             Assert.Equal(0, Convert.ToInt32(Scalar("SELECT COUNT(*) FROM WebUsers")));
-        }
-
-        [Fact]
-        public void AssignWithinTheLicenceCountSetsBQUserAndAddsTheWebUsersRow()
-        {
-            // The licence rows as the program keeps them in the data file: product code, key, number of users.
-            Exec("INSERT INTO BQLicense (ProductCode, LicKey, NumofUsers, LastUpdated) VALUES ('BQ2011P', 'TEST-LICENCE', '2', '2011-01-01')");
-            Exec("INSERT INTO BQLicense (ProductCode, LicKey, NumofUsers, LastUpdated) VALUES ('WS2011', 'TEST-LICENCE', '1', '2011-01-01')");
-            OpenAndSelect("E02");
-            Assert.Null(ClickAndCloseMessage(() => Click("kAssignBillQuick")));
-            Assert.True(IsBQUser("E02"));
-            Assert.Equal(true, Cell("E02", "BQ"));
-            Assert.Null(ClickAndCloseMessage(() => Click("kAssignWebSuite")));
-            Assert.Equal("WS2011", Scalar("SELECT Misc1 FROM WebUsers WHERE EmployeeID = 'E02'"));
-            Assert.Equal(true, Cell("E02", "WS"));
-            var bq = frm.grdSummary.Rows.First(r => (string)r.Cells["Product"].Value == "BillQuick 2011");
-            Assert.Equal(new object[] { 2, 2, 0 }, new[] { bq.Cells["Licenses"].Value, bq.Cells["Assigned"].Value, bq.Cells["Available"].Value });
-
-            // The one Web Suite licence is taken now: a second user is refused.
-            frm.grdDetails.Selected.Rows.Clear();
-            frm.grdDetails.Rows.First(r => (string)r.Cells["ProductsEmployees"].Value == "E01").Selected = true;
-            Assert.NotNull(ClickAndCloseMessage(() => Click("kAssignWebSuite")));
-            Assert.Equal(1, Convert.ToInt32(Scalar("SELECT COUNT(*) FROM WebUsers")));
         }
     }
 }

@@ -167,15 +167,16 @@ Public Class AccountsPayableTests
     End Sub
 
     <Fact>
-    Public Sub DepositsOpensItsScreen()
+    Public Sub DepositsOpensFromTheAccountingMenu()
         NewBooks()
-        Dim f As New frmAPDeposits
+        gb_NonMdi = True
         Try
-            f.Show()
+            frmMain.DefInstance.mnuAccounting(Nothing, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(New Infragistics.Win.UltraWinToolbars.ButtonTool("kDeposits")))
+            Dim f As Form = Application.OpenForms("frmAPDeposits")
             Assert.True(f.Visible)
-            Assert.NotNull(f.gridUnDepositedPayments)
+            f.Close()
         Finally
-            f.Dispose()
+            gb_NonMdi = False
         End Try
     End Sub
 

@@ -132,6 +132,35 @@ Public Class IntegrationTests
         End Try
     End Sub
 
+    ''' <summary>Clicks the menu tool and gives the title of the SmartMatch window it shows, closing it.</summary>
+    Private Shared Function SmartMatchTitle(ByVal click As Action) As String
+        Dim ls_Title As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.Text.EndsWith(" - SmartMatch") Then ls_Title = f.Text : t.Stop() : f.Close() : Exit Sub
+                               Next
+                           End Sub
+        t.Start()
+        click()
+        t.Stop()
+        Return ls_Title
+    End Function
+
+    <Fact>
+    Public Sub SmartMatchOpensOnTheDataFileFromTheMYOBAndQuickBooksMenus()
+        gvi_NumOfPaidUsers = 5
+        gi_QuickBooksSec(4) = 1
+        Try
+            Assert.Equal("BillQuick<->MYOB by " & Global.BillQuick2011.My.Resources.CompanyName & " - SmartMatch",
+                         SmartMatchTitle(Sub() frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSmartMatch"))))
+            Assert.Equal("BillQuick<->QuickBooks by " & Global.BillQuick2011.My.Resources.CompanyName & " - SmartMatch",
+                         SmartMatchTitle(Sub() frmMain.DefInstance.mnuQB(Nothing, Tool("MnuBQQBSM"))))
+        Finally
+            gi_QuickBooksSec(4) = 0
+        End Try
+    End Sub
+
     ''' <summary>Opens the combo's list, picks the row shown as the text and closes the list.</summary>
     Private Shared Sub Pick(ByVal combo As UltraCombo, ByVal text As String)
         combo.PerformAction(UltraComboAction.Dropdown)
