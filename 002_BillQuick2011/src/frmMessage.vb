@@ -1,10 +1,11 @@
 Imports Infragistics.Win.UltraWinGrid
+Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
 ''' The message screen: a message to employees, shown to them when they do the chosen action
 ''' (log in, ...). The reminders (M12, Message) open it for a new message with the reminder's
-''' employees ticked in gridEmployee and named in txtEmp. Sending needs a message table, which
-''' the data file does not have, so the screen only gathers the message.
+''' employees ticked in gridEmployee and named in txtEmp. Save (kSave) writes the message to the
+''' Message table for each ticked employee; gp_CheckForMessages shows it to them.
 ''' </summary>
 Public Class frmMessage
     Inherits System.Windows.Forms.Form
@@ -37,7 +38,8 @@ Public Class frmMessage
     Friend WithEvents gridEmployee As New UltraGrid
     Friend WithEvents txtEmp As New TextBox
     Private WithEvents cmbAction As New ComboBox
-    Private WithEvents txtMessage As New TextBox
+    Friend WithEvents txtMessage As New TextBox
+    Friend WithEvents tbMessage As New UltraToolbarsManager
 
     Public Sub New()
         MyBase.New()
@@ -62,8 +64,40 @@ Public Class frmMessage
         Me.Controls.Add(Me.gridEmployee)
         Me.Controls.Add(Me.txtMessage)
         Me.Controls.Add(lo_Top)
+        Me.ClientSize = New Size(640, 400)
         Me.Name = "frmMessage"
         Me.Text = "Message"
+        Me.tbMessage.DockWithinContainer = Me
+        Me.tbMessage.Tools.Add(New ButtonTool("kSave"))
+        Me.tbMessage.Tools("kSave").SharedProps.Caption = "Save"
+        Me.tbMessage.Toolbars.Add("Message").Tools.AddTool("kSave")
+    End Sub
+
+    Private Sub tbMessage_ToolClick(ByVal sender As Object, ByVal e As ToolClickEventArgs) Handles tbMessage.ToolClick
+        If e.Tool.Key = "kSave" Then fp_SaveMessage()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the message, with its action, for each ticked employee and readies the screen for
+    ''' the next one; with no employee ticked or no text, says so and writes nothing.
+    ''' </summary>
+    Private Sub fp_SaveMessage()
+        Dim ll_To As New List(Of String)
+        For Each lRow As UltraGridRow In gridEmployee.Rows
+            If CBool(lRow.Cells("Selected").Value) Then ll_To.Add(lRow.Cells("EmployeeID").Value.ToString)
+        Next
+        If ll_To.Count = 0 Or txtMessage.Text.Trim = "" Then
+            MsgBox("Tick the employees to send the message to, and type the message.", MsgBoxStyle.Information, My.Resources.ApplicationName)
+            Exit Sub
+        End If
+        Try
+            For Each ls_ID As String In ll_To
+                fi_Execute("INSERT INTO Message (EmployeeID, MessageAction, MessageText, SentBy, SentOn) VALUES (?, ?, ?, ?, ?);", ls_ID, CInt(MessageAction), txtMessage.Text.Trim, gs_UserID, Now)
+            Next
+            fp_ResetToolBar(True)
+        Catch ex As Exception
+            gp_ExceptionHandler(ex, False, False)
+        End Try
     End Sub
 
     ''' <summary>The action the message is shown on.</summary>

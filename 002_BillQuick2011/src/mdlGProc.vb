@@ -42,7 +42,7 @@ Module mdlGProc
         End Using
     End Function
 
-    Private Function fi_Execute(ByVal psSQL As String, ByVal ParamArray paValues() As Object) As Integer
+    Friend Function fi_Execute(ByVal psSQL As String, ByVal ParamArray paValues() As Object) As Integer
         Using lo_Cmd As OleDbCommand = fo_Command(psSQL, paValues)
             Return lo_Cmd.ExecuteNonQuery()
         End Using
@@ -1439,12 +1439,24 @@ Module mdlGProc
     End Sub
 
     ''' <summary>
-    ''' Messages waiting for the user at an action (log in, billing, payments, time off). The data
-    ''' file keeps no messages, so none is shown; the time of the check is kept in g_dtMessages,
-    ''' which the main window's timer compares with.
+    ''' Shows the user, once, the messages (Message table, written by frmMessage) waiting for an
+    ''' action (log in, billing, payments, time off); with a last check (the main window's timer
+    ''' passes g_dtMessages, in UTC) only those sent since. The time of the check is kept in g_dtMessages.
     ''' </summary>
     Public Sub gp_CheckForMessages(ByVal psUserID As String, ByVal peAction As Integer, ByVal pLastCheck As Object)
         g_dtMessages = Now.ToUniversalTime()
+        Dim ls_Text As String = ""
+        Try
+            Dim ldt As DataTable = fdt_Table("SELECT MessageID, SentBy, MessageText FROM Message WHERE EmployeeID=? AND MessageAction=? AND ShownOn IS NULL AND SentOn>=? ORDER BY MessageID;", _
+                                             psUserID, peAction, If(TypeOf pLastCheck Is Date, CDate(pLastCheck).ToLocalTime(), Date.MinValue))
+            For Each ldr As DataRow In ldt.Rows
+                fi_Execute("UPDATE Message SET ShownOn=? WHERE MessageID=?;", Now, ldr("MessageID"))
+                ls_Text &= ldr("SentBy") & ": " & ldr("MessageText") & vbCrLf
+            Next
+        Catch ex As Exception
+            WriteToEventLogFile(psUserID & "~" & Chr(246) & "~Message~" & Chr(246) & "~Check~" & Chr(246) & "~" & ex.Message)
+        End Try
+        If ls_Text <> "" Then MsgBox(ls_Text, MsgBoxStyle.Information, My.Resources.ApplicationName)
     End Sub
 
     ''' <summary>

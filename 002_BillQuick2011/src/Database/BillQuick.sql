@@ -706,3 +706,15 @@ FROM ExpenseLog;
 
 -- The company row the program reads and updates.
 INSERT INTO Company DEFAULT VALUES;
+
+-- Messages to employees (frmMessage): one row per recipient, shown once (ShownOn set) when the
+-- employee does the action (MessageAction: 0 logs in, 1 does billing, 2 requests time off, 3 uses the payment screen).
+CREATE TABLE Message (
+    MessageID INTEGER PRIMARY KEY AUTOINCREMENT,
+    EmployeeID TEXT COLLATE NOCASE,
+    MessageAction INTEGER,
+    MessageText TEXT COLLATE NOCASE,
+    SentBy TEXT COLLATE NOCASE,
+    SentOn DATETIME,
+    ShownOn DATETIME
+);
