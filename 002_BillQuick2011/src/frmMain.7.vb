@@ -73,6 +73,8 @@ Partial Public Class frmMain
 
             'flood the label control arrays with custom label values
             Call mdlGProc.gp_FloodCustomLabels("ALL")
+            fp_SetNavigatorCustomLabels()
+            fp_DisplayCustomLabels()
 
             If Not IsLoaded("frmNavRole", False) Then
                 mnuView(MainMenu, New ToolClickEventArgs(MainMenu.Tools("mnuViewNavigator"), Nothing))

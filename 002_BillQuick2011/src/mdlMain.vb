@@ -52,6 +52,8 @@ Public Module mdlMain
         Try
             If Not (gb_HideFeaturesThatIDontHaveAccess And gs_UserID <> "SUPERVISOR") Then gp_LoadSaveToolbar(lo_Main, True)
             gp_FloodCustomLabels("ALL")
+            lo_Main.fp_SetNavigatorCustomLabels()
+            lo_Main.fp_DisplayCustomLabels()
             If Not lo_Main.IsLoaded("frmNavRole", False) Then
                 lo_Main.mnuView(lo_Main.MainMenu, New ToolClickEventArgs(lo_Main.MainMenu.Tools("mnuViewNavigator"), Nothing))
             End If

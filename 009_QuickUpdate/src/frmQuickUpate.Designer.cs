@@ -227,32 +227,32 @@ namespace QuickUpdate
 				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkBillable.Name), "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
-					chkBillable.Checked = Conversions.ToBoolean(ls_temp);
+					chkBillable.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
 				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkOT.Name), "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
-					chkOT.Checked = Conversions.ToBoolean(ls_temp);
+					chkOT.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
 				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkXT.Name), "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
-					chkXT.Checked = Conversions.ToBoolean(ls_temp);
+					chkXT.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
 				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkFlag1.Name), "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
-					chkFlag1.Checked = Conversions.ToBoolean(ls_temp);
+					chkFlag1.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
 				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkFlag2.Name), "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
-					chkFlag2.Checked = Conversions.ToBoolean(ls_temp);
+					chkFlag2.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
 				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkFlag3.Name), "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
-					chkFlag3.Checked = Conversions.ToBoolean(ls_temp);
+					chkFlag3.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
 
 				Cursor.Current = Cursors.Default;

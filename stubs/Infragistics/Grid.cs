@@ -22,7 +22,7 @@ namespace Infragistics.Win.UltraWinGrid
     /// </summary>
     internal class BoundView : DataGridView
     {
-        bool unbound;
+        internal bool unbound;
         public override BindingContext BindingContext { get { return unbound ? null : base.BindingContext; } set { base.BindingContext = value; } }
         internal void Bind(object source, string member)
         {
@@ -87,12 +87,12 @@ namespace Infragistics.Win.UltraWinGrid
             try
             {
                 if (!visible && CurrentCell != null && CurrentCell.RowIndex == d.Index) CurrentCell = null;
-                var cm = !visible ? owner.Manager : null;
-                if (cm != null) cm.SuspendBinding();
+                // Mono refuses to hide the row at the CurrencyManager's position: with no binding context for now, there is none.
+                unbound = true;
                 d.Visible = visible;
-                if (cm != null) cm.ResumeBinding();
             }
             catch (InvalidOperationException) { }
+            finally { unbound = false; }
         }
 
         /// <summary>Makes the DataGridView column of a check box, button or text column as the column's Style asks.</summary>
@@ -574,6 +574,8 @@ namespace Infragistics.Win.UltraWinGrid
     {
         int lastRow = -1, dirtyRow = -1;
         bool writing;
+        // A new grid's size, as a new DataGridView's.
+        protected override Size DefaultSize { get { return new Size(240, 150); } }
         public UltraGrid()
         {
             View.Dock = DockStyle.Fill;

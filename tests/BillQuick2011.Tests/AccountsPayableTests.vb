@@ -115,6 +115,9 @@ Public Class AccountsPayableTests
             Assert.Equal(150.0, CDbl(Scalar("SELECT SUM(DebitAmount) FROM APTransactionDetails WHERE VendorBillID IS NOT NULL")))
             Assert.Equal(150.0, CDbl(Scalar("SELECT CreditAmount FROM APTransactionDetails WHERE CreditAccountID=?", "1000")))
             Assert.Equal("1", Scalar("SELECT CheckNumber FROM CheckDetails WHERE Amount=150"))
+            ' Refresh lists no paid bill, not even the first (current) row's.
+            ClickTool(f, "kRefresh")
+            Assert.Equal(0, f.gridPayBills.Controls.OfType(Of DataGridView)().First().Rows.GetRowCount(DataGridViewElementStates.Visible))
             ' View Payment on a previous payment by check opens that check in Write Checks.
             f.utcPayBills.Tabs(1).Selected = True
             ClickTool(f, "kViewBill")

@@ -358,6 +358,31 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub FileOpenShowsTheCustomLabelsOnTheMenusAndTheExplorerBar()
+        Dim lo_Main = OpenMain()
+        Try
+            ff_WriteSettings("CUSTOMLABELS", "CLIENT_0", "Customer")
+            PickFile("Open Company", gs_DBDir, "Open")
+            ' SUPERVISOR logs in again, with a blank password.
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of frmLogin)().FirstOrDefault()
+                                   If f Is Nothing OrElse Not f.Visible Then Exit Sub
+                                   t.Stop() : f.txtUserID.Text = "SUPERVISOR" : f.cmdOK.PerformClick()
+                               End Sub
+            t.Start()
+            MenuItem(lo_Main, "mnuFileOpen").PerformClick()
+            Assert.Equal("Customer", lo_Main.MainMenu.Tools("menuClient").SharedProps.Caption)
+            Assert.Equal("Change Customer ID", lo_Main.MainMenu.Tools("mnuChangeClientID").SharedProps.Caption)
+            Assert.Equal("Customer", lo_Main.MainExpBar.GetItemByKey("Client").Text)
+        Finally
+            Microsoft.VisualBasic.Interaction.DeleteSetting("BQ2011", "CUSTOMLABELS")
+            gs_Client_CusLabels(0) = "Client"
+            CloseMain()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BackgroundWorkTakesTheStoredRefreshTimesAndIgnoresFutureOnes()
         Dim lo_Main = OpenMain()
         Try

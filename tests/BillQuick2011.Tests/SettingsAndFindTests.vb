@@ -171,8 +171,13 @@ Public Class SettingsAndFindTests
             Dim list = f.Controls.OfType(Of Infragistics.Win.UltraWinGrid.UltraGrid)().First(Function(g) g IsNot f.gridDetails)
             Assert.True(list.Visible)
             Assert.Equal(2, list.Rows.FilteredInRowCount)
-            list.ActiveRow = list.Rows.GetRowAtVisibleIndex(1)
-            GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {New KeyEventArgs(Keys.Enter)})
+            ' A click on the second match, shown in the list, picks it.
+            Dim v = list.Controls.OfType(Of DataGridView)().First(), i = list.Rows.GetRowAtVisibleIndex(1).Index
+            Assert.True(v.Rows(i).Displayed)
+            Dim r = v.GetCellDisplayRectangle(v.Columns("MergedID").Index, i, False)
+            For Each m In {"OnMouseDown", "OnMouseUp"}
+                GetType(DataGridView).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(v, New Object() {New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)})
+            Next
             Assert.Equal("P201", f.gridDetails.ActiveRow.Cells("ProjectID").Text)
             Assert.False(list.Visible)
         Finally

@@ -138,7 +138,7 @@ public class frmQuickUpateTests
 		frm.optFromCost.Checked = true;
 		frm.txtCost1.Text = "25";
 		frm.chkUseBill.Checked = true;
-		frm.chkBillable.CheckState = CheckState.Checked;
+		frm.chkBillable.CheckState = CheckState.Indeterminate;
 		frm.chkFlag2.CheckState = CheckState.Checked;
 		mdlGproc.fi_dataUpdated = -1;
 		var boxes = WithMessageBoxes(frm.Close);
@@ -166,7 +166,7 @@ public class frmQuickUpateTests
 		Assert.Equal("25", frm.txtCost1.Text);
 		Assert.True(frm.chkUseBill.Checked);
 		Assert.False(frm.chkUseCost.Checked);
-		Assert.True(frm.chkBillable.Checked);
+		Assert.Equal(CheckState.Indeterminate, frm.chkBillable.CheckState);
 		Assert.True(frm.chkFlag2.Checked);
 		Assert.False(frm.chkOT.Checked);
 
