@@ -346,8 +346,8 @@ Partial Public Class frmPayment
     End Sub
 
     ''' <summary>
-    ''' A project picked: its name shows and the payments are listed for it. An unknown project
-    ''' reverts to the one listed before.
+    ''' A project picked: its name shows, its client is the payment's, and the payments are listed
+    ''' for it. An unknown project reverts to the one listed before.
     ''' </summary>
     Private Sub cmbProj_AfterCloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbProj.AfterCloseUp
         f_PaymenTable.Rows.Clear()
@@ -361,6 +361,7 @@ Partial Public Class frmPayment
                 Exit Sub
             End If
             lblProjName.Text = ldrRows(0).Item("ProjectName") & ""
+            cmbClient.Text = ldrRows(0).Item("ClientID") & ""
         End If
         lblPN.Visible = (lblProjName.Text <> "")
         fp_viewByProjects()

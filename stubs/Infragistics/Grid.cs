@@ -877,6 +877,9 @@ namespace Infragistics.Win.UltraWinGrid
             button.FlatAppearance.BorderSize = 0;
             Controls.Add(box); Controls.Add(button);
             popup.Items.Add(new ToolStripControlHost(View) { AutoSize = false, Margin = Padding.Empty, Padding = Padding.Empty });
+            // Mono's Close() leaves the hidden drop-down holding the keyboard (a click only gave it back outside
+            // where the list stood) and its list the focus: both come back to the combo's box on closing.
+            popup.Closed += (s, e) => { typeof(ToolStrip).GetProperty("KeyboardActive", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic)?.SetValue(popup, false); box.Focus(); };
             popup.Closed += (s, e) => { if (EventManager.AllEventsEnabled) AfterCloseUp?.Invoke(this, EventArgs.Empty); };
             // Mono's drop-down leaves the hosted list offset from its corner, which cut off the last rows.
             popup.Opened += (s, e) => View.Location = Point.Empty;

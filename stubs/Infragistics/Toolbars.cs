@@ -326,7 +326,9 @@ namespace Infragistics.Win.UltraWinToolbars
             int w = InstanceProps.Width > 0 ? InstanceProps.Width : SharedProps.Width;
             if (w > 0) c.Size = new Size(w, c.Height);
             c.Text = SharedProps.Text;
-            c.TextChanged += (s, e) =>
+            // The box's own change: Mono raises the item's TextChanged before the box holds a text the code
+            // sets, which read as the user's pick (and undid it).
+            c.ComboBox.TextChanged += (s, e) =>
             {
                 if (c.Text == SharedProps.Text) return;
                 Text = c.Text;
@@ -348,7 +350,7 @@ namespace Infragistics.Win.UltraWinToolbars
             var c = new ToolStripComboBox { Size = new Size(InstanceProps.Width > 0 ? InstanceProps.Width : 140, 21) };
             c.Items.AddRange(FontFamily.Families.Select(f => (object)f.Name).ToArray());
             c.Text = Text;
-            c.TextChanged += (s, e) =>
+            c.ComboBox.TextChanged += (s, e) =>
             {
                 if (c.Text == SharedProps.Text) return;
                 Text = c.Text;

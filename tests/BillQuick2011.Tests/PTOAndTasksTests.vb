@@ -154,6 +154,40 @@ Public Class PTOAndTasksTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PTOMemosAreKeptAndOpeningChangesNoRow()
+        AsSupervisor()
+        Const Memo As String = "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0\fs20 Dentist\par}"
+        Exec("INSERT INTO PTORequests (PTOID, EmployeeID, DateRequested, StartDate, EndDate, TotalHours, RequestMemo, ApprovalStatus, HasLinkedFiles) VALUES (?, ?, ?, ?, ?, 8, ?, 1, 0)",
+             Guid.NewGuid(), "E1", Today, Today, Today, Memo)
+        Dim f As frmPTO = OpenPTO()
+        Try
+            ' Opened, then the grid clicked: no row changes.
+            f.gridPTO.Focus()
+            Application.DoEvents()
+            Assert.Equal(Memo, Scalar("SELECT RequestMemo FROM PTORequests"))
+            Assert.True(IsDBNull(Scalar("SELECT AdminMemo FROM PTORequests")))
+            ' A reason and a reviewer note typed, then the grid clicked: both are kept.
+            f.txtRequestMemo.Focus()
+            f.txtRequestMemo.SelectedText = "Back soon"
+            f.txtAdminMemo.Focus()
+            f.txtAdminMemo.SelectedText = "Approved"
+            f.gridPTO.Focus()
+            Application.DoEvents()
+        Finally
+            f.Close()
+            f.Dispose()
+        End Try
+        f = OpenPTO()
+        Try
+            Assert.Contains("Back soon", f.txtRequestMemo.Text)
+            Assert.Equal("Approved", f.txtAdminMemo.Text.Trim())
+        Finally
+            f.Close()
+            f.Dispose()
+        End Try
+    End Sub
+
     ' Adds a task with this subject through New and Save.
     Private Shared Sub AddTask(ByVal f As frmTasks, ByVal subject As String)
         If f.TB.Tools("kNew").SharedProps.Enabled Then ClickTool(f, "kNew")

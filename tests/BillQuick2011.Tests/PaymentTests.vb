@@ -206,6 +206,28 @@ Public Class PaymentTests
     End Sub
 
     <Fact>
+    Public Sub APaymentByProjectIsTheProjectsClients()
+        NewBooks()
+        Exec("INSERT INTO Client (ClientID, ClientCompany, Status) VALUES (?, ?, ?)", "C2", "Beta", "Active")
+        Exec("INSERT INTO Project (ProjectID, ProjectName, ClientID, ProjectStatus) VALUES (?, ?, ?, ?)", "P2", "Bridge", "C2", "Active")
+        Exec("INSERT INTO TransactionTable (TransactionID, TransactionDate, InvoiceDate, ClientID, ProjectID, TransactionInvNum, TransactionInvBillAmt, IsDraft) VALUES (?, ?, ?, ?, ?, ?, ?, ?)",
+             Guid.NewGuid(), #1/10/2011#, #1/10/2011#, "C2", "P2", "2001", 80, False)
+        Dim f = OpenForClient()
+        Try
+            f.cmbViewBy.SelectedIndex = 1
+            Pick(f.cmbProj, "P2")
+            ' The keyboard is back on the screen, not on the closed list.
+            Assert.True(f.cmbProj.ContainsFocus)
+            EnterAmount(f, "80.00")
+            Apply(f, "2001", "80")
+            ClickTool(f, "kSave")
+            Assert.Equal("C2", Scalar("SELECT ClientID FROM Payment"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnAmountOfZeroIsRefused()
         NewBooks()
         Dim f = OpenForClient()
