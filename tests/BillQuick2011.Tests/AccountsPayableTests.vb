@@ -21,8 +21,7 @@ Public Class AccountsPayableTests
         NewDataFile()
         gb_SecurityOn = False
         gs_UserID = "SUPERVISOR"
-        Exec("INSERT INTO AccountTypeList (AccountTypeID, AccountTypeName) VALUES (?, ?)", 2, "Bank")
-        Exec("INSERT INTO AccountTypeList (AccountTypeID, AccountTypeName) VALUES (?, ?)", 6, "Expense")
+        ' The account types are the new data file's own.
         Exec("INSERT INTO AccountList (AccountID, AccountName, AccountTypeID, OpenBalance) VALUES (?, ?, ?, ?)", "1000", "Checking", 2, 0)
         Exec("INSERT INTO AccountList (AccountID, AccountName, AccountTypeID, OpenBalance) VALUES (?, ?, ?, ?)", "6000", "Supplies", 6, 0)
     End Sub

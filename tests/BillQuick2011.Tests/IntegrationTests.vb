@@ -5,7 +5,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
-''' The accounting links (JOBS M20's integrations): send and get through the QuickBooks and MYOB
+''' The accounting links (JOBS M20's integrations): send and get through the QuickBooks, Peachtree and MYOB
 ''' menus and the payment screen, each program's stand-in keeping its company in a file of the test's own.
 ''' </summary>
 Public Class IntegrationTests
@@ -13,11 +13,13 @@ Public Class IntegrationTests
 
     Private ReadOnly fs_QBFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
     Private ReadOnly fs_MYOBFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+    Private ReadOnly fs_PTFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
     Private Shared ReadOnly fo_Said As New List(Of String)
 
     Public Sub New()
         QuickBooks.QuickBooksApplication.CompanyFile = fs_QBFile
         MYOB.MYOBApplication.CompanyFile = fs_MYOBFile
+        Peachtree.PeachtreeApplication.CompanyFile = fs_PTFile
         NewDataFile()
         gb_SecurityOn = False
         gs_UserID = "SUPERVISOR"
@@ -26,7 +28,7 @@ Public Class IntegrationTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        IO.File.Delete(fs_QBFile) : IO.File.Delete(fs_MYOBFile)
+        IO.File.Delete(fs_QBFile) : IO.File.Delete(fs_MYOBFile) : IO.File.Delete(fs_PTFile)
     End Sub
 
     ''' <summary>Answers the message boxes, in turn, with the buttons of these captions, keeping what each said.</summary>
@@ -68,6 +70,49 @@ Public Class IntegrationTests
         Assert.Equal("Get from QB task completed!", fo_Said(3))
         Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM Client")))
         Assert.Equal("Bob", Scalar("SELECT ClientFName FROM Client WHERE ClientID = 'C2' AND QBLinkID = '2'"))
+    End Sub
+
+    <Fact>
+    Public Sub SendAllToQuickBooksTwiceSendsVendorsAndOnOnce()
+        gvi_NumOfPaidUsers = 5
+        Exec("INSERT INTO Employee (EmployeeID, EmpFName, IsSub) VALUES (?, ?, ?)", "E1", "Eve", False)
+        Exec("INSERT INTO Employee (EmployeeID, EmpFName, IsSub) VALUES (?, ?, ?)", "V1", "Vic", True)
+        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
+        Exec("INSERT INTO Project (ProjectID, ProjectName, ClientID) VALUES (?, ?, ?)", "P1", "Plant", "C1")
+        Exec("INSERT INTO TransactionTable (TransactionID, ClientID, ProjectID, TransactionInvNum) VALUES (?, ?, ?, ?)", Guid.NewGuid(), "C1", "P1", "1001")
+        Using Answer("Yes", "OK", "Yes", "OK")
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendAll"))
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendAll"))
+        End Using
+        Assert.Equal("Send to QB task completed! 5 record(s) sent to QuickBooks.", fo_Said(3))
+        Assert.Equal({"1", "1", "1"}, {Scalar("SELECT QBLinkID FROM Employee WHERE EmployeeID = 'E1'"), Scalar("SELECT QBLinkID FROM Employee WHERE EmployeeID = 'V1'"), Scalar("SELECT QBLinkID FROM TransactionTable")})
+        Using s = QuickBooks.QuickBooksApplication.OpenSession("", "", fs_QBFile, False)
+            Assert.Equal({1, 1}, {s.Query("Employee").Rows.Count, s.Query("Vendor").Rows.Count})
+        End Using
+
+        ' Got back, the employee and the vendor that share QuickBooks' ID 1 stay two records.
+        NewDataFile()
+        Using Answer("Yes", "OK", "Yes", "OK", "OK")
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetVendors"))
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFEmployee"))
+        End Using
+        Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM Employee")))
+        Assert.Equal("V1", Scalar("SELECT EmployeeID FROM Employee WHERE IsSub <> 0"))
+    End Sub
+
+    <Fact>
+    Public Sub ASecondSendOfClientsToPeachtreeUpdatesThem()
+        gvi_NumOfPaidUsers = 5
+        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
+        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C2", "Bolt")
+        Using Answer("OK", "OK")
+            frmMain.DefInstance.mnuPT(Nothing, Tool("mnuSendToPTClients"))
+            frmMain.DefInstance.mnuPT(Nothing, Tool("mnuSendToPTClients"))
+        End Using
+        Using c = Peachtree.PeachtreeApplication.OpenCompany("", fs_PTFile)
+            Assert.Equal(2, c.Receive("Client").Rows.Count)
+        End Using
+        Assert.Equal("2", Scalar("SELECT PTLinkID FROM Client WHERE ClientID = 'C2'"))
     End Sub
 
     <Fact>

@@ -10,7 +10,10 @@ CREATE TABLE AccountList (
     OpenBalance NUMERIC,
     OpenBalanceDate DATETIME,
     IsInActive YESNO,
-    LastUpdated DATETIME
+    LastUpdated DATETIME,
+    QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
+    MYOBLinkID TEXT COLLATE NOCASE
 );
 
 CREATE TABLE AccountTypeList (
@@ -21,7 +24,10 @@ CREATE TABLE AccountTypeList (
 CREATE TABLE Activity (
     ActivityID TEXT COLLATE NOCASE PRIMARY KEY,
     ActivityDescription TEXT COLLATE NOCASE,
-    isInActive YESNO
+    isInActive YESNO,
+    QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
+    MYOBLinkID TEXT COLLATE NOCASE
 );
 
 CREATE TABLE ActivityGroup (
@@ -136,6 +142,7 @@ CREATE TABLE Client (
     CurrencyID GUID,
     MessageOnInvoice TEXT COLLATE NOCASE,
     QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
     MYOBLinkID TEXT COLLATE NOCASE
 );
 
@@ -222,7 +229,10 @@ CREATE TABLE Employee (
     EmpReminderMessage TEXT COLLATE NOCASE,
     ReminderFor TEXT COLLATE NOCASE,
     EmpLoadReminder YESNO,
-    EmpNextImpDate DATETIME
+    EmpNextImpDate DATETIME,
+    QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
+    MYOBLinkID TEXT COLLATE NOCASE
 );
 
 CREATE TABLE EmployeeControl (
@@ -238,7 +248,10 @@ CREATE TABLE EmployeeGroupDetail (
 
 CREATE TABLE Expense (
     ExpID TEXT COLLATE NOCASE PRIMARY KEY,
-    ExpDescription TEXT COLLATE NOCASE
+    ExpDescription TEXT COLLATE NOCASE,
+    QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
+    MYOBLinkID TEXT COLLATE NOCASE
 );
 
 CREATE TABLE ExpenseLog (
@@ -383,6 +396,7 @@ CREATE TABLE Project (
     CurrencyID GUID,
     MessageOnInvoice TEXT COLLATE NOCASE,
     QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
     MYOBLinkID TEXT COLLATE NOCASE
 );
 
@@ -423,7 +437,9 @@ CREATE TABLE PTORequests (
 CREATE TABLE PurchaseOrder (
     POID GUID PRIMARY KEY,
     PONumber TEXT COLLATE NOCASE,
-    VendorID TEXT COLLATE NOCASE
+    VendorID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
+    MYOBLinkID TEXT COLLATE NOCASE
 );
 
 CREATE TABLE Query (
@@ -595,6 +611,7 @@ CREATE TABLE TransactionArchive (
     CurrentMultiplier NUMERIC,
     CurrencyDataFormat TEXT COLLATE NOCASE,
     QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
     MYOBLinkID TEXT COLLATE NOCASE,
     LastUpdated DATETIME
 );
@@ -636,6 +653,7 @@ CREATE TABLE TransactionTable (
     CurrentMultiplier NUMERIC,
     CurrencyDataFormat TEXT COLLATE NOCASE,
     QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE,
     MYOBLinkID TEXT COLLATE NOCASE,
     LastUpdated DATETIME
 );
@@ -646,7 +664,9 @@ CREATE TABLE VendorBill (
     BillNumber TEXT COLLATE NOCASE,
     BillDate DATETIME,
     BillDueDate DATETIME,
-    BillRef TEXT COLLATE NOCASE
+    BillRef TEXT COLLATE NOCASE,
+    QBLinkID TEXT COLLATE NOCASE,
+    PTLinkID TEXT COLLATE NOCASE
 );
 
 CREATE TABLE WebUsers (
@@ -703,6 +723,18 @@ SELECT
     ELMarkup,
     ELBilled
 FROM ExpenseLog;
+
+-- The account types, numbered as the code reads them (the registers' 0 accounts payable,
+-- 1 accounts receivable, 2 bank and 4 credit card; 5, 9 and 13 the other credit-side types the
+-- reconciliation finds; 6 the type of its Reconciliation Discrepancies account; 12 a deposit
+-- account) and named as it tells them apart: income and expense accounts by "Income" and
+-- "Expense" in the name, credit-side ones by "Equity", "Liability", "Payable" and "Credit Card".
+INSERT INTO AccountTypeList (AccountTypeID, AccountTypeName) VALUES
+    (0, 'Accounts Payable'), (1, 'Accounts Receivable'), (2, 'Bank'), (3, 'Cost of Goods Sold'),
+    (4, 'Credit Card'), (5, 'Equity'), (6, 'Expense'), (7, 'Fixed Asset'), (8, 'Income'),
+    (9, 'Long Term Liability'), (10, 'Non-Posting'), (11, 'Other Asset'),
+    (12, 'Other Current Asset'), (13, 'Other Current Liability'), (14, 'Other Expense'),
+    (15, 'Other Income');
 
 -- The company row the program reads and updates.
 INSERT INTO Company DEFAULT VALUES;

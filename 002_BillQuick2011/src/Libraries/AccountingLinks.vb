@@ -219,7 +219,7 @@ Module mdlAccountingLinks
         Try
             Dim liCount As Integer = clsAccountingTransfer.fp_WriteRows(gs_ConnectString, lEntity, psLinkColumn, ldt, psIDColumn)
             Select Case lEntity.Table
-                Case "Employee", "Vendor", "Client", "Project", "Activity"
+                Case "Employee", "Client", "Project", "Activity"
                     gp_UpdateGroupTables("", lEntity.Table, "", True)
                 Case "Expense"
                     gp_UpdateGroupTables("", "Expense", "", True)

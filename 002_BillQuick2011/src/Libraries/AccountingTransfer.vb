@@ -10,17 +10,33 @@ Imports System.Data.OleDb
 ''' </summary>
 Friend NotInheritable Class clsAccountingTransfer
 
-    ''' <summary>A kind of record: its table and key column, and the caption used in messages.</summary>
+    ''' <summary>
+    ''' A kind of record: its table and key column, the caption used in messages, and for the
+    ''' Employee table, which holds employees and vendors, IsSub (True: vendors, False: employees).
+    ''' </summary>
     Friend NotInheritable Class EntityInfo
         Friend ReadOnly Table As String
         Friend ReadOnly KeyColumn As String
         Friend ReadOnly Caption As String
+        Friend ReadOnly IsSub As Object
 
-        Friend Sub New(ByVal psTable As String, ByVal psKeyColumn As String, ByVal psCaption As String)
+        Friend Sub New(ByVal psTable As String, ByVal psKeyColumn As String, ByVal psCaption As String, Optional ByVal pIsSub As Object = Nothing)
             Table = psTable
             KeyColumn = psKeyColumn
             Caption = psCaption
+            IsSub = pIsSub
         End Sub
+
+        ''' <summary>
+        ''' The condition of the table's rows that are of the kind: vendors as Pay Vendor Bills reads
+        ''' them, employees as the employee list does.
+        ''' </summary>
+        Friend ReadOnly Property Where As String
+            Get
+                If IsSub Is Nothing Then Return "1 = 1"
+                Return If(CBool(IsSub), "IsSub <> 0", "IsSub = 0 OR IsSub IS NULL")
+            End Get
+        End Property
     End Class
 
     Private Sub New()
@@ -33,8 +49,8 @@ Friend NotInheritable Class clsAccountingTransfer
     ''' </summary>
     Friend Shared Function fp_Entity(ByVal psKind As String) As EntityInfo
         Select Case UCase(Trim(psKind))
-            Case "EMPLOYEE", "EMPLOYEES" : Return New EntityInfo("Employee", "EmployeeID", "employees")
-            Case "VENDOR", "VENDORS" : Return New EntityInfo("Vendor", "VendorID", "vendors")
+            Case "EMPLOYEE", "EMPLOYEES" : Return New EntityInfo("Employee", "EmployeeID", "employees", False)
+            Case "VENDOR", "VENDORS" : Return New EntityInfo("Employee", "EmployeeID", "vendors", True)
             Case "CLIENT", "CLIENTS", "CUSTOMER" : Return New EntityInfo("Client", "ClientID", "clients")
             Case "PROJECT", "PROJECTS", "JOB" : Return New EntityInfo("Project", "ProjectID", "projects")
             Case "ACTIVITY", "ACTIVITIES" : Return New EntityInfo("Activity", "ActivityID", "activities")
@@ -75,9 +91,9 @@ Friend NotInheritable Class clsAccountingTransfer
                                        Optional ByVal pFilterValue As Object = Nothing) As DataTable
         Dim ldt As New DataTable(pEntity.Table)
         Using lcn As OleDbConnection = fp_Open(psConnect)
-            Dim lcmd As New OleDbCommand("SELECT * FROM " & pEntity.Table, lcn)
+            Dim lcmd As New OleDbCommand("SELECT * FROM " & pEntity.Table & " WHERE (" & pEntity.Where & ")", lcn)
             If psFilterColumn <> "" Then
-                lcmd.CommandText &= " WHERE " & psFilterColumn & " = ?"
+                lcmd.CommandText &= " AND " & psFilterColumn & " = ?"
                 lcmd.Parameters.AddWithValue("?", pFilterValue)
             End If
             Using lda As New OleDbDataAdapter(lcmd)
@@ -115,6 +131,11 @@ Friend NotInheritable Class clsAccountingTransfer
         Using lcn As OleDbConnection = fp_Open(psConnect)
             Dim lcols As DataColumnCollection = fp_Columns(lcn, pEntity.Table)
             Dim lbHasLink As Boolean = lcols.Contains(psLinkColumn)
+            ' A vendor or employee brought back is written as one.
+            If pEntity.IsSub IsNot Nothing Then
+                If pRows.Columns.Contains("IsSub") Then pRows.Columns.Remove("IsSub")
+                pRows.Columns.Add("IsSub", GetType(Boolean), CStr(pEntity.IsSub))
+            End If
 
             For Each lrow As DataRow In pRows.Rows
                 Dim lsID As String = CStr(If(pRows.Columns.Contains(psIDColumn), lrow(psIDColumn), "") & "")
@@ -124,7 +145,7 @@ Friend NotInheritable Class clsAccountingTransfer
                 ' Which record is this: the one already linked to the ID, else the one with the key.
                 Dim lExisting As Object = Nothing
                 If lbHasLink AndAlso lsID <> "" Then
-                    Dim lcmd As New OleDbCommand("SELECT " & pEntity.KeyColumn & " FROM " & pEntity.Table & " WHERE " & psLinkColumn & " = ?", lcn)
+                    Dim lcmd As New OleDbCommand("SELECT " & pEntity.KeyColumn & " FROM " & pEntity.Table & " WHERE " & psLinkColumn & " = ? AND (" & pEntity.Where & ")", lcn)
                     lcmd.Parameters.AddWithValue("?", lsID)
                     lExisting = lcmd.ExecuteScalar()
                 End If
