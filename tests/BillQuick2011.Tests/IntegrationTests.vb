@@ -206,11 +206,4 @@ Public Class IntegrationTests
         End Try
     End Sub
 
-    ''' <summary>Opens the combo's list, picks the row shown as the text and closes the list.</summary>
-    Private Shared Sub Pick(ByVal combo As UltraCombo, ByVal text As String)
-        combo.PerformAction(UltraComboAction.Dropdown)
-        combo.Text = text
-        combo.PerformAction(UltraComboAction.CloseDropdown)
-    End Sub
-
 End Class

@@ -50,15 +50,6 @@ Public Class MainWindowTests
         Return t
     End Function
 
-    Private Shared Iterator Function AllControls(ByVal pParent As Control) As IEnumerable(Of Control)
-        For Each c As Control In pParent.Controls
-            Yield c
-            For Each d In AllControls(c)
-                Yield d
-            Next
-        Next
-    End Function
-
     ''' <summary>The menu or toolbar item that shows the tool of this key, as a user sees it.</summary>
     Private Shared Function MenuItem(ByVal pForm As Form, ByVal pKey As String) As ToolStripItem
         For Each lo_Strip In AllControls(pForm).OfType(Of ToolStrip)()

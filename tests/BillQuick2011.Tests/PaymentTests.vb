@@ -100,13 +100,6 @@ Public Class PaymentTests
         Pick(f.cmbPay, "1")
     End Sub
 
-    ''' <summary>Opens the combo's list, picks the row shown as the text and closes the list.</summary>
-    Private Shared Sub Pick(ByVal combo As UltraCombo, ByVal text As String)
-        combo.PerformAction(UltraComboAction.Dropdown)
-        combo.Text = text
-        combo.PerformAction(UltraComboAction.CloseDropdown)
-    End Sub
-
     <Fact>
     Public Sub ViewByInvoiceShowsThePickedInvoice()
         NewBooks()

@@ -43,15 +43,6 @@ Public Class ReminderTests
         Return seen
     End Function
 
-    Private Shared Function FindButton(ByVal c As Control, ByVal caption As String) As Button
-        For Each k As Control In c.Controls
-            If TypeOf k Is Button AndAlso k.Text.Replace("&", "") = caption Then Return DirectCast(k, Button)
-            Dim b = FindButton(k, caption)
-            If b IsNot Nothing Then Return b
-        Next
-        Return Nothing
-    End Function
-
     Private Shared Function TextOf(ByVal c As Control) As String
         Dim s As String = ""
         For Each k As Control In c.Controls

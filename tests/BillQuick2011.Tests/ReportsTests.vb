@@ -23,15 +23,6 @@ Public Class ReportsTests
         Return ls_Out
     End Function
 
-    Private Shared Iterator Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
-        For Each c As Control In parent.Controls
-            Yield c
-            For Each d In AllControls(c)
-                Yield d
-            Next
-        Next
-    End Function
-
     Private Shared Sub CloseForms(ByVal ParamArray names() As String)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If names.Contains(f.Name) Then f.Close() : f.Dispose()

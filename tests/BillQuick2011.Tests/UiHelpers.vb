@@ -59,4 +59,21 @@ Friend Module UiHelpers
         Return Nothing
     End Function
 
+    ''' <summary>The control and all the controls within it, at every depth.</summary>
+    Friend Iterator Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        For Each c As Control In parent.Controls
+            Yield c
+            For Each d In AllControls(c)
+                Yield d
+            Next
+        Next
+    End Function
+
+    ''' <summary>Opens the combo's list, picks the row shown as the text and closes the list.</summary>
+    Friend Sub Pick(ByVal combo As Infragistics.Win.UltraWinGrid.UltraCombo, ByVal text As String)
+        combo.PerformAction(Infragistics.Win.UltraWinGrid.UltraComboAction.Dropdown)
+        combo.Text = text
+        combo.PerformAction(Infragistics.Win.UltraWinGrid.UltraComboAction.CloseDropdown)
+    End Sub
+
 End Module
