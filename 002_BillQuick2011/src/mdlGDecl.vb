@@ -129,24 +129,6 @@ Public Module mdlGDecl
         ExtendLastColumn = 2
     End Enum
 
-    ''' <summary>What SendDataToQB sends (Payments = 10, as frmPayment passes it).</summary>
-    Public Enum QBENTITY
-        employee
-        vendor
-        Customer
-        job
-        Account
-        Activity
-        ExpenseCode
-        JobExpenseCode
-        TimeEntries
-        Invoices
-        Payments
-        VendorBill
-        Estimates
-        All
-    End Enum
-
     ''' <summary>The moment at which gp_CheckForMessages shows a user's messages.</summary>
     Public Enum MessageActionType
         LOGS_IN

@@ -303,9 +303,15 @@ namespace Infragistics.Win.UltraWinGrid
         /// <summary>Sizes the column to its header and the cells' text.</summary>
         public void PerformAutoResize(PerformAutoSizeType type)
         {
-            var c = band.Layout.Grid.View.ColumnFor(this);
+            var v = band.Layout.Grid.View;
+            var c = v.ColumnFor(this);
             if (c == null) return;
-            c.Width = c.GetPreferredWidth(type == PerformAutoSizeType.VisibleRows ? DataGridViewAutoSizeColumnMode.DisplayedCells : DataGridViewAutoSizeColumnMode.AllCells, true);
+            // Measured here: Mono's preferred width does not fit the cells' text.
+            int w = v.ColumnHeadersVisible ? TextRenderer.MeasureText(c.HeaderText ?? "", v.ColumnHeadersDefaultCellStyle.Font ?? v.Font).Width : 0;
+            foreach (DataGridViewRow r in v.Rows)
+                if (!r.IsNewRow && (type != PerformAutoSizeType.VisibleRows || r.Visible))
+                    w = Math.Max(w, TextRenderer.MeasureText(Convert.ToString(r.Cells[c.Index].FormattedValue), c.InheritedStyle.Font ?? v.Font).Width);
+            c.Width = Math.Max(w + 8, c.MinimumWidth);
             width = c.Width;
         }
         public void PerformAutoResize() { PerformAutoResize(PerformAutoSizeType.AllRowsInBand); }

@@ -116,6 +116,42 @@ Public Class IntegrationTests
     End Sub
 
     <Fact>
+    Public Sub ActivitiesAndExpensesGotFromQuickBooksFillTheirOwnTables()
+        gvi_NumOfPaidUsers = 5
+        Exec("INSERT INTO Activity (ActivityID, ActivityDescription) VALUES (?, ?)", "DESIGN", "Design")
+        Exec("INSERT INTO Expense (ExpID, ExpDescription) VALUES (?, ?)", "MILES", "Mileage")
+        Using Answer("Yes", "OK", "Yes", "OK")
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendActivity"))
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendExpense"))
+        End Using
+
+        NewDataFile()
+        Using Answer("Yes", "OK", "Yes", "OK")
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFActivity"))
+            frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFExpCodes"))
+        End Using
+        Assert.Equal("Get from QB task completed!", fo_Said(7))
+        Assert.Equal({"DESIGN", "MILES"}, {Scalar("SELECT ActivityID FROM Activity"), Scalar("SELECT ExpID FROM Expense")})
+    End Sub
+
+    <Fact>
+    Public Sub AGetFromPeachtreeLeavesTheClientsMYOBLinks()
+        gvi_NumOfPaidUsers = 5
+        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
+        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C2", "Bolt")
+        Using Answer("OK", "OK", "OK", "OK")
+            frmMain.DefInstance.mnuPT(Nothing, Tool("mnuSendToPTClients"))
+            frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
+            frmMain.DefInstance.mnuPT(Nothing, Tool("mnuGetFromPTClients"))
+            frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
+        End Using
+        Using c = MYOB.MYOBApplication.OpenCompanyFile("", fs_MYOBFile)
+            Assert.Equal(2, c.Receive("CLIENT").Rows.Count)
+        End Using
+        Assert.Equal("2", Scalar("SELECT MYOBLinkID FROM Client WHERE ClientID = 'C2'"))
+    End Sub
+
+    <Fact>
     Public Sub OnePaidUserIsRefusedTheSendToMYOB()
         gvi_NumOfPaidUsers = 1
         Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")

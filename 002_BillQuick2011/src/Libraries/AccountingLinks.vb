@@ -13,9 +13,8 @@ Imports BQPTSmartMatch2011.QBVars
 Module mdlAccountingLinks
 
     ''' <summary>
-    ''' Sends the records of a kind (a QBENTITY: the main program's own where it declares one, else
-    ''' BQPTSmartMatch2011.QBVars's, as frmMain.21.vb finds it; All: every kind but estimates) to
-    ''' QuickBooks.
+    ''' Sends the records of a kind (a BQPTSmartMatch2011.QBVars.QBENTITY, as frmMain.21.vb passes
+    ''' it; All: every kind but estimates) to QuickBooks.
     ''' psFilter: a client ID to send only that client's records (the payment screen), "" for all;
     ''' it returns the outcome in words. pbFromScreen: called from a screen, which reports the
     ''' outcome itself; pbSilent: show nothing (real-time synchronisation after a save).

@@ -123,7 +123,8 @@ Friend NotInheritable Class clsAccountingTransfer
     ''' Writes the records that a get brought back (the accounting program's ID of each in the
     ''' column psIDColumn): a record whose ID is already kept in the link column, or whose key is
     ''' already in the table, is updated; any other is added, with a new key where the row brings
-    ''' none. Only the columns that the table has are written. Returns the number of records written.
+    ''' none. Only the columns that the table has are written, and of the link columns only
+    ''' psLinkColumn: the other programs' links stay. Returns the number of records written.
     ''' </summary>
     Friend Shared Function fp_WriteRows(ByVal psConnect As String, ByVal pEntity As EntityInfo, ByVal psLinkColumn As String, _
                                         ByVal pRows As DataTable, ByVal psIDColumn As String) As Integer
@@ -159,7 +160,7 @@ Friend NotInheritable Class clsAccountingTransfer
                 Dim lValues As New List(Of Object)
                 For Each lcol As DataColumn In pRows.Columns
                     If lcols.Contains(lcol.ColumnName) AndAlso String.Compare(lcol.ColumnName, pEntity.KeyColumn, True) <> 0 _
-                       AndAlso String.Compare(lcol.ColumnName, psLinkColumn, True) <> 0 Then
+                       AndAlso Not lcol.ColumnName.EndsWith("LinkID", StringComparison.OrdinalIgnoreCase) Then
                         lNames.Add(lcols(lcol.ColumnName).ColumnName)
                         lValues.Add(lrow(lcol))
                     End If
