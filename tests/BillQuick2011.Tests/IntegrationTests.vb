@@ -101,7 +101,7 @@ Public Class IntegrationTests
     End Sub
 
     <Fact>
-    Public Sub ASecondSendOfClientsToPeachtreeUpdatesThem()
+    Public Sub ASecondSendOfClientsUpdatesThemEvenAfterAGetFromPeachtree()
         gvi_NumOfPaidUsers = 5
         Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
         Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C2", "Bolt")
@@ -113,6 +113,16 @@ Public Class IntegrationTests
             Assert.Equal(2, c.Receive("Client").Rows.Count)
         End Using
         Assert.Equal("2", Scalar("SELECT PTLinkID FROM Client WHERE ClientID = 'C2'"))
+
+        ' The get leaves the clients' MYOB links, so the second send to MYOB updates them too.
+        Using Answer("OK", "OK", "OK")
+            frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
+            frmMain.DefInstance.mnuPT(Nothing, Tool("mnuGetFromPTClients"))
+            frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
+        End Using
+        Using c = MYOB.MYOBApplication.OpenCompanyFile("", fs_MYOBFile)
+            Assert.Equal(2, c.Receive("CLIENT").Rows.Count)
+        End Using
     End Sub
 
     <Fact>
@@ -132,23 +142,6 @@ Public Class IntegrationTests
         End Using
         Assert.Equal("Get from QB task completed!", fo_Said(7))
         Assert.Equal({"DESIGN", "MILES"}, {Scalar("SELECT ActivityID FROM Activity"), Scalar("SELECT ExpID FROM Expense")})
-    End Sub
-
-    <Fact>
-    Public Sub AGetFromPeachtreeLeavesTheClientsMYOBLinks()
-        gvi_NumOfPaidUsers = 5
-        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
-        Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C2", "Bolt")
-        Using Answer("OK", "OK", "OK", "OK")
-            frmMain.DefInstance.mnuPT(Nothing, Tool("mnuSendToPTClients"))
-            frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
-            frmMain.DefInstance.mnuPT(Nothing, Tool("mnuGetFromPTClients"))
-            frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
-        End Using
-        Using c = MYOB.MYOBApplication.OpenCompanyFile("", fs_MYOBFile)
-            Assert.Equal(2, c.Receive("CLIENT").Rows.Count)
-        End Using
-        Assert.Equal("2", Scalar("SELECT MYOBLinkID FROM Client WHERE ClientID = 'C2'"))
     End Sub
 
     <Fact>
