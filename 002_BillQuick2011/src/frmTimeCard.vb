@@ -52,7 +52,7 @@ Public MustInherit Class frmEntryList
         Me.pnlFilter.Controls.AddRange(New Control() {Me.cmbViewBy, Me.cmbEmp, Me.cmbProj, pTimeFrame, Me.dateFrom, Me.dateTo, _
                                                       Me.cmdRefresh, Me.cmdSelAll, Me.cmdSubmit})
         Me.pnlFilter.Dock = DockStyle.Top
-        Me.pnlFilter.Height = 32
+        Me.pnlFilter.AutoSize = True
         pDS.Tables.Add(psDataTable)
         pGrid.DataSource = pDS.Tables(psDataTable)
         pGrid.Dock = DockStyle.Fill

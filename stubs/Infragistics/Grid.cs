@@ -95,6 +95,14 @@ namespace Infragistics.Win.UltraWinGrid
             finally { unbound = false; }
         }
 
+        /// <summary>Enter ends an edit and leaves the current row where it is (a DataGridView's own Enter moves down).</summary>
+        protected override bool ProcessDataGridViewKey(KeyEventArgs e)
+        {
+            if (e.KeyCode != Keys.Enter) return base.ProcessDataGridViewKey(e);
+            EndEdit();
+            return true;
+        }
+
         /// <summary>Makes the DataGridView column of a check box, button or text column as the column's Style asks.</summary>
         internal DataGridViewColumn Kind(UltraGridColumn c, DataGridViewColumn d)
         {

@@ -180,6 +180,14 @@ Public Class SettingsAndFindTests
             Next
             Assert.Equal("P201", f.gridDetails.ActiveRow.Cells("ProjectID").Text)
             Assert.False(list.Visible)
+            ' Enter on the highlighted first match picks that row, not the one below it.
+            TypeInTool(DirectCast(FindTool(f, "kSearch"), ToolStripTextBox), "p2")
+            i = list.Rows.GetRowAtVisibleIndex(0).Index
+            v.CurrentCell = v.Rows(i).Cells("MergedID")
+            For Each m In {"OnKeyDown", "OnKeyUp"}
+                GetType(DataGridView).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(v, New Object() {New KeyEventArgs(Keys.Enter)})
+            Next
+            Assert.Equal("P200", f.gridDetails.ActiveRow.Cells("ProjectID").Text)
         Finally
             CloseScreens()
         End Try
