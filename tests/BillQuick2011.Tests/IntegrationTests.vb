@@ -31,23 +31,6 @@ Public Class IntegrationTests
         IO.File.Delete(fs_QBFile) : IO.File.Delete(fs_MYOBFile) : IO.File.Delete(fs_PTFile)
     End Sub
 
-    ''' <summary>Answers the message boxes, in turn, with the buttons of these captions, keeping what each said.</summary>
-    Private Shared Function Answer(ParamArray captions() As String) As Timer
-        Dim queue As New Queue(Of String)(captions)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               If queue.Count = 0 Then t.Stop() : Exit Sub
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   Dim b = FindButton(f, queue.Peek())
-                                   If b Is Nothing Then Continue For
-                                   fo_Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
-                                   queue.Dequeue() : b.PerformClick() : Exit Sub
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     Private Shared Function Tool(ByVal key As String) As ToolClickEventArgs
         Return New ToolClickEventArgs(New ButtonTool(key))
     End Function
@@ -57,14 +40,14 @@ Public Class IntegrationTests
         gvi_NumOfPaidUsers = 5
         Exec("INSERT INTO Client (ClientID, ClientCompany, ClientFName) VALUES (?, ?, ?)", "C1", "Acme", "Ann")
         Exec("INSERT INTO Client (ClientID, ClientCompany, ClientFName) VALUES (?, ?, ?)", "C2", "Bolt", "Bob")
-        Using Answer("Yes", "OK")
+        Using Answer(fo_Said, "Yes", "OK")
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendClients"))
         End Using
         Assert.Contains("2 record(s) sent to QuickBooks.", fo_Said(1))
         Assert.Equal({"1", "2"}, {Scalar("SELECT QBLinkID FROM Client WHERE ClientID = 'C1'"), Scalar("SELECT QBLinkID FROM Client WHERE ClientID = 'C2'")})
 
         NewDataFile()
-        Using Answer("Yes", "OK")
+        Using Answer(fo_Said, "Yes", "OK")
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFCustomers"))
         End Using
         Assert.Equal("Get from QB task completed!", fo_Said(3))
@@ -80,7 +63,7 @@ Public Class IntegrationTests
         Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
         Exec("INSERT INTO Project (ProjectID, ProjectName, ClientID) VALUES (?, ?, ?)", "P1", "Plant", "C1")
         Exec("INSERT INTO TransactionTable (TransactionID, ClientID, ProjectID, TransactionInvNum) VALUES (?, ?, ?, ?)", Guid.NewGuid(), "C1", "P1", "1001")
-        Using Answer("Yes", "OK", "Yes", "OK")
+        Using Answer(fo_Said, "Yes", "OK", "Yes", "OK")
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendAll"))
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendAll"))
         End Using
@@ -92,7 +75,7 @@ Public Class IntegrationTests
 
         ' Got back, the employee and the vendor that share QuickBooks' ID 1 stay two records.
         NewDataFile()
-        Using Answer("Yes", "OK", "Yes", "OK", "OK")
+        Using Answer(fo_Said, "Yes", "OK", "Yes", "OK", "OK")
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetVendors"))
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFEmployee"))
         End Using
@@ -105,7 +88,7 @@ Public Class IntegrationTests
         gvi_NumOfPaidUsers = 5
         Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
         Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C2", "Bolt")
-        Using Answer("OK", "OK")
+        Using Answer(fo_Said, "OK", "OK")
             frmMain.DefInstance.mnuPT(Nothing, Tool("mnuSendToPTClients"))
             frmMain.DefInstance.mnuPT(Nothing, Tool("mnuSendToPTClients"))
         End Using
@@ -115,7 +98,7 @@ Public Class IntegrationTests
         Assert.Equal("2", Scalar("SELECT PTLinkID FROM Client WHERE ClientID = 'C2'"))
 
         ' The get leaves the clients' MYOB links, so the second send to MYOB updates them too.
-        Using Answer("OK", "OK", "OK")
+        Using Answer(fo_Said, "OK", "OK", "OK")
             frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
             frmMain.DefInstance.mnuPT(Nothing, Tool("mnuGetFromPTClients"))
             frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
@@ -130,13 +113,13 @@ Public Class IntegrationTests
         gvi_NumOfPaidUsers = 5
         Exec("INSERT INTO Activity (ActivityID, ActivityDescription) VALUES (?, ?)", "DESIGN", "Design")
         Exec("INSERT INTO Expense (ExpID, ExpDescription) VALUES (?, ?)", "MILES", "Mileage")
-        Using Answer("Yes", "OK", "Yes", "OK")
+        Using Answer(fo_Said, "Yes", "OK", "Yes", "OK")
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendActivity"))
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBSendExpense"))
         End Using
 
         NewDataFile()
-        Using Answer("Yes", "OK", "Yes", "OK")
+        Using Answer(fo_Said, "Yes", "OK", "Yes", "OK")
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFActivity"))
             frmMain.DefInstance.mnuQB(Nothing, Tool("mnuQBGetFExpCodes"))
         End Using
@@ -148,7 +131,7 @@ Public Class IntegrationTests
     Public Sub OnePaidUserIsRefusedTheSendToMYOB()
         gvi_NumOfPaidUsers = 1
         Exec("INSERT INTO Client (ClientID, ClientCompany) VALUES (?, ?)", "C1", "Acme")
-        Using Answer("OK")
+        Using Answer(fo_Said, "OK")
             frmMain.DefInstance.mnuMYOB(Nothing, Tool("mnuSendToMYOBClients"))
         End Using
         Assert.Equal(Global.BillQuick2011.My.Resources.LiteMessage, fo_Said.Single())
@@ -176,7 +159,7 @@ Public Class IntegrationTests
             Pick(f.cmbClient, "C1")
             f.cmbPay.Focus() : Pick(f.cmbPay, "1")
             f.gridP.Focus() : f.gridP.ActiveRow = f.gridP.Rows(0)
-            Using Answer("OK")
+            Using Answer(fo_Said, "OK")
                 ClickTool(f, "kMYOB")
             End Using
             Assert.Equal("Data transferred to MYOB successfully!", fo_Said.Single())
@@ -195,7 +178,7 @@ Public Class IntegrationTests
         frmMain.DefInstance.fb_IgnoreToolClick = False
         Try
             Dim code = New CardGateway.GatewayClient("M-1", "", "").Charge("Ann", "4111111111111111", "12/30", 40D, "Invoice 1001").ApprovalCode
-            Using Answer("OK", "OK")
+            Using Answer(fo_Said, "OK", "OK")
                 frmMain.DefInstance.mnuBilling(Nothing, Tool("kDownloadCCPayments"))
                 frmMain.DefInstance.mnuBilling(Nothing, Tool("kDownloadCCPayments"))
             End Using

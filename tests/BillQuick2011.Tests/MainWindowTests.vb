@@ -7,29 +7,8 @@ Imports Infragistics.Win.UltraWinToolbars
 ''' <summary>The main window's jobs (JOBS.md M3 to M7): its menus, timers, layout, close and Utilities work.</summary>
 Public Class MainWindowTests
 
-    ''' <summary>Answers the message boxes, in turn, with the buttons of these captions (shortcut marks ignored).</summary>
+    ' What each message box that Answer answered said.
     Private Shared fo_Answered As New List(Of String)
-
-    Private Shared Function Answer(ParamArray captions() As String) As Timer
-        Dim queue As New Queue(Of String)(captions)
-        Dim t As New Timer With {.Interval = 150}
-        AddHandler t.Tick, Sub()
-                               If queue.Count = 0 Then t.Stop() : Exit Sub
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If TypeOf f Is frmMain Then Continue For
-                                   For Each b As Button In f.Controls.OfType(Of Button)()
-                                       If b.Text.Replace("&", "") = queue.Peek() Then
-                                           ' Mono's message box draws its text itself (msgbox_text).
-                                           Dim lo_Text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                           fo_Answered.Add(If(lo_Text Is Nothing, "", CStr(lo_Text.GetValue(f))))
-                                           queue.Dequeue() : b.PerformClick() : Exit Sub
-                                       End If
-                                   Next
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
 
     ''' <summary>Fills the file name of the open file dialog titled pTitle with pFile and presses its pButton.</summary>
     Private Shared Function PickFile(ByVal pTitle As String, ByVal pFile As String, ByVal pButton As String) As Timer
@@ -144,7 +123,7 @@ Public Class MainWindowTests
             Application.OpenForms("frmSplash").Close()
             ' Utilities menu (mnuUtilities): an unlicensed copy is refused Quick Update with the program's own message.
             fo_Answered.Clear()
-            Answer("OK")
+            Answer(fo_Answered, "OK")
             MenuItem(lo_Main, "mnuQuickUpdate").PerformClick()
             Assert.Contains(Global.BillQuick2011.My.Resources.BasicMessage.Trim(), fo_Answered.Single())
             ' Explorer bar: the time and expense navigator.
@@ -164,7 +143,7 @@ Public Class MainWindowTests
             Exec("INSERT INTO TimeEntry (TEID, EmployeeID, TEHours, TEBillStatus, TEBill, TransactionID) VALUES (?, 'E1', 2.5, 'B', 1, ?)", Guid.NewGuid(), lg_Orphan)
             Exec("INSERT INTO TimeEntry (TEID, EmployeeID, TEHours, TEBillStatus, TEBill, TETax1) VALUES (?, 'E1', 1, 'P', -1, 3)", Guid.NewGuid())
 
-            Answer("Yes", "OK")
+            Answer(fo_Answered, "Yes", "OK")
             MenuItem(lo_Main, "mnuSettingsUtilsTime").PerformClick()
 
             ' The orphan link is cleared, the odd status goes back to N, nulls become 0 and a 1 flag -1.
@@ -185,7 +164,7 @@ Public Class MainWindowTests
         Dim lo_Main = OpenMain()
         Try
             Exec("INSERT INTO ExpenseLog (ELID, EmployeeID, ELBilled) VALUES (?, 'E1', 'X')", Guid.NewGuid())
-            Answer("No")
+            Answer(fo_Answered, "No")
             MenuItem(lo_Main, "mnuSettingsUtilsExpense").PerformClick()
             Assert.Equal("X", Scalar("SELECT ELBilled FROM ExpenseLog"))
         Finally
@@ -276,7 +255,7 @@ Public Class MainWindowTests
         Try
             Exec("INSERT INTO Project (ProjectID, ProjectName, ProjectStatus) VALUES ('P1', 'Audit', 'Active')")
             PickFile("Backup", ls_Backup, "Save")
-            Answer("Yes", "OK")
+            Answer(fo_Answered, "Yes", "OK")
             MenuItem(lo_Main, "mnuFileBackup").PerformClick()
             Assert.True(File.Exists(ls_Backup))
             Assert.Equal(File.ReadAllBytes(gs_DBDir).Length, File.ReadAllBytes(ls_Backup).Length)
@@ -298,7 +277,7 @@ Public Class MainWindowTests
             Exec("DELETE FROM Project")
 
             PickFile("Restore", ls_Backup, "Open")
-            Answer("Yes", "OK")
+            Answer(fo_Answered, "Yes", "OK")
             MenuItem(lo_Main, "mnuFileRestore").PerformClick()
             Assert.Equal("Audit", Scalar("SELECT ProjectName FROM Project WHERE ProjectID = 'P1'"))
             Assert.True(File.Exists(gs_DBDir & ".old"))
@@ -314,7 +293,7 @@ Public Class MainWindowTests
         Try
             gs_SkipExitWarn = "0"
             fo_Answered.Clear()
-            Answer("No")
+            Answer(fo_Answered, "No")
             lo_Main.Close()
             Assert.StartsWith("Do you wish to exit", fo_Answered.Single())
             Assert.False(lo_Main.IsDisposed)

@@ -28,6 +28,27 @@ Friend Module UiHelpers
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Answers the message boxes, in turn, with the buttons of these captions (shortcut marks ignored),
+    ''' adding what each said to pSaid (Mono's message box draws its text itself: msgbox_text).
+    ''' </summary>
+    Friend Function Answer(ByVal pSaid As List(Of String), ByVal ParamArray captions() As String) As Timer
+        Dim queue As New Queue(Of String)(captions)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If queue.Count = 0 Then t.Stop() : Exit Sub
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If TypeOf f Is BillQuick2011.frmMain Then Continue For
+                                   Dim b = FindButton(f, queue.Peek())
+                                   If b Is Nothing Then Continue For
+                                   pSaid.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)))
+                                   queue.Dequeue() : b.PerformClick() : Exit Sub
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
     ''' <summary>Clicks the toolbar tool with the key, as the user clicks it on the screen.</summary>
     Friend Sub ClickTool(ByVal c As Control, ByVal key As String)
         Dim item = FindTool(c, key)
