@@ -434,8 +434,8 @@ namespace QuickUpdate
 
 
 				Application.DoEvents();
-				mdlGproc.sSql = "SELECT EmpManager as EmployeeID, EmpLName, EmpFName,EmpTitle, EmpBillRate, EmpCostRate*OverheadFactor AS EmpCostRate,";
-				mdlGproc.sSql = mdlGproc.sSql + " EmpOTBillRate, EmpOTCostRate*OverheadFactor AS EmpOTCostRate FROM Employee WHERE EmpManager <> '' ORDER BY EmployeeID";
+				mdlGproc.sSql = "SELECT EmployeeID, EmpLName, EmpFName,EmpTitle, EmpBillRate, EmpCostRate*OverheadFactor AS EmpCostRate,";
+				mdlGproc.sSql = mdlGproc.sSql + " EmpOTBillRate, EmpOTCostRate*OverheadFactor AS EmpOTCostRate FROM Employee WHERE EmployeeID IN (SELECT EmpManager FROM Employee WHERE EmpManager <> '') ORDER BY EmployeeID";
 				{
 					OleDbCommand withBlock = cmd;
 					withBlock.CommandType = CommandType.Text;

@@ -105,7 +105,7 @@ public class frmQuickUpateTests
 		Assert.Empty(WithMessageBoxes(() => frm = Start()));
 		Assert.Equal(3, RowCount(frm.cmbEmp1));
 		Assert.Equal(3, RowCount(frm.cmbEmp2));
-		Assert.Equal(2, RowCount(frm.cmbEmpMgr1));			//employees with a manager
+		Assert.Equal("BOB Roe", string.Join(" ", frm.cmbEmpMgr1.Rows.Select(r => r.Cells["EmployeeID"].Value + " " + r.Cells["EmpLName"].Value)));	//each manager once, with his own name
 		Assert.Equal(2, RowCount(frm.cmbProj1));
 		Assert.Equal(2, RowCount(frm.cmbPrjMgr2));
 		Assert.Equal(1, RowCount(frm.cmbProjGrp1));			//active groups only
