@@ -68,7 +68,7 @@ namespace BQUserManagment2011
 					// The grouping dialog is modal, so the combos are reloaded only after it
 					// closes, picking up any group changes.
 					mdlGProc.gs_GroupingType = "EMPLOYEE";
-					frmGrouping.DefInstance.MdiParent = f_main;
+					frmGrouping.DefInstance.Owner = f_main;
 					frmGrouping.DefInstance.Text = mdlGProc.gs_Employee_CusLabels[0] + " Group";
 					frmGrouping.DefInstance.gs_GroupProductcode = gs_ProdCode;
 					frmGrouping.DefInstance.ShowDialog();
@@ -380,7 +380,7 @@ namespace BQUserManagment2011
 			mdlGProc.gp_CustomizeColChooserDialog(ref e, 200, "");
 		}
 
-		// The window the grouping dialog is parented to (left unset, see the constructor), the product
+		// The window that owns the grouping dialog (left unset), the product
 		// code handed to that dialog, and the host assembly whose frmSecurity kSecurity opens.
 		private Form f_main;
 		private string gs_ProdCode;
@@ -393,7 +393,6 @@ namespace BQUserManagment2011
 		/// <summary>
 		/// The console on the host's data file. sProdCode is the host's product code (BQ2011) and
 		/// sAssemblyName the host's assembly (BillQuick2011), whose frmSecurity the Security tool opens.
-		/// f_main stays unset: the grouping dialog is shown modally, which an MDI child cannot be.
 		/// </summary>
 		public frmUserManagment(string sConnectString, string sProdCode = "BQ2011", string sAssemblyName = "BillQuick2011")
 		{
