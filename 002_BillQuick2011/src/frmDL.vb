@@ -1,5 +1,5 @@
 ''' <summary>
-''' The QuickBooks download screen. frmMain.25 only declares a variable of this type; its
+''' The QuickBooks download screen. frmMain.QBGetAndLayout only declares a variable of this type; its
 ''' content is not designed here.
 ''' </summary>
 Public Class frmDL

@@ -12,12 +12,12 @@ Partial Public Class frmMain
 
 #Region " Fields the pieces use "
 
-    ' One window of each kind is kept here while it is open (frmMain.18, frmMain.9, frmMain.10).
+    ' One window of each kind is kept here while it is open (frmMain.SettingsMenu, frmMain.ProjectsMenu, frmMain.BillingMenu).
     Private fCurMulti As frmCurrencyMultiplier
     Private fDocMang As frmDocManagement
     Private fRetHis As frmRetainerHistory
     ' True while time entries copied on the time card wait to be pasted (Edit > Paste, Paste
-    ' Special); frmMain.7 clears it after a paste.
+    ' Special); frmMain.OpenDatabase clears it after a paste.
     Friend fbTEsCoppied As Boolean
     ' Open connections, shown in the status bar by Utilities > Close Data File Connections.
     Private Num_of_open_Cn As Integer
@@ -171,13 +171,13 @@ Partial Public Class frmMain
         'TmrMain
         '
         ' Started at the end of frmMain_Load; each tick refreshes the active screen's lists
-        ' through BGWorkerMain and looks for new messages (frmMain.30).
+        ' through BGWorkerMain and looks for new messages (frmMain.TmrMain).
         Me.TmrMain.Interval = 10000
         '
         'tmrRecurring
         '
         ' Started after the login (frmLogin) and by TmrMain when the day changes; its tick
-        ' switches it off again and counts the recurring schedules that are due (frmMain.31).
+        ' switches it off again and counts the recurring schedules that are due (frmMain.Recurring).
         Me.tmrRecurring.Interval = 1000
         '
         'diaFileOpen
@@ -1169,7 +1169,7 @@ Partial Public Class frmMain
             Case "mnuViewReminders"
                 fp_viewReminders()
             Case "kToDoTasks"
-                ' The same edition rule as the reminders' To-Do item (frmReminder.8).
+                ' The same edition rule as the reminders' To-Do item (frmReminder.View).
                 If gs_ProdFlavor = "ENT" Or gs_ProdFlavor = "PRO" Or gb_InEvalMode Then
                 Else
                     If gs_ProdFlavor = "BAS" Then
@@ -1185,7 +1185,7 @@ Partial Public Class frmMain
                     frmTasks.Dispose()
                 End If
             Case "kMessages"
-                ' The same edition rule and set-up as the reminders' Message command (frmReminder.7).
+                ' The same edition rule and set-up as the reminders' Message command (frmReminder.Messages).
                 If gvi_NumOfPaidUsers = 1 Then
                     MsgBox(My.Resources.LiteMessage, MsgBoxStyle.Information, My.Resources.ApplicationName)
                     Exit Sub

@@ -15,7 +15,7 @@ Public Class frmProjectJournal
     ''' <summary>The record the entry is linked to.</summary>
     Friend ls_LinkID As String = ""
 
-    ''' <param name="pbFromWizard">True when a wizard makes the dialog (frmMain.8, frmMain.29).</param>
+    ''' <param name="pbFromWizard">True when a wizard makes the dialog (frmMain.WizardsMenu, frmMain.Navigator).</param>
     Public Sub New(ByVal pbFromWizard As Boolean)
         MyBase.New()
         Me.Name = "frmProjectJournal"

@@ -71,7 +71,7 @@ Partial Public Class frmReminder
     Private Const GENERIC_WRITE As Int32 = &H40000000
     Private Const OPEN_EXISTING As Int16 = 3
 
-    ' frmReminder.9.vb declares these three structures too, and its copy is the one built:
+    ' frmReminder.Events.vb declares these three structures too, and its copy is the one built:
     ' there FILETIME has its fields in the order Windows lays them out (low part first).
 #If False Then
     Private Structure FILETIME

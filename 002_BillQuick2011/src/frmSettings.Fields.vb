@@ -620,7 +620,7 @@ Partial Public Class frmSettings
 #Region "Form Events"
 
     ''' <summary>
-    ''' Raised when the window is activated; frmMain's refresh (frmMain.30.vb) also calls it.
+    ''' Raised when the window is activated; frmMain's refresh (frmMain.TmrMain.vb) also calls it.
     ''' While no tree node is active, the node of the page on show is made active, so the tree
     ''' marks the page that opens first.
     ''' </summary>

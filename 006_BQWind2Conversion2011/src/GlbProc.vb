@@ -42,7 +42,7 @@ Public Module GlbProc
 
     ''' <summary>
     ''' One value as an SQL literal for an INSERT: String quoted, Number and Currency bare, Guid as
-    ''' Jet's {guid {...}} literal for JET (as frmPayment.11.vb writes it; quoted for SQL), Date as
+    ''' Jet's {guid {...}} literal for JET (as frmPayment.Toolbar.vb writes it; quoted for SQL), Date as
     ''' a date, Date2 as a date and time that is now when empty. Any other empty value is Null.
     ''' </summary>
     Public Function gf_AppendSQLInsertString(ByVal strValue As String, ByVal strType As String, ByVal strProvider As String) As String

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The MYOB SmartMatch (002 frmMain.28.vb mnuMYOBSmartMatch): matches the data file's records with
+''' The MYOB SmartMatch (002 frmMain.PTAndMYOBMenus.vb mnuMYOBSmartMatch): matches the data file's records with
 ''' MYOB's records. It is set through shared properties, then start() runs it. MYOB is an outside
 ''' program, reached through its stand-in (stubs/MYOB).
 ''' </summary>

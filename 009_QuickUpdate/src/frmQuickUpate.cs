@@ -127,7 +127,7 @@ namespace QuickUpdate
                 mdlGproc.gsloaded_frmQuickUpate = false;
 
                 //Added to keep model settings
-                string strSubKeyName = "BQ2011"; //the key frmMain.19.vb:49 writes: BQ2011\QU2011
+                string strSubKeyName = "BQ2011"; //the key frmMain.UtilitiesMenu.vb:49 writes: BQ2011\QU2011
                 string strSubSubKeyName = "QU2011";
                 string strValueName = "ConnectionString";
                 string strTmp = "";

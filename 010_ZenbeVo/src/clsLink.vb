@@ -1,5 +1,5 @@
 ''' <summary>
-''' The QuickBooks SmartMatch (002 frmMain.21.vb MnuBQQBSM): matches the data file's records with
+''' The QuickBooks SmartMatch (002 frmMain.QBMenu.vb MnuBQQBSM): matches the data file's records with
 ''' QuickBooks' records. It is set through shared properties, then start() runs it. QuickBooks is
 ''' an outside program, reached through its stand-in (stubs/QuickBooks).
 ''' </summary>

@@ -5,7 +5,7 @@ using System.Windows.Forms;
 namespace BQUserManagment2011
 {
 	/// <summary>
-	/// The console's opener, in the class the main program imports (002 frmMain.22.vb:2), as File > License &
+	/// The console's opener, in the class the main program imports (002 frmMain.HelpMenu.vb:2), as File > License &
 	/// User Management calls it: on the host's data file, as a child of its MDI main window, once (an open
 	/// console is brought to the front).
 	/// </summary>

@@ -1,5 +1,5 @@
 // Stand-in for JRO, Microsoft Jet and Replication Objects (a COM library), which the main program
-// uses to repair and compact its Jet data file (002 frmMain.24.vb fp_UtiRepair). The Jet engine is
+// uses to repair and compact its Jet data file (002 frmMain.APMenu.vb fp_UtiRepair). The Jet engine is
 // a Windows component that is not on this computer (the data file is SQLite behind the OleDb
 // stand-in), so the stand-in answers as a missing COM class does: CompactDatabase fails, and the
 // program shows its own repair error.

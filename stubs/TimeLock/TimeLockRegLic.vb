@@ -4,9 +4,9 @@
 ' (DESIGN.md "Licence and trial checks"): no key is made and no key, date or setting passes.
 '
 ' TimeLockRegLic is a module in the global namespace, as the callers use it both ways:
-' TimeLockRegLic.gf_ValidateLicenseKey(...) (frmCompany.5.vb:62), TimeLockRegLic.gs_ProdFlavor
-' (frmMain.9.vb:386), TimeLockRegLic.gb_HasAPLicense (frmReminder.3.vb:108), and
-' gf_ValidateLicenseKey(...) unqualified (frmCompany.3.vb, frmCompany.4.vb). A name that the main
+' TimeLockRegLic.gf_ValidateLicenseKey(...) (frmCompany.LicKey.vb:62), TimeLockRegLic.gs_ProdFlavor
+' (frmMain.ProjectsMenu.vb:386), TimeLockRegLic.gb_HasAPLicense (frmReminder.Refresh.vb:108), and
+' gf_ValidateLicenseKey(...) unqualified (frmCompany.Init.vb, frmCompany.Events.vb). A name that the main
 ' program declares itself (its own gs_ProdFlavor, gb_HasAPLicense, ...) is found first.
 
 Public Module TimeLockRegLic

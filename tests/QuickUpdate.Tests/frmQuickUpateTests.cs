@@ -66,7 +66,7 @@ public class frmQuickUpateTests
 		}
 	}
 
-	/// <summary>As frmMain.19.vb:49 does before it starts QuickUpdate2011.exe; then the form opens as Main opens it.</summary>
+	/// <summary>As frmMain.UtilitiesMenu.vb:49 does before it starts QuickUpdate2011.exe; then the form opens as Main opens it.</summary>
 	static frmQuickUpate Start()
 	{
 		Interaction.SaveSetting("BQ2011", "QU2011", "ConnectionString", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + file);

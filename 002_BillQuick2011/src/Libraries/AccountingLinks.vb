@@ -2,8 +2,8 @@ Imports BQPTSmartMatch2011.QBVars
 
 ''' <summary>
 ''' Send and get between the data file and the accounting programs, as the QuickBooks, Peachtree
-''' and MYOB menus (frmMain.21.vb, frmMain.28.vb) and the payment screen (frmPayment.7.vb,
-''' frmPayment.10.vb) call them: a send reads the records of the kind from the data file, hands
+''' and MYOB menus (frmMain.QBMenu.vb, frmMain.PTAndMYOBMenus.vb) and the payment screen (frmPayment.Buttons.vb,
+''' frmPayment.Events.vb) call them: a send reads the records of the kind from the data file, hands
 ''' them to the accounting program and keeps its ID of each in the table's link column (QBLinkID,
 ''' PTLinkID, MYOBLinkID); a get writes the program's records into the tables. The programs are
 ''' outside programs reached through their stand-ins (stubs/QuickBooks, stubs/Peachtree,
@@ -13,7 +13,7 @@ Imports BQPTSmartMatch2011.QBVars
 Module mdlAccountingLinks
 
     ''' <summary>
-    ''' Sends the records of a kind (a BQPTSmartMatch2011.QBVars.QBENTITY, as frmMain.21.vb passes
+    ''' Sends the records of a kind (a BQPTSmartMatch2011.QBVars.QBENTITY, as frmMain.QBMenu.vb passes
     ''' it; All: every kind but estimates) to QuickBooks.
     ''' psFilter: a client ID to send only that client's records (the payment screen), "" for all;
     ''' it returns the outcome in words. pbFromScreen: called from a screen, which reports the

@@ -2,7 +2,7 @@ Namespace Global.BQActivityWiz2011
 
     ''' <summary>
     ''' The Activity Wizard (adds activity codes to the data file), opened by the main program's
-    ''' Wizards menu and explorer bar (frmMain.8.vb, frmMain.26.vb). Its screen's content is not
+    ''' Wizards menu and explorer bar (frmMain.WizardsMenu.vb, frmMain.ExplorerBar.vb). Its screen's content is not
     ''' designed here.
     ''' </summary>
     Public Class ActivityWiz

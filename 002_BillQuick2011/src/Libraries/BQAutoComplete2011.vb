@@ -1,7 +1,7 @@
 Namespace Global.BQAutoComplete2011
 
     ''' <summary>
-    ''' The auto-complete screen (frmMain.18.vb kAutoComplete), where the user keeps the shorthand
+    ''' The auto-complete screen (frmMain.SettingsMenu.vb kAutoComplete), where the user keeps the shorthand
     ''' that memo fields expand as they type. Its content is not designed here.
     ''' </summary>
     Public Class frmAutoComplete

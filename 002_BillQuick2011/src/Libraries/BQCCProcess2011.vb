@@ -3,7 +3,7 @@ Imports BillQuick2011
 Namespace Global.BQCCProcess2011
 
     ''' <summary>
-    ''' Credit-card processing (frmMain.10.vb Process Card and Download Card Payments, frmPayment.3.vb
+    ''' Credit-card processing (frmMain.BillingMenu.vb Process Card and Download Card Payments, frmPayment.AddNew.vb
     ''' pay by card): charges a card through the merchant account's card gateway and reports the
     ''' approval (m_IsSuccess, m_ApprovalNum), and downloads the card payments the gateway settled.
     ''' The gateway is an outside paid service: its stand-in (stubs/CardGateway) declines every

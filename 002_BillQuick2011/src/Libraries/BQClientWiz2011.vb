@@ -2,7 +2,7 @@ Namespace Global.BQClientWiz2011
 
     ''' <summary>
     ''' The Client Wizard (adds clients to the data file), opened by the main program's Wizards menu
-    ''' and explorer bar (frmMain.8.vb, frmMain.26.vb). Its screen's content is not designed here.
+    ''' and explorer bar (frmMain.WizardsMenu.vb, frmMain.ExplorerBar.vb). Its screen's content is not designed here.
     ''' </summary>
     Public Class ClientWiz
 

@@ -1,7 +1,7 @@
 Namespace Global.BQCompanyWiz2011
 
     ''' <summary>
-    ''' The company set-up wizard ("interview", frmMain.8.vb MnuInterview and frmMain.26.vb), set
+    ''' The company set-up wizard ("interview", frmMain.WizardsMenu.vb MnuInterview and frmMain.ExplorerBar.vb), set
     ''' through shared properties and started with StartWizard. Its screen's content is not designed
     ''' here.
     ''' </summary>

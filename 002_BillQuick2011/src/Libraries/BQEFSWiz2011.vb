@@ -2,7 +2,7 @@ Namespace Global.BQEFSWiz2011
 
     ''' <summary>
     ''' The Expense Fee Schedule Wizard (sets up expense fee schedules), opened by the main
-    ''' program's Wizards menu and explorer bar (frmMain.8.vb, frmMain.26.vb), on what it shares
+    ''' program's Wizards menu and explorer bar (frmMain.WizardsMenu.vb, frmMain.ExplorerBar.vb), on what it shares
     ''' with the Service Fee Schedule Wizard (BQSFSWiz2011.vb). Its content is not designed here.
     ''' </summary>
     Public Class FrmEFSWiz

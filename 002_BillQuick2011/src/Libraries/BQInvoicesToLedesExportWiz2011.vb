@@ -6,7 +6,7 @@ Imports System.Text
 Namespace Global.BQInvoicesToLedesExportWiz2011
 
     ''' <summary>
-    ''' The LEDES export (frmMain.20.vb mnuExportInvToLedes): the user ticks invoices of the data
+    ''' The LEDES export (frmMain.LedesExport.vb mnuExportInvToLedes): the user ticks invoices of the data
     ''' file and the export writes them to a file in the LEDES 1998B format, one line per invoice
     ''' line (clsBQInvoicesToLedesExport). ExportTo says the format asked for; LEDES 2000 XML
     ''' (LEDES2KX) is not written by this export.

@@ -1,12 +1,12 @@
 Namespace Global.BQPTSmartMatch2011
 
     ''' <summary>
-    ''' The kinds of record the QuickBooks menu sends and gets (frmMain.21.vb; SendDataToQB takes
-    ''' them as numbers: frmPayment sends payments as 10). frmMain.21 hands the same values to
-    ''' frmMain.25.vb's GetDataFromQB, which reads them as its list numbers (0 employees,
+    ''' The kinds of record the QuickBooks menu sends and gets (frmMain.QBMenu.vb; SendDataToQB takes
+    ''' them as numbers: frmPayment sends payments as 10). frmMain.QBMenu hands the same values to
+    ''' frmMain.QBGetAndLayout.vb's GetDataFromQB, which reads them as its list numbers (0 employees,
     ''' 1 vendors, 2 clients, 3 projects, 4 activities, 5 expenses, 13 misc), so those kinds have
-    ''' those numbers; the kinds that frmMain.25 has no list for are numbered past 13, where it
-    ''' imports nothing (Payments must stay 10, which frmMain.25 reads as the checking accounts).
+    ''' those numbers; the kinds that frmMain.QBGetAndLayout has no list for are numbered past 13, where it
+    ''' imports nothing (Payments must stay 10, which frmMain.QBGetAndLayout reads as the checking accounts).
     ''' </summary>
     Public NotInheritable Class QBVars
         Private Sub New()
@@ -40,7 +40,7 @@ Namespace Global.BQPTSmartMatch2011
     End Class
 
     ''' <summary>
-    ''' The Peachtree SmartMatch (frmMain.28.vb mnuPTSmartMatch): matches the data file's records
+    ''' The Peachtree SmartMatch (frmMain.PTAndMYOBMenus.vb mnuPTSmartMatch): matches the data file's records
     ''' with Peachtree's. It is set through shared properties, then start() runs it. Peachtree is an
     ''' outside program, reached through its stand-in (stubs/Peachtree).
     ''' </summary>

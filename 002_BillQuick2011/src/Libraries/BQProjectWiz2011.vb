@@ -2,7 +2,7 @@ Namespace Global.BQProjectWiz2011
 
     ''' <summary>
     ''' The Project Wizard (adds projects to the data file), opened by the main program's Wizards
-    ''' menu and explorer bar (frmMain.8.vb, frmMain.26.vb). Its screen's content is not designed
+    ''' menu and explorer bar (frmMain.WizardsMenu.vb, frmMain.ExplorerBar.vb). Its screen's content is not designed
     ''' here.
     ''' </summary>
     Public Class ProjectWiz

@@ -3,7 +3,7 @@ Imports BillQuick2011
 Namespace Global.BQQBClient2011
 
     ''' <summary>
-    ''' The QuickBooks lists that a get brings into the data file (frmMain.25.vb GetDataFromQB, which
+    ''' The QuickBooks lists that a get brings into the data file (frmMain.QBGetAndLayout.vb GetDataFromQB, which
     ''' numbers them in this order). The main program has an enTables of its own (mdlGDecl.enTables,
     ''' the task modules): this one is always written BQQBClient2011.enTables.
     ''' </summary>

@@ -1,7 +1,7 @@
 Namespace Global.BQQBClient2011Net
 
     ''' <summary>
-    ''' The QuickBooks link's settings (frmMain.21.vb mnuQBSettings): ShowSyncSetting opens its
+    ''' The QuickBooks link's settings (frmMain.QBMenu.vb mnuQBSettings): ShowSyncSetting opens its
     ''' synchronisation settings screen.
     ''' </summary>
     Public Class clsMain

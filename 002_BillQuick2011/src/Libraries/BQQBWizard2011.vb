@@ -1,7 +1,7 @@
 Namespace Global.BQQBWizard2011
 
     ''' <summary>
-    ''' The QuickBooks wizard (frmMain.21.vb MnuBQQBWiz), shown modal on the data file given in
+    ''' The QuickBooks wizard (frmMain.QBMenu.vb MnuBQQBWiz), shown modal on the data file given in
     ''' ConnectionString. Its content is not designed here.
     ''' </summary>
     Public Class frmMain

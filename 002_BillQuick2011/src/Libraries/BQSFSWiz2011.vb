@@ -56,7 +56,7 @@ Namespace Global.BQSFSWiz2011
 
     ''' <summary>
     ''' The Service Fee Schedule Wizard (sets up service fee schedules), opened by the main
-    ''' program's Wizards menu and explorer bar (frmMain.8.vb, frmMain.26.vb). Its content is not
+    ''' program's Wizards menu and explorer bar (frmMain.WizardsMenu.vb, frmMain.ExplorerBar.vb). Its content is not
     ''' designed here.
     ''' </summary>
     Public Class FrmSFSWiz

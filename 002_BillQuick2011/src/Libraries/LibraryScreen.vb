@@ -6,7 +6,7 @@
 Friend Class frmLibraryScreen
     Inherits System.Windows.Forms.Form
 
-    ' The framework's message for ShowDialog on a visible form, which frmMain.26.vb matches to say
+    ' The framework's message for ShowDialog on a visible form, which frmMain.ExplorerBar.vb matches to say
     ' "this wizard is already open" (Mono words it differently, so it is thrown here in these words).
     Friend Const ALREADY_VISIBLE As String = "Form that is already visible cannot be displayed as a modal dialog box. Set the form's visible property to false before calling showDialog."
 

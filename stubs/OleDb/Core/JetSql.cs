@@ -51,7 +51,7 @@ namespace OleDbCore
                 else if (k.Kind == K.Word && !IsText(t, Prev(t, i), ".") && (Is(k, "True") || Is(k, "False")))
                 { k.Text = Is(k, "True") ? "-1" : "0"; k.Kind = K.Num; }
                 else if (k.Kind == K.Word && Is(k, "IsNull") && IsText(t, Next(t, i), "(")) IsNullCall(t, Next(t, i));
-                // SELECT DISTINCTROW (frmReminder.5 billing due) over one table is SELECT DISTINCT.
+                // SELECT DISTINCTROW (frmReminder.BillingAndTime billing due) over one table is SELECT DISTINCT.
                 else if (k.Kind == K.Word && Is(k, "DISTINCTROW") && IsWord(t, Prev(t, i), "SELECT")) k.Text = "DISTINCT";
                 else if (k.Kind == K.Punct && k.Text == "+")
                 {
@@ -88,7 +88,7 @@ namespace OleDbCore
             else { t[where].Text = "FROM " + table + " WHERE (" + c + ") AND ("; t[end - 1].Text += ")"; }
         }
 
-        // UPDATE a LEFT|RIGHT JOIN b ON c SET t.x=v, ... [WHERE w] (frmMain.19.vb, Utilities > Optimize:
+        // UPDATE a LEFT|RIGHT JOIN b ON c SET t.x=v, ... [WHERE w] (frmMain.UtilitiesMenu.vb, Utilities > Optimize:
         // links to deleted transactions cleared) is SQLite's UPDATE t SET x=v, ... WHERE t.rowid IN
         // (SELECT t.rowid FROM a LEFT|RIGHT JOIN b ON c [WHERE w]), t the table the SET names (else the kept side).
         static void UpdateOuterJoin(List<Tok> t)
@@ -112,7 +112,7 @@ namespace OleDbCore
             else { for (int i = where; i < end; i++) t[i].Text = ""; t[where].Text = "WHERE " + table + ".rowid IN " + sub; }
         }
 
-        // UPDATE a SET a.x=v, ... (frmMain.19.vb, Utilities > Optimize) is SQLite's UPDATE a SET x=v, ...
+        // UPDATE a SET a.x=v, ... (frmMain.UtilitiesMenu.vb, Utilities > Optimize) is SQLite's UPDATE a SET x=v, ...
         static void UpdateQualifiedSet(List<Tok> t)
         {
             int u = Next(t, -1), a = Next(t, u), set = Next(t, a);
@@ -332,7 +332,7 @@ namespace OleDbCore
 
         static bool Is(Tok t, string word) => string.Equals(t.Text, word, StringComparison.OrdinalIgnoreCase);
         // col = 'guid' or Table.col = 'guid' where col is declared GUID (its table named, else the one after
-        // the statement's FROM or UPDATE): frmPayment.6.vb:450-540, deleting a payment by its PayID.
+        // the statement's FROM or UPDATE): frmPayment.DeletePayment.vb:450-540, deleting a payment by its PayID.
         static bool IsGuidColumn(List<Tok> t, int eq, Func<string, List<KeyValuePair<string, string>>> columns)
         {
             int c = Prev(t, eq), dot = Prev(t, c);
