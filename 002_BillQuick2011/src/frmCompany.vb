@@ -5,6 +5,8 @@ Imports Infragistics.Win.UltraWinGrid
 Imports BQClientWiz
 Imports BQCompanyWiz
 Imports BQ.BQBase
+Imports BQConstants
+Imports System.Drawing.Drawing2D
 
 
 Partial Public Class frmCompany
