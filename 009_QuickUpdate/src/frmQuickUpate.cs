@@ -137,13 +137,13 @@ namespace QuickUpdate
 
                 //Keep overridden data provider
                 strSubKeyName = "BQ2011";
-                strValueName = "QU2011";
-                strSubSubKeyName = "DataProvider";
+                strSubSubKeyName = "QU2011";
+                strValueName = "DataProvider";
                 strTmp = "";
                 // Every argument is passed by ref, so the key names are reassigned before each
                 // call instead of reusing whatever the previous call left in them. The same
                 // pattern repeats for every setting below.
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
 
                 //If our data has been udpated by the user, we should
                 //ask them to run the Recalc account summaries settings
@@ -162,10 +162,10 @@ namespace QuickUpdate
                 if (this.WindowState == FormWindowState.Normal)
                 {
                     strSubKeyName = "QU2011";
-                    strValueName = this.Name;
-                    strSubSubKeyName = "Top";
+                    strSubSubKeyName = this.Name;
+                    strValueName = "Top";
                     strTmp = Conversions.ToString(this.Top);
-                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
+                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
                     // The values passed by ref are copied back after the call. Position, name and
                     // docked state are restored from them, so whatever the save routine leaves in
                     // those strings becomes the form's live state.
@@ -174,363 +174,363 @@ namespace QuickUpdate
                     // Each saved setting follows the same sequence: set the key strings, save,
                     // then copy the by-ref values back to the control or form. New settings should
                     // keep that sequence.
-                    this.Name = strValueName;
+                    this.Name = strSubSubKeyName;
                     strSubKeyName = "QU2011";
-                    strValueName = this.Name;
-                    strSubSubKeyName = "Left";
+                    strSubSubKeyName = this.Name;
+                    strValueName = "Left";
                     strTmp = Conversions.ToString(this.Left);
-                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
+                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
                     this.Left = Conversions.ToInteger(strTmp);
 
-                    this.Name = strValueName;
+                    this.Name = strSubSubKeyName;
                     strSubKeyName = "QU2011";
-                    strValueName = this.Name;
-                    strSubSubKeyName = "State";
+                    strSubSubKeyName = this.Name;
+                    strValueName = "State";
                     strTmp = "0";
                     // "0" and "2" match the FormWindowState values Normal and Maximized. A
                     // minimized window stores nothing, so the last Normal or Maximized values stay
                     // in place.
-                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                    this.Name = strValueName;
+                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                    this.Name = strSubSubKeyName;
                 }
                 else if (this.WindowState == FormWindowState.Maximized)
                 {
                     strSubKeyName = "QU2011";
-                    strValueName = this.Name;
-                    strSubSubKeyName = "State";
+                    strSubSubKeyName = this.Name;
+                    strValueName = "State";
                     strTmp = "2";
-                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                    this.Name = strValueName;
+                    mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                    this.Name = strSubSubKeyName;
                 }
                 //Enable VB6 errors again
                 DeclareRegistry.SetUnhandledExceptionFilter(0);
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkUseBill";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkUseBill";
                 // CheckState is stored as an int: 0 is Unchecked, 1 is Checked and 2 is
                 // Indeterminate. A tri-state filter (for example "either") therefore survives a
                 // reload, which a boolean would lose.
                 strTmp = Conversions.ToString((int)this.chkUseBill.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkUseCost";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkUseCost";
                 strTmp = Conversions.ToString((int)this.chkUseCost.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optAllDate";
+                strSubSubKeyName = this.Name;
+                strValueName = "optAllDate";
                 // Option buttons are stored as Conversions.ToString of a Boolean, which gives
                 // "True" or "False". The loading side must parse these values, not 0 or 1.
                 strTmp = Conversions.ToString(this.optAllDate.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optFromDate";
+                strSubSubKeyName = this.Name;
+                strValueName = "optFromDate";
                 strTmp = Conversions.ToString(this.optFromDate.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbDate1";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbDate1";
                 // Date, employee, project, activity and rate boxes are stored as raw text. Empty
                 // or partial entries are saved exactly as typed and are not validated here.
                 strTmp = cmbDate1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbDate2";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbDate2";
                 strTmp = cmbDate2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optAllEmp";
+                strSubSubKeyName = this.Name;
+                strValueName = "optAllEmp";
                 strTmp = Conversions.ToString(optAllEmp.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optFromEmp";
+                strSubSubKeyName = this.Name;
+                strValueName = "optFromEmp";
                 strTmp = Conversions.ToString(optFromEmp.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbEmp1";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbEmp1";
                 strTmp = cmbEmp1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbEmp2";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbEmp2";
                 strTmp = cmbEmp2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
+                strSubSubKeyName = this.Name;
                 // Here the key is taken from the control's Name rather than a literal. Renaming
                 // the control in the designer changes the registry key, and any previously saved
                 // value is no longer found.
-                strSubSubKeyName = optAllEmpMgr.Name;
+                strValueName = optAllEmpMgr.Name;
                 strTmp = Conversions.ToString(optAllEmpMgr.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
                 // The control name is copied back from the by-ref key, in the same way the form
                 // name is restored after each save.
-                optAllEmpMgr.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                optAllEmpMgr.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = optFromEmpMgr.Name;
+                strSubSubKeyName = this.Name;
+                strValueName = optFromEmpMgr.Name;
                 strTmp = Conversions.ToString(optFromEmpMgr.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                optFromEmpMgr.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                optFromEmpMgr.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = cmbEmpMgr1.Name;
+                strSubSubKeyName = this.Name;
+                strValueName = cmbEmpMgr1.Name;
                 strTmp = cmbEmpMgr1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                cmbEmpMgr1.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                cmbEmpMgr1.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = cmbEmpMgr2.Name;
+                strSubSubKeyName = this.Name;
+                strValueName = cmbEmpMgr2.Name;
                 strTmp = cmbEmpMgr2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                cmbEmpMgr2.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                cmbEmpMgr2.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optAllProj";
+                strSubSubKeyName = this.Name;
+                strValueName = "optAllProj";
                 strTmp = Conversions.ToString(optAllProj.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optFromProj";
+                strSubSubKeyName = this.Name;
+                strValueName = "optFromProj";
                 strTmp = Conversions.ToString(optFromProj.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbProj1";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbProj1";
                 strTmp = cmbProj1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbProj2";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbProj2";
                 strTmp =cmbProj2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = optAllPrjMgr.Name;
+                strSubSubKeyName = this.Name;
+                strValueName = optAllPrjMgr.Name;
                 strTmp = Conversions.ToString(optAllPrjMgr.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                optAllPrjMgr.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                optAllPrjMgr.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = optFromPrjMgr.Name;
+                strSubSubKeyName = this.Name;
+                strValueName = optFromPrjMgr.Name;
                 strTmp = Conversions.ToString(optFromPrjMgr.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                optFromPrjMgr.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                optFromPrjMgr.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = cmbPrjMgr1.Name;
+                strSubSubKeyName = this.Name;
+                strValueName = cmbPrjMgr1.Name;
                 strTmp = cmbPrjMgr1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                cmbPrjMgr1.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                cmbPrjMgr1.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = cmbPrjMgr2.Name;
+                strSubSubKeyName = this.Name;
+                strValueName = cmbPrjMgr2.Name;
                 strTmp = cmbPrjMgr2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                cmbPrjMgr2.Name = strSubSubKeyName;
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                cmbPrjMgr2.Name = strValueName;
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optAllActivity";
+                strSubSubKeyName = this.Name;
+                strValueName = "optAllActivity";
                 strTmp = Conversions.ToString(optAllActivity.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optFromActivity";
+                strSubSubKeyName = this.Name;
+                strValueName = "optFromActivity";
                 strTmp = Conversions.ToString(optFromActivity.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbActivity1";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbActivity1";
                 strTmp = cmbActivity1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "cmbActivity2";
+                strSubSubKeyName = this.Name;
+                strValueName = "cmbActivity2";
                 strTmp = cmbActivity2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optAllCost";
+                strSubSubKeyName = this.Name;
+                strValueName = "optAllCost";
                 strTmp = Conversions.ToString(optAllCost.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optFromCost";
+                strSubSubKeyName = this.Name;
+                strValueName = "optFromCost";
                 strTmp = Conversions.ToString(optFromCost.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "txtCost1";
+                strSubSubKeyName = this.Name;
+                strValueName = "txtCost1";
                 strTmp = txtCost1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "txtCost2";
+                strSubSubKeyName = this.Name;
+                strValueName = "txtCost2";
                 strTmp = txtCost2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optAllBill";
+                strSubSubKeyName = this.Name;
+                strValueName = "optAllBill";
                 strTmp = Conversions.ToString(optAllBill.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "optFromBill";
+                strSubSubKeyName = this.Name;
+                strValueName = "optFromBill";
                 strTmp = Conversions.ToString(optFromBill.Checked);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "txtBill1";
+                strSubSubKeyName = this.Name;
+                strValueName = "txtBill1";
                 strTmp = txtBill1.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "txtBill2";
+                strSubSubKeyName = this.Name;
+                strValueName = "txtBill2";
                 strTmp = txtBill2.Text;
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkBillable";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkBillable";
                 strTmp = Conversions.ToString((int)this.chkBillable.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkOT";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkOT";
                 strTmp =Conversions.ToString((int) this.chkOT.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkXT";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkXT";
                 strTmp = Conversions.ToString((int) this.chkXT.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkFlag1";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkFlag1";
                 strTmp = Conversions.ToString((int) this.chkFlag1.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkFlag2";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkFlag2";
                 strTmp = Conversions.ToString((int) this.chkFlag2.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "chkFlag3";
+                strSubSubKeyName = this.Name;
+                strValueName = "chkFlag3";
                 strTmp = Conversions.ToString((int) this.chkFlag3.CheckState);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
-                this.Name=strValueName;
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
+                this.Name=strSubSubKeyName;
 
 
                 //set the global instance to nothing
                 DefInstance = null;
 
                 strSubKeyName = "QU2011";
-                strValueName = this.Name;
-                strSubSubKeyName = "DockedPosition";
+                strSubSubKeyName = this.Name;
+                strValueName = "DockedPosition";
                 // The toolbar dock position is saved as its enum's integer value, and the enum is
                 // rebuilt from the by-ref string afterwards.
                 strTmp = Conversions.ToString((int) TB.Toolbars[0].DockedPosition);
-                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strValueName, ref strSubSubKeyName, ref strTmp);
+                mdlGproc.gf_SaveRegSetting(ref strSubKeyName, ref strSubSubKeyName, ref strValueName, ref strTmp);
                 TB.Toolbars[0].DockedPosition = (Infragistics.Win.UltraWinToolbars.DockedPosition) Conversions.ToInteger(strTmp);
-                this.Name=strValueName;
+                this.Name=strSubSubKeyName;
             }
             catch (Exception exc)
             {
