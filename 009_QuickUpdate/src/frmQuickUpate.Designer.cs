@@ -50,206 +50,206 @@ namespace QuickUpdate
 				//set form size to previous state
 				if (Operators.CompareString(mdlGproc.gf_GetRegSetting("QU2011", this.Name, "State", "0"), "2", false) != 0)
 				{
-					this.Top = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) ("Top"), "0"));
-					this.Height = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) ("Height"), Conversions.ToString(this.Height)));
-					this.Width = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) ("Width"), Conversions.ToString(this.Width)));
-					this.Left = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) ("Left"), "0"));
+					this.Top = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, "Top", "0"));
+					this.Height = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, "Height", Conversions.ToString(this.Height)));
+					this.Width = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, "Width", Conversions.ToString(this.Width)));
+					this.Left = Conversions.ToInteger(mdlGproc.gf_GetRegSetting("QU2011", this.Name, "Left", "0"));
 				}
 				else
 				{
 					WindowState = FormWindowState.Maximized;
 				}
 
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkUseBill.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkUseBill.Name, "");
 				chkUseBill.Checked = !(Conversion.Val(ls_temp) == 0);
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkUseCost.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkUseCost.Name, "");
 				chkUseCost.Checked = !(Conversion.Val(ls_temp) == 0);
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllDate.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllDate.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllDate.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromDate.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromDate.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromDate.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbDate1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbDate1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbDate1.Value = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbDate2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbDate2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbDate2.Value = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllEmp.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllEmp.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllEmp.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromEmp.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromEmp.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromEmp.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbEmp1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbEmp1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbEmp1.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbEmp2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbEmp2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbEmp2.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllEmpMgr.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllEmpMgr.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllEmpMgr.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromEmpMgr.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromEmpMgr.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromEmpMgr.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbEmpMgr1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbEmpMgr1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbEmpMgr1.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbEmpMgr2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbEmpMgr2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbEmpMgr2.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllProj.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllProj.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllProj.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromProj.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromProj.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromProj.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbProj1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbProj1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbProj1.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbProj2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbProj2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbProj2.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllPrjMgr.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllPrjMgr.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllPrjMgr.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromPrjMgr.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromPrjMgr.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromPrjMgr.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbPrjMgr1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbPrjMgr1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbPrjMgr1.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbPrjMgr2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbPrjMgr2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbPrjMgr2.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllActivity.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllActivity.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllActivity.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromActivity.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromActivity.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromActivity.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbActivity1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbActivity1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbActivity1.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (cmbActivity2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, cmbActivity2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					cmbActivity2.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllCost.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllCost.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllCost.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromCost.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromCost.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromCost.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (txtCost1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, txtCost1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					txtCost1.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (txtCost2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, txtCost2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					txtCost2.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optAllBill.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optAllBill.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optAllBill.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (optFromBill.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, optFromBill.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					optFromBill.Checked = Conversions.ToBoolean(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (txtBill1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, txtBill1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					txtBill1.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (txtBill2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, txtBill2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					txtBill2.Text = ls_temp;
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkBillable.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkBillable.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					chkBillable.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkOT.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkOT.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					chkOT.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkXT.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkXT.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					chkXT.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkFlag1.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkFlag1.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					chkFlag1.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkFlag2.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkFlag2.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					chkFlag2.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
 				}
-				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, (string) (chkFlag3.Name), "");
+				ls_temp = mdlGproc.gf_GetRegSetting("QU2011", this.Name, chkFlag3.Name, "");
 				if (Operators.CompareString(ls_temp, "", false) != 0)
 				{
 					chkFlag3.CheckState = (CheckState) Conversions.ToInteger(ls_temp);
@@ -258,8 +258,7 @@ namespace QuickUpdate
 				Cursor.Current = Cursors.Default;
 			} catch (Exception ex) {
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
-				MessageBox.Show("Error in frmQuickUpate_Load(" + exc.StackTrace + ")\r\n" + exc.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+				MessageBox.Show("Error in frmQuickUpate_Load(" + ex.StackTrace + ")\r\n" + ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Warning);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -290,8 +289,7 @@ namespace QuickUpdate
 				}
 			} catch (Exception ex) {
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
-				MessageBox.Show(exc.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop);
+				MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -307,8 +305,7 @@ namespace QuickUpdate
 				}
 			} catch (Exception ex) {
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
-				MessageBox.Show(exc.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop);
+				MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -318,7 +315,7 @@ namespace QuickUpdate
 		}
 		private void cmbEmp1_InitializeLayout(object sender, InitializeLayoutEventArgs e)
 		{
-			mdlGproc.gp_SetColorScheme((System.Object) sender, false, false, true, true);
+			mdlGproc.gp_SetColorScheme(sender, false, false, true, true);
 
 			UltraGridBand objBand = e.Layout.Bands[0];
 
@@ -346,7 +343,7 @@ namespace QuickUpdate
 		}
 		private void cmbEmp2_InitializeLayout(object sender, InitializeLayoutEventArgs e)
 		{
-			mdlGproc.gp_SetColorScheme((System.Object) sender, false, false, true, true);
+			mdlGproc.gp_SetColorScheme(sender, false, false, true, true);
 			
             Infragistics.Win.UltraWinGrid.UltraGridBand objBand = e.Layout.Bands[0];
 
@@ -374,7 +371,7 @@ namespace QuickUpdate
 		}
 		private void cmbProj1_InitializeLayout(object sender, InitializeLayoutEventArgs e)
 		{
-			mdlGproc.gp_SetColorScheme((System.Object) sender, false, false, true, true);
+			mdlGproc.gp_SetColorScheme(sender, false, false, true, true);
 			
 			
 			UltraGridBand objBand = e.Layout.Bands[0];
@@ -407,8 +404,7 @@ namespace QuickUpdate
 		public void fp_combofill()
 		{
 			try {
-				OleDbCommand cmd = default(OleDbCommand);
-				cmd = new OleDbCommand();
+				OleDbCommand cmd = new OleDbCommand();
 				CmbAdapter = new OleDbDataAdapter();
 				
 				
@@ -533,8 +529,7 @@ namespace QuickUpdate
 				return;
 			} catch (Exception ex) {
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
-				MessageBox.Show("Error in fp_combofill(" + exc.StackTrace + ")\r\n" + exc.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+				MessageBox.Show("Error in fp_combofill(" + ex.StackTrace + ")\r\n" + ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Warning);
 				ProjectData.ClearProjectError();
 				return;
 			} finally {

@@ -555,11 +555,10 @@ namespace QuickUpdate
 
             //GetPath
             AppPath = Application.ExecutablePath.Substring(0,Application.ExecutablePath.LastIndexOf("\\"));
-            string argExpression = pThemeName;
             // CompareString with false compares in binary, so names are case-sensitive: "blue"
             // matches nothing. An unknown name loads no style and leaves gs_CurrentTheme and
             // gc_FormColor unchanged.
-            if (Operators.CompareString(argExpression, "Blue", false) == 0)
+            if (Operators.CompareString(pThemeName, "Blue", false) == 0)
             {
                 // StyleManager.Load applies the style library application-wide, not only to this
                 // form. gc_FormColor is set separately for form backgrounds that the style library
@@ -568,61 +567,61 @@ namespace QuickUpdate
                 gs_CurrentTheme = "Blue";
                 gc_FormColor = System.Drawing.Color.WhiteSmoke;
             }
-            else if (Operators.CompareString(argExpression, "Black", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Black", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQBlack.isl");
                 gs_CurrentTheme = "Black";
                 gc_FormColor = System.Drawing.Color.FromArgb(190, 196, 205);
             }
-            else if (Operators.CompareString(argExpression, "Silver", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Silver", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQSilver.isl");
                 gs_CurrentTheme = "Silver";
                 gc_FormColor = System.Drawing.Color.FromArgb(235, 238, 243);
             }
-            else if (Operators.CompareString(argExpression, "Dark Blue", false) == 0 || Operators.CompareString(argExpression, "DarkBlue", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Dark Blue", false) == 0 || Operators.CompareString(pThemeName, "DarkBlue", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQDarkBlue.isl");
                 gs_CurrentTheme = "DarkBlue";
                 gc_FormColor = System.Drawing.Color.WhiteSmoke;
             }
-            else if (Operators.CompareString(argExpression, "Aero", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Aero", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQAero.isl");
                 gs_CurrentTheme = "Aero";
                 gc_FormColor = System.Drawing.Color.FromArgb(240, 240, 240);
             }
-            else if (Operators.CompareString(argExpression, "Noir", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Noir", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQNoir.isl");
                 gs_CurrentTheme = "Noir";
                 gc_FormColor = System.Drawing.Color.FromArgb(89, 89, 89);
             }
-            else if (Operators.CompareString(argExpression, "Pear", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Pear", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQPear.isl");
                 gs_CurrentTheme = "Pear";
                 gc_FormColor = System.Drawing.Color.Ivory;
             }
-            else if (Operators.CompareString(argExpression, "Trendy", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Trendy", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQTrendy.isl");
                 gs_CurrentTheme = "Trendy";
                 gc_FormColor = System.Drawing.Color.FromArgb(249, 252, 252);
             }
-            else if (Operators.CompareString(argExpression, "Green", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Green", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQGreen.isl");
                 gs_CurrentTheme = "Green";
                 gc_FormColor = System.Drawing.Color.FromArgb(242, 255, 222);
             }
-            else if (Operators.CompareString(argExpression, "Desert", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Desert", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQDesert.isl");
                 gs_CurrentTheme = "Desert";
                 gc_FormColor = System.Drawing.Color.FromArgb(252, 246, 235);
             }
-            else if (Operators.CompareString(argExpression, "Ocean", false) == 0)
+            else if (Operators.CompareString(pThemeName, "Ocean", false) == 0)
             {
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath + "\\BQOcean.isl");
                 gs_CurrentTheme = "Ocean";
