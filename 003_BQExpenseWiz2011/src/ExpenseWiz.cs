@@ -25,8 +25,7 @@ namespace BQExpenseWiz2011
         {
             get
             {
-                System.Drawing.Color result = BQExpenseWiz2011.mdlGProc.gc_FormColor;
-                return result;
+                return BQExpenseWiz2011.mdlGProc.gc_FormColor;
             }
             set
             {

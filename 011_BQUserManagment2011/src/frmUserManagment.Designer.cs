@@ -93,7 +93,7 @@ namespace BQUserManagment2011
             Infragistics.Win.UltraWinToolbars.ButtonTool buttonTool37;
             Infragistics.Win.UltraWinToolbars.PopupMenuTool popupMenu1;
             Infragistics.Win.UltraWinToolbars.PopupMenuTool popAssign;
-            Infragistics.Win.UltraWinToolbars.PopupMenuTool popupUninstall;
+            Infragistics.Win.UltraWinToolbars.PopupMenuTool popupUnassign;
             Infragistics.Win.UltraWinToolbars.PopupMenuTool popAssignToolbar;
             Infragistics.Win.UltraWinToolbars.PopupMenuTool popupUnassignToolbar;
             Infragistics.Win.UltraWinToolbars.PopupMenuTool popAssign1;
@@ -153,7 +153,7 @@ namespace BQUserManagment2011
             buttonTool25 = new Infragistics.Win.UltraWinToolbars.ButtonTool("kAssignWebSuite");
             buttonTool26 = new Infragistics.Win.UltraWinToolbars.ButtonTool("kAssignAgent");
             buttonTool27 = new Infragistics.Win.UltraWinToolbars.ButtonTool("kAssignOutlookAdd-in");
-            popupUninstall = new Infragistics.Win.UltraWinToolbars.PopupMenuTool("kpopupUnassign");
+            popupUnassign = new Infragistics.Win.UltraWinToolbars.PopupMenuTool("kpopupUnassign");
             appearance10 = new Infragistics.Win.Appearance();
             buttonTool28 = new Infragistics.Win.UltraWinToolbars.ButtonTool("kUnAssignBillQuick");
             buttonTool29 = new Infragistics.Win.UltraWinToolbars.ButtonTool("kUnAssignWebSuite");
@@ -500,9 +500,9 @@ namespace BQUserManagment2011
             buttonTool26,
             buttonTool27});
             appearance10.Image = global::BQUserManagment2011.My.Resources.Resources.UnAssign;
-            popupUninstall.SharedPropsInternal.AppearancesSmall.Appearance = appearance10;
-            popupUninstall.SharedPropsInternal.Caption = "Un-Assign";
-            popupUninstall.Tools.AddRange(new Infragistics.Win.UltraWinToolbars.ToolBase[] {
+            popupUnassign.SharedPropsInternal.AppearancesSmall.Appearance = appearance10;
+            popupUnassign.SharedPropsInternal.Caption = "Un-Assign";
+            popupUnassign.Tools.AddRange(new Infragistics.Win.UltraWinToolbars.ToolBase[] {
             buttonTool28,
             buttonTool29,
             buttonTool30,
@@ -528,7 +528,7 @@ namespace BQUserManagment2011
             popupMenu1,
             buttonTool23,
             popAssign,
-            popupUninstall,
+            popupUnassign,
             buttonTool32,
             buttonTool33,
             buttonTool34,

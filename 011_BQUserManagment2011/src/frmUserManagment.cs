@@ -214,7 +214,6 @@ namespace BQUserManagment2011
 		/// </summary>
 		private bool cmdGridDetailsUpdate(bool bAssgnUnAssign, string sEmpID, string sAppCode)
 		{
-			bool functionReturnValue = false;
 			int lsCount = 0;
 			int ls_LicCount = 0;
 			string sSql;
@@ -270,7 +269,7 @@ namespace BQUserManagment2011
 
 			} catch (Exception ex) {
 			}
-			return functionReturnValue;
+			return false;
 		}
 
 		/// <summary>
@@ -348,9 +347,9 @@ namespace BQUserManagment2011
 			};
 
 			this.cmbViewBy.DataSource = sItemList;
-			var columnBQ = this.cmbViewBy.DisplayLayout.Bands[0].Columns[0];
-			columnBQ.Width = this.cmbViewBy.Width - 0;
-			columnBQ.Header.Caption = "View By";
+			var viewByColumn = this.cmbViewBy.DisplayLayout.Bands[0].Columns[0];
+			viewByColumn.Width = this.cmbViewBy.Width;
+			viewByColumn.Header.Caption = "View By";
 		}
 
 		private void cmbViewBy_InitializeLayout(System.Object eventSender, Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs eventArgs)
@@ -484,7 +483,7 @@ namespace BQUserManagment2011
 		/// <summary>Finds the ID typed in the toolbar's search box: the first Users row whose ID starts with it becomes the active, selected row.</summary>
 		private void txtIDSearch_Validating()
 		{
-			string sID = Convert.ToString(((Infragistics.Win.UltraWinToolbars.TextBoxTool)TB.Tools["kSearch"]).Text).Trim();
+			string sID = ((Infragistics.Win.UltraWinToolbars.TextBoxTool)TB.Tools["kSearch"]).Text.Trim();
 			if (sID == "") return;
 			TBControl.ActiveTab = TBControl.Tabs[1];
 			foreach (UltraGridRow dRow in grdDetails.Rows) {
