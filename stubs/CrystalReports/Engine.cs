@@ -1,5 +1,5 @@
 // Stand-in for the Crystal Reports engine (CrystalDecisions.CrystalReports.Engine and
-// CrystalDecisions.Shared), which no registry serves. DESIGN.md "Stand-ins" 4: the program's own
+// CrystalDecisions.Shared), which no registry serves. README.md, "Stand-ins": the program's own
 // report code (gp_PrintReport, gp_PrintReportNET, frmRptFilter, frmSelectReport) hands a report to
 // the engine; this stand-in is a renderer that does not read the .rpt file: it writes the report
 // file name, its selection formula, its formulas, its parameters and the data it was given as

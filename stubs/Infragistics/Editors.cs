@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Infragistics.Win.UltraWinEditors and UltraWinMaskedEdit: editors on their nearest WinForms control
 // (DateTimePicker, ComboBox, TextBox). Appearance and style values are only held.
 using System;

@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Infragistics.Documents.Excel and the grid's Excel exporter: a workbook of plain cells, saved as an
 // XML Spreadsheet 2003 file (which spreadsheet programs open), and an exporter that writes a grid's
 // visible columns (in display order, with their captions) and visible rows to one, each row of a

@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Infragistics.Win.UltraWinGrid, the controls: UltraGrid, UltraCombo and UltraDropDown show their rows in a
 // DataGridView. Binding raises InitializeLayout and InitializeRow; the DataGridView's clicks, edits and
 // deletes raise the grid's events; a DrawFilter is called for every cell the grid draws.

@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Infragistics.Win.UltraWinGrid, the data side: layout, bands, columns, rows, cells, column filters,
 // summaries and event arguments. The rows are the items of the grid's list (a DataTable shows through
 // its DefaultView); a cell's Value reads and writes the item's column. Grids show one band: group-by

@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Panels, group boxes, drop-down buttons and popup containers (Infragistics.Win.Misc), the dock manager,
 // tabbed MDI manager, explorer bar, tree, list view and calendar look: each is its nearest WinForms
 // control or a plain component; appearance and style values are only held.

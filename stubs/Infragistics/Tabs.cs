@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Infragistics.Win.UltraWinTabControl: a TabControl whose tabs are UltraTab objects, each with its page.
 // The controls of the shared controls page show on whichever tab is selected.
 using System;

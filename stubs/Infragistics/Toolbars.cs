@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Infragistics.Win.UltraWinToolbars: the toolbars manager shows its toolbars as ToolStrips (the main menu
 // bar as a MenuStrip) in its dock areas, its popup menus as drop-downs and context menus, and raises
 // ToolClick with the tool when one is clicked. Tools are found by key without regard to letter case.

@@ -1,4 +1,4 @@
-// Stand-in for the Infragistics WinForms controls, which no registry serves (DESIGN.md, "Stand-ins" 1).
+// Stand-in for the Infragistics WinForms controls, which no registry serves (README.md, "Stand-ins").
 // Infragistics.Win: appearances, shared enums, value lists, draw filters and the style manager.
 // Appearance and style values are only held; they do not change how anything is drawn.
 using System;

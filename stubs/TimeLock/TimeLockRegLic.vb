@@ -1,7 +1,7 @@
 ' Stand-in for the TimeLock licensing library that the main program (002) checks its licence keys
 ' with (TimeLockRegLic). The real library asks the vendor's licence server; this one stands in for
 ' a licence server that refuses every key, so the licence, trial and paid-user checks stay in force
-' (DESIGN.md "Licence and trial checks"): no key is made and no key, date or setting passes.
+' (README.md, "Stand-ins"): no key is made and no key, date or setting passes.
 '
 ' TimeLockRegLic is a module in the global namespace, as the callers use it both ways:
 ' TimeLockRegLic.gf_ValidateLicenseKey(...) (frmCompany.LicKey.vb:62), TimeLockRegLic.gs_ProdFlavor

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' A screen of a library that the main program opens and whose content is not designed here
-''' (DESIGN.md "Screens that the first commit only opens"): a plain window titled for what it is.
+''' (README.md, "The main program's own libraries"): a plain window titled for what it is.
 ''' One window per title: opening it again brings the open one to the front.
 ''' </summary>
 Friend Class frmLibraryScreen

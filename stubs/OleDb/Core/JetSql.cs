@@ -25,10 +25,10 @@ namespace OleDbCore
     {
         /// <summary>Dates are stored and compared as this ISO text.</summary>
         public const string DateFormat = "yyyy-MM-dd HH:mm:ss";
-        const string G = "[0-9A-Fa-f]{8}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{12}";
-        static readonly Regex BracedGuid = new Regex("^\\{" + G + "\\}$");
-        static readonly Regex BareGuid = new Regex("^" + G + "$");
-        static readonly Regex GuidLiteral = new Regex("\\G\\{guid\\s*\\{+\\s*(" + G + ")\\s*\\}+\\s*\\}", RegexOptions.IgnoreCase);
+        const string GuidPattern = "[0-9A-Fa-f]{8}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{4}-[0-9A-Fa-f]{12}";
+        static readonly Regex BracedGuid = new Regex("^\\{" + GuidPattern + "\\}$");
+        static readonly Regex BareGuid = new Regex("^" + GuidPattern + "$");
+        static readonly Regex GuidLiteral = new Regex("\\G\\{guid\\s*\\{+\\s*(" + GuidPattern + ")\\s*\\}+\\s*\\}", RegexOptions.IgnoreCase);
         static readonly Regex DateLiteral = new Regex("\\G#([0-9/:.\\- ]+(?:[AaPp][Mm])?)\\s*#");
         static readonly CultureInfo US = CultureInfo.GetCultureInfo("en-US");
         static readonly CultureInfo Inv = CultureInfo.InvariantCulture;
