@@ -301,15 +301,15 @@ Partial Public Class frmAPAccountReconciliation
             End If
 
             'Beginning balance
-            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblBeginBalance.Text.ToString) & ","
+            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblBeginBalance.Text) & ","
             'Statement ending balance
-            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblEndingBalance.Text.ToString) & ","
+            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblEndingBalance.Text) & ","
             'Reconciliation Serial ID
             lsSQLStmt &= fCurrentReconNumber & ","
             'Debits total
-            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblDebitsTotal.Text.ToString) & ","
+            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblDebitsTotal.Text) & ","
             'Credits total
-            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblCreditsTotal.Text.ToString) & ","
+            lsSQLStmt &= mdlGProc.gf_CleanNumber(lblCreditsTotal.Text) & ","
             If cmbAccounts_Ser.Value & "" <> "" Then
                 'Service charge account to record service charge entry
                 lsSQLStmt &= "'" & Replace(cmbAccounts_Ser.Value & "", "'", "''") & "',"
@@ -326,7 +326,7 @@ Partial Public Class frmAPAccountReconciliation
                 'interest earned account to record interest earned entry
                 lsSQLStmt &= "'" & Replace(cmbAccounts_Int.Value & "", "'", "''") & "',"
                 'interest earned posted
-                lsSQLStmt &= mdlGProc.gf_CleanNumber(lblIntEarned.Text.ToString) & ","
+                lsSQLStmt &= mdlGProc.gf_CleanNumber(lblIntEarned.Text) & ","
             Else
                 'interest earned account to record interest earned entry
                 lsSQLStmt &= "NULL,NULL,"
@@ -338,7 +338,7 @@ Partial Public Class frmAPAccountReconciliation
                 'FC account to record FC entry
                 lsSQLStmt &= "'" & Replace(cmbAccounts_Fin.Value & "", "'", "''") & "',"
                 'finance charge posted
-                lsSQLStmt &= mdlGProc.gf_CleanNumber(lblServChg.Text.ToString) & ","
+                lsSQLStmt &= mdlGProc.gf_CleanNumber(lblServChg.Text) & ","
             Else
                 'FC account to record FC entry
                 lsSQLStmt &= "NULL,NULL,"

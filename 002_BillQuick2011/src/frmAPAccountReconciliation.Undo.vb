@@ -250,9 +250,9 @@ Partial Public Class frmAPAccountReconciliation
     Private Sub btnGetLegerBalance_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGetLegerBalance.Click
         Try
 
-            ' The register balance is parsed with CDbl. An empty or non-numeric result throws, and
-            ' the box keeps its previous text.
-            txtEndingBalance.Text = CDbl(gf_GetBankBalance(cmbAccounts.Value)).ToString("c")
+            ' The register balance is shown as currency. If reading it throws, the box keeps its
+            ' previous text.
+            txtEndingBalance.Text = gf_GetBankBalance(cmbAccounts.Value).ToString("c")
 
         Catch ex As Exception
         End Try

@@ -312,8 +312,8 @@ Partial Public Class frmAPPayVendorBill
         optShowDue.Checked = CBool(gf_GetRegSetting("BQ2011", Me.Name, "optShowDue", "False"))
         optBillNo.Checked = CBool(gf_GetRegSetting("BQ2011", Me.Name, "optBillNo", "False"))
         dtpShowDue.Value = gf_GetRegSetting("BQ2011", Me.Name, "dtpShowDue", Now.Date)
-        cmbVendorIDFrom.Text = CStr(gf_GetRegSetting("BQ2011", Me.Name, "cmbVendorIDFrom", ""))
-        cmbVendorIDTo.Text = CStr(gf_GetRegSetting("BQ2011", Me.Name, "cmbVendorIDTo", ""))
+        cmbVendorIDFrom.Text = gf_GetRegSetting("BQ2011", Me.Name, "cmbVendorIDFrom", "")
+        cmbVendorIDTo.Text = gf_GetRegSetting("BQ2011", Me.Name, "cmbVendorIDTo", "")
 
         If gf_GetRegSetting("BQ2011", Me.Name, "DockedPosition", "0") = "1" Then
             TB.Toolbars(0).DockedPosition = Infragistics.Win.UltraWinToolbars.DockedPosition.Bottom
@@ -370,16 +370,16 @@ Partial Public Class frmAPPayVendorBill
             Dim ls_DefaultBankAccount As String = gf_GetSettings("AP", "DEFAULT_ACC_PAY_BILLS", "String", "")
             If ls_DefaultBankAccount <> "" Then
                 Dim ls_sql As String = "SELECT AccountTypeName FROM AccountList INNER JOIN AccountTypeList ON AccountTypeList.AccountTypeID=AccountList.AccountTypeID WHERE AccountID='" & Replace(ls_DefaultBankAccount, "'", "''") & "'"
-                If CStr(gf_ExecuteQueryScalar(ls_sql, Nothing, False) & "") = "Credit Card" Then
+                If gf_ExecuteQueryScalar(ls_sql, Nothing, False) = "Credit Card" Then
                     cmbPaymentMethod.Text = "Credit Card"
                 End If
                 cmbBankAccount.Value = ls_DefaultBankAccount
             Else
-                ls_Value = CStr(gf_GetRegSetting("BQ2011", Me.Name, "CMBPAYMENTMETHOD", ""))
+                ls_Value = gf_GetRegSetting("BQ2011", Me.Name, "CMBPAYMENTMETHOD", "")
                 If ls_Value <> "" Then
                     cmbPaymentMethod.Value = ls_Value
                 End If
-                ls_Value = CStr(gf_GetRegSetting("BQ2011", Me.Name, "CMBBANKACCOUNT", ""))
+                ls_Value = gf_GetRegSetting("BQ2011", Me.Name, "CMBBANKACCOUNT", "")
                 If ls_Value <> "" Then
                     cmbBankAccount.Value = ls_Value
                 End If

@@ -645,7 +645,7 @@ Public Class frmNavRole
                 Case 43
                     ' Navigator rights only ever switch tiles off. They narrow what the earlier
                     ' items allowed and cannot re-enable a tile.
-                    Select Case CStr(UseRole)
+                    Select Case UseRole
                         Case "Principal"
                             If gi_NavigatorSec(2) = 0 Then Img6.Enabled = False
                         Case "Billing"
@@ -712,7 +712,7 @@ Public Class frmNavRole
                     ' gives Nothing opens nothing.
                     lcvMenuItem = .MainMenu.Tools.Item(mnuItem)
                     If Not lcvMenuItem Is Nothing Then
-                        Select Case CStr(mnuItem)
+                        Select Case mnuItem
                             Case "mnuProjectsReview"
                                 .mnuProjects(.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lcvMenuItem, Nothing))
                             Case "mnuSheetView", "mnuCalendarView", "mnuViewTimer", "mnuProjectsExpense", "kSimpleTC"
@@ -943,7 +943,7 @@ Public Class frmNavRole
         ' showing. The designer stores it as the string "0", which still compares equal to 0
         ' through late binding. The check keeps the glow file from being reloaded on every mouse
         ' move inside the tile.
-        If CType(sender.tag, Object) = 0 Then
+        If sender.tag = 0 Then
             sender.tag = 1
             Img1.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img1_Glow)
             lbl1.ForeColor = Color.DarkGoldenrod
@@ -955,7 +955,7 @@ Public Class frmNavRole
     End Sub
 
     Private Sub Img2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img2.MouseMove
-        If CType(sender.tag, Object) = 0 Then
+        If sender.tag = 0 Then
             sender.tag = 1
             Img2.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img2_Glow)
             lbl2.ForeColor = Color.DarkGoldenrod
@@ -965,7 +965,7 @@ Public Class frmNavRole
     End Sub
 
     Private Sub Img3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img3.MouseMove
-        If CType(sender.tag, Object) = 0 Then
+        If sender.tag = 0 Then
             sender.tag = 1
             Img3.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img3_Glow)
             lbl3.ForeColor = Color.DarkGoldenrod
@@ -975,7 +975,7 @@ Public Class frmNavRole
     End Sub
 
     Private Sub Img4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img4.MouseMove
-        If CType(sender.tag, Object) = 0 Then
+        If sender.tag = 0 Then
             sender.tag = 1
             Img4.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img4_Glow)
             lbl4.ForeColor = Color.DarkGoldenrod
@@ -985,7 +985,7 @@ Public Class frmNavRole
     End Sub
 
     Private Sub Img5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img5.MouseMove
-        If CType(sender.tag, Object) = 0 Then
+        If sender.tag = 0 Then
             sender.tag = 1
             Img5.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img5_Glow)
             lbl5.ForeColor = Color.DarkGoldenrod
@@ -995,7 +995,7 @@ Public Class frmNavRole
     End Sub
 
     Private Sub Img6_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Img6.MouseMove
-        If CType(sender.tag, Object) = 0 Then
+        If sender.tag = 0 Then
             sender.tag = 1
             Img6.BackgroundImage = ff_NavImage(fs_LoadPath + fs_Img6_Glow)
             lbl6.ForeColor = Color.DarkGoldenrod

@@ -96,7 +96,7 @@ Partial Public Class frmPayment
                 MsgBox(" Nothing to Update ", MsgBoxStyle.Exclamation, "Warning")
             Case -1
                 Dim lPayAmt As String
-                lPayAmt = CStr(mskPayAmt.Text) & ""
+                lPayAmt = mskPayAmt.Text & ""
                 If lPayAmt = "" Then lPayAmt = "0"
 
                 ' A negative amount passes only for a retainer. A zero amount is still refused by
@@ -189,7 +189,7 @@ Partial Public Class frmPayment
                         Dim lInvDR() As DataRow
                         lInvDR = f_dsCombos.Tables("Invoice").Select("TransactionInvNum='" & cmbInv.Text.Trim & "'")
                         If lInvDR.Length > 0 Then
-                            cmbClient.Text = CStr(lInvDR(0).Item("ClntID").ToString).Trim
+                            cmbClient.Text = lInvDR(0).Item("ClntID").ToString.Trim
                         End If
                     End If
                 End If
@@ -205,7 +205,7 @@ Partial Public Class frmPayment
                         lInvDR = f_dsCombos.Tables("Invoice").Select("ReferenceNo='" & cmbInv.Text.Trim & "'")
                         If lInvDR.Length > 0 Then
 
-                            cmbClient.Text = CStr(lInvDR(0).Item("ClntID").ToString).Trim
+                            cmbClient.Text = lInvDR(0).Item("ClntID").ToString.Trim
 
                         End If
                     End If
@@ -463,7 +463,7 @@ Err_Renamed:
         lblCreditReport.Visible = False
         Call fp_NewPayment()
 
-        Select Case CStr(cmbViewBy.Text)
+        Select Case cmbViewBy.Text
             Case "Reference No", "Invoice"
                 cmbInv.Focus()
             Case gs_Project_CusLabels(0)

@@ -37,7 +37,7 @@ Partial Public Class frmPayment
             fs_Where(2) = "WHERE Payment.ClientID IS NULL "
         End If
 
-        ls_SortField = CStr(GetRegistrySettings.gf_GetRegSetting("BQ2011", Me.Name, "rsPaySort", "0"))
+        ls_SortField = GetRegistrySettings.gf_GetRegSetting("BQ2011", Me.Name, "rsPaySort", "0")
 
         ' Every setting value, including the default "0", sorts the newest payment first.
         Select Case ls_SortField

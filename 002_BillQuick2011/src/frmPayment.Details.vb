@@ -33,7 +33,7 @@ Partial Public Class frmPayment
         Case gs_Client_CusLabels(0)
           If cmbProj.Text.Trim <> "" Then
             lsWhere = " (Project.ProjectID = '" & cmbProj.Text.Trim.Replace("'", "''") & "')"
-          ElseIf CStr(cmbClient.Text.Trim & "") <> "" Then
+          ElseIf cmbClient.Text.Trim <> "" Then
             lsWhere = " (Project.ClientID = '" & cmbClient.Text.Trim.Replace("'", "''") & "')"
           Else
             ' With neither client nor project chosen, the grid is reset to an empty table before
@@ -51,7 +51,7 @@ Partial Public Class frmPayment
           ' them. A missing result becomes an empty string through the & "" before it is quoted.
           lsTransInvWhere = "SELECT  MAX(TransactionTable.TransactionInvNum) FROM TransactionTable WHERE (TransactionTable." & Me.lsReferenceField & " = '" & cmbInv.Text.Trim.Replace("'", "''") & "')"
           lsTransInvNumFromRef = gf_ExecuteQueryScalar(lsTransInvWhere, Nothing, False)
-          lsWhere = " (TransactionTable.TransactionInvNum = '" & CStr(lsTransInvNumFromRef & "").Replace("'", "''") & "')"
+          lsWhere = " (TransactionTable.TransactionInvNum = '" & (lsTransInvNumFromRef & "").Replace("'", "''") & "')"
         Case Else
           ' Any other view leaves the grid, net balance and retainer labels untouched.
           Exit Sub

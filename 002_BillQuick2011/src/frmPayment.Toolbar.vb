@@ -84,12 +84,12 @@ Partial Public Class frmPayment
                         If gs_DataProvider = "SQL" Then
                             ' The same s_PayID goes into this row and into the Payment row below,
                             ' which links the two. The amount is stored as a positive value.
-                            sSQL = sSQL & "VALUES ('" & s_CurMFID.ToString & "', '" & s_PayID.ToString & "','" & str_PayAmt & "'," & str_PayDate & ",?,?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
+                            sSQL = sSQL & "VALUES ('" & s_CurMFID & "', '" & s_PayID & "','" & str_PayAmt & "'," & str_PayDate & ",?,?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
 
                         Else
                             ' The non-SQL provider needs the {guid {...}} escape form for GUID
                             ' literals.
-                            sSQL = sSQL & "VALUES ({guid {" & s_CurMFID.ToString & "}}, {guid {" & s_PayID.ToString & "}},'" & str_PayAmt & "'," & str_PayDate & ",?,?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
+                            sSQL = sSQL & "VALUES ({guid {" & s_CurMFID & "}}, {guid {" & s_PayID & "}},'" & str_PayAmt & "'," & str_PayDate & ",?,?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
                         End If
                         ' OleDb binds ? placeholders by position and ignores the names, so
                         ' parameters must be added as ClientID, ProjectID, CurrencyDataFormat.
@@ -106,9 +106,9 @@ Partial Public Class frmPayment
                         If gs_DataProvider = "SQL" Then
                             ' PayRetainer is written as -1, the VB/Access value for True, which
                             ' marks this payment as a retainer.
-                            sSQL = sSQL & "VALUES ('" & s_PayID.ToString & "'," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
+                            sSQL = sSQL & "VALUES ('" & s_PayID & "'," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
                         Else
-                            sSQL = sSQL & "VALUES ({guid {" & s_PayID.ToString & "}}," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
+                            sSQL = sSQL & "VALUES ({guid {" & s_PayID & "}}," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
                         End If
                         rs_Temp = New OleDb.OleDbCommand(sSQL, cnGlobal)
                         rs_Temp.Parameters.AddWithValue("@ClientID", cmbClient.Text.Trim)
@@ -159,9 +159,9 @@ Partial Public Class frmPayment
                             ' The ProjectID column gets the literal '{CLIENT RETAINER}', so this
                             ' statement has only two placeholders: ClientID and
                             ' CurrencyDataFormat.
-                            sSQL = sSQL & "VALUES ('" & s_CurMFID.ToString & "', '" & s_PayID.ToString & "','" & str_PayAmt & "'," & str_PayDate & ",?,'{CLIENT RETAINER}'," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
+                            sSQL = sSQL & "VALUES ('" & s_CurMFID & "', '" & s_PayID & "','" & str_PayAmt & "'," & str_PayDate & ",?,'{CLIENT RETAINER}'," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
                         Else
-                            sSQL = sSQL & "VALUES ({guid {" & s_CurMFID.ToString & "}}, {guid {" & s_PayID.ToString & "}},'" & str_PayAmt & "'," & str_PayDate & ",?,'{CLIENT RETAINER}'," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
+                            sSQL = sSQL & "VALUES ({guid {" & s_CurMFID & "}}, {guid {" & s_PayID & "}},'" & str_PayAmt & "'," & str_PayDate & ",?,'{CLIENT RETAINER}'," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & "," & s_FromCur & ",?);"
                         End If
 
                         rs_Temp = New OleDb.OleDbCommand(sSQL, cnGlobal)
@@ -172,9 +172,9 @@ Partial Public Class frmPayment
 
                         sSQL = "INSERT INTO Payment (PayID, PayDate, ClientID, PayAmt, PayMethod, PayRetainer ) "
                         If gs_DataProvider = "SQL" Then
-                            sSQL = sSQL & "VALUES ('" & s_PayID.ToString & "'," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
+                            sSQL = sSQL & "VALUES ('" & s_PayID & "'," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
                         Else
-                            sSQL = sSQL & "VALUES ({guid {" & s_PayID.ToString & "}}," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
+                            sSQL = sSQL & "VALUES ({guid {" & s_PayID & "}}," & str_PayDate & ",?," & gf_CleanNumber(Math.Abs(ldb_overPayment)) & " ,?,-1);"
                         End If
                         rs_Temp = New OleDb.OleDbCommand(sSQL, cnGlobal)
                         rs_Temp.Parameters.AddWithValue("@ClientID", cmbClient.Text.Trim)

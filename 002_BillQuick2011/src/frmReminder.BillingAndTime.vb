@@ -205,7 +205,7 @@ Partial Public Class frmReminder
                     End Select
 
                     ' This uses today, not the days-ahead cutoff used for schedule lines.
-                    If CDate(ldt_LastInvoiceDate) <= CDate(Date.Today) Then
+                    If ldt_LastInvoiceDate <= Date.Today Then
 
                         lcnt = lcnt + 1
                         lrow = f_dtReminderDetails.NewRow

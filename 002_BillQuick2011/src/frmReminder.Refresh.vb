@@ -410,13 +410,13 @@ Partial Public Class frmReminder
                     If GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "pnlTime", "00:00:00") <> "00:00:00" Then
                         li_RemindersCnt = li_RemindersCnt + 1
                         ldrReminder = f_dtReminderDetails.NewRow
-                        ls_Employee = CStr(GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "cmbEmp", ""))
-                        ls_Project = CStr(GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "cmbProj", ""))
-                        ls_Activity = CStr(GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "cmbAC", ""))
-                        ls_TimerCountVal = CStr(GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "pnlTime", "00:00:00"))
+                        ls_Employee = GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "cmbEmp", "")
+                        ls_Project = GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "cmbProj", "")
+                        ls_Activity = GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "cmbAC", "")
+                        ls_TimerCountVal = GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "pnlTime", "00:00:00")
 
                         ls_ReminderText = " Unsaved Timer [ " + ls_Project + "  -  " + ls_Employee + "  -  " + ls_Activity + "  -  " + ls_TimerCountVal + " ] "
-                        ls_TimerDate = CStr(GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "dateTimer", ""))
+                        ls_TimerDate = GetRegistrySettings.gf_GetRegSetting("BQ2011\frmTimer\" & gs_UserID, ls_SubKeys(li_cnt), "dateTimer", "")
                         ls_Subject = "Timer"
 
                         ldrReminder(0) = ls_ReminderText

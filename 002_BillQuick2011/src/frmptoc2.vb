@@ -132,7 +132,7 @@ Partial Public Class frmPTO
         RememberCPanelState(Me.Name, grpbxMemo, True)
         RememberCPanelState(Me.Name, egbTimeoffReason, True)
         Try
-            sDateFrom = CStr(gf_GetRegSetting("BQ2011", Me.Name, "DATEFROM", ""))
+            sDateFrom = gf_GetRegSetting("BQ2011", Me.Name, "DATEFROM", "")
             sNow = CStr(Now.Date)
             ' The editor defaults to today. A saved value replaces it only when IsDate accepts it,
             ' so unparsable text is ignored.
@@ -151,7 +151,7 @@ Partial Public Class frmPTO
         End If
 
         Try
-            sDateTo = CStr(gf_GetRegSetting("BQ2011", Me.Name, "DATETO", ""))
+            sDateTo = gf_GetRegSetting("BQ2011", Me.Name, "DATETO", "")
             dateTo.Value = Now.Date
             If sDateTo <> "" Then
                 If IsDate(sDateTo) Then

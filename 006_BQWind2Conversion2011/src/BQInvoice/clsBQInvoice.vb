@@ -346,7 +346,7 @@ NextOne:
                             sql = sql & gf_AppendSQLInsertString(strAmt, "Number", "JET") & ","
                             sql = sql & gf_AppendSQLInsertString("0", "Number", "JET") & ","
                             sql = sql & gf_AppendSQLInsertString("0", "Number", "JET") & ","
-                            sql = sql & gf_AppendSQLInsertString(strSeq.ToString, "Number", "JET") & ")"
+                            sql = sql & gf_AppendSQLInsertString(strSeq, "Number", "JET") & ")"
 
                             gf_ExecuteQuery(sql, BQConn)
 
