@@ -12,6 +12,6 @@ Public Class NoFocusRect
 
     Public Function GetPhasesToFilter(ByRef drawParams As Infragistics.Win.UIElementDrawParams) As Infragistics.Win.DrawPhase Implements Infragistics.Win.IUIElementDrawFilter.GetPhasesToFilter
         ' Only this single phase is ever filtered.
-        Return CType(32768, DrawPhase)
+        Return DrawPhase.AfterDrawElement
     End Function
 End Class

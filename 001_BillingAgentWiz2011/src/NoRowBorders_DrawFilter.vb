@@ -7,9 +7,9 @@ Public Class NoRowBorders_DrawFilter
 
     Public Function DrawElement(ByVal drawPhase As DrawPhase, ByRef drawParams As UIElementDrawParams) As Boolean Implements IUIElementDrawFilter.DrawElement
         Select Case drawPhase
-            Case CType(128, DrawPhase)
+            Case DrawPhase.BeforeDrawBorders
                 Return True
-            Case CType(65536, DrawPhase)
+            Case DrawPhase.AfterDrawBorders
                 ' This cast holds because only cell elements get these phases.
                 Dim element As CellUIElement = drawParams.Element
                 ' Inflate grows the height by two, so a 20-pixel cell gets a 22-pixel border.
@@ -22,10 +22,9 @@ Public Class NoRowBorders_DrawFilter
 
     Public Function GetPhasesToFilter(ByRef drawParams As UIElementDrawParams) As DrawPhase Implements IUIElementDrawFilter.GetPhasesToFilter
         If TypeOf drawParams.Element Is CellUIElement Then
-            ' 65664 is 65536 plus 128, the two phases handled above.
-            Return CType(65664, DrawPhase)
+            Return DrawPhase.AfterDrawBorders Or DrawPhase.BeforeDrawBorders
         End If
-        Return CType(0, DrawPhase)
+        Return DrawPhase.None
     End Function
 
 End Class

@@ -158,7 +158,7 @@ Partial Public Class frmAPAccountReconciliation
             ' deposit (3) branch at the end, so no check or deposit record is written.
             If pIsAutoAdjust Then
                 lsEntry = fReconID.ToString
-                lTransactionType = 5
+                lTransactionType = TransactionType.ReconcileAdjustment
                 ' The entry number is only read here, not saved, so the stored counter is not
                 ' advanced. On the manual path lsEntryNo stays Nothing, and Ref is written as an
                 ' empty string.
@@ -403,9 +403,9 @@ Partial Public Class frmAPAccountReconciliation
 
             ' Type 0 adds a check record. Type 3 adds a deposit into the reconciled account from
             ' pComboAccount. Any other type gets neither.
-            If lTransactionType = 0 Then
+            If lTransactionType = TransactionType.Check Then
                 Call fp_InsertCheckEntry(lsEntry, gf_CleanNumber(Abs(pAmount)))
-            ElseIf lTransactionType = 3 Then
+            ElseIf lTransactionType = TransactionType.Deposit Then
                 Call fp_InsertDepositEntry(lsEntry, pComboAccount, _
                                            gf_CleanNumber(Abs(pAmount)), lsIDDetailNegative)
 

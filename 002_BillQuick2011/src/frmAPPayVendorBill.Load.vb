@@ -93,7 +93,7 @@ Partial Public Class frmAPPayVendorBill
 
             ' Transaction types 4 and 11 both count as paid here, while the previous-payments
             ' query excludes type 11. Change both together if either list changes.
-            ls_SQL = ls_SQL + " AND (TransactionType =" & 4 & " OR TransactionType=" & 11 & ")"
+            ls_SQL = ls_SQL + " AND (TransactionType =" & TransactionType.BillPayment & " OR TransactionType=" & TransactionType.BillCredit & ")"
 
             ls_TotalPayment = mdlGDatabase.gf_ExecuteQueryScalar(ls_SQL, Nothing, False)
             'TRADE CREDIT DEDUCTION
@@ -161,8 +161,8 @@ Partial Public Class frmAPPayVendorBill
         "APTransactionDetails AD2 ON AD1.APTransactionID=AD2.APTransactionID) " &
         "INNER JOIN AccountList ON AccountList.AccountID=AD2.CreditAccountID ) LEFT JOIN CheckDetails " &
         "ON AD1.APTransactionID = CheckDetails.APTransactionID) INNER JOIN VendorBill ON AD1.VendorBillID = VendorBill.VendorBillID " &
-        "WHERE AD1.VendorBillID IS NOT NULL AND AD1.TransactionType <> " & 11 &
-        " AND AD2.TransactionType <> " & 11
+        "WHERE AD1.VendorBillID IS NOT NULL AND AD1.TransactionType <> " & TransactionType.BillCredit &
+        " AND AD2.TransactionType <> " & TransactionType.BillCredit
         ls_sql = ls_sql & " AND Ad1.DebitAccountID Is Not NULL And Ad2.CreditAccountID Is Not NULL"
         ' These filters match fp_FillGridPayBills so both grids cover the same bills. Keep the two
         ' in step.

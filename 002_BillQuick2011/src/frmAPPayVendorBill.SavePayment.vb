@@ -208,7 +208,7 @@ Partial Public Class frmAPPayVendorBill
                 End If
 
                 'TransactionType
-                ls_TransactionFields = ls_TransactionFields & CStr(4) & ","
+                ls_TransactionFields = ls_TransactionFields & TransactionType.BillPayment & ","
 
                 'Ref :-  If payment Type is Check or eft update directly
                 If cmbPaymentMethod.Value = 0 Then
@@ -356,9 +356,9 @@ Partial Public Class frmAPPayVendorBill
                     End If
 
                     'TransactionType and Ref
-                    ls_DebitEntryQuery = ls_DebitEntryQuery + CStr(4) & ",NULL,"
-                    ls_LedgerEntryQuery = ls_LedgerEntryQuery + CStr(11) & ",NULL,"
-                    ls_CreditEntryQuery = ls_CreditEntryQuery + CStr(11) & ",NULL,"
+                    ls_DebitEntryQuery = ls_DebitEntryQuery & TransactionType.BillPayment & ",NULL,"
+                    ls_LedgerEntryQuery = ls_LedgerEntryQuery & TransactionType.BillCredit & ",NULL,"
+                    ls_CreditEntryQuery = ls_CreditEntryQuery & TransactionType.BillCredit & ",NULL,"
 
                     'Payee Type
                     ls_DebitEntryQuery = ls_DebitEntryQuery + "'" & CStr(0) & "',"

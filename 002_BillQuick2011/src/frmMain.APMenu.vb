@@ -519,8 +519,8 @@ Partial Public Class frmMain
 
         vi_Ans = MsgBox(vs_Msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Confirm Repair")
 
-        ' 6 is MsgBoxResult.Yes, so No or closing the box cancels without touching the file.
-        If vi_Ans <> 6 Then Exit Sub
+        ' No or closing the box cancels without touching the file.
+        If vi_Ans <> MsgBoxResult.Yes Then Exit Sub
         Cursor.Current = Cursors.WaitCursor
         On Error GoTo UtiRepair_Error
 

@@ -302,7 +302,7 @@ Partial Public Class frmPTO
                 ' workflow screen allows reading.
                 If Not gridPTO.ActiveRow Is Nothing Then
                     If frmWorkFlow.fbAllowRead = True Then
-                        frmWorkFlow.fp_SelectRecord(16, gridPTO.ActiveRow.Cells("PTOID").Value.ToString)
+                        frmWorkFlow.fp_SelectRecord(C_PTOEntryType, gridPTO.ActiveRow.Cells("PTOID").Value.ToString)
                     End If
                 End If
         End Select

@@ -283,9 +283,9 @@ ExitProcedure:
 
                 ' The grid event with ID 4 is off only while the value is rewritten as Decimal, so
                 ' that write does not raise it. CDec needs a numeric cell value.
-                gridP.EventManager.SetEnabled(CType(4, Infragistics.Win.UltraWinGrid.GridEventIds), False)
+                gridP.EventManager.SetEnabled(Infragistics.Win.UltraWinGrid.GridEventIds.AfterCellUpdate, False)
                 gridP.ActiveCell.Value = CDec(gridP.ActiveCell.Value)
-                gridP.EventManager.SetEnabled(CType(4, Infragistics.Win.UltraWinGrid.GridEventIds), True)
+                gridP.EventManager.SetEnabled(Infragistics.Win.UltraWinGrid.GridEventIds.AfterCellUpdate, True)
 
         End Select
 

@@ -123,7 +123,7 @@ Partial Public Class frmPayment
             gp_SetFormPosition(Me, 0, 0)
             CType(TB.Tools("kAutoFit"), StateButtonTool).Checked = CBool(gf_GetRegSetting("BQ2011", Me.Name, "AFC", "False"))
             CType(TB.Tools("kBestFit"), StateButtonTool).Checked = CBool(gf_GetRegSetting("BQ2011", Me.Name, "BF", "False"))
-            If gf_GetRegSetting("BQ2011", Me.Name, "DockedPosition", "0") = "1" Then TB.Toolbars(0).DockedPosition = CType(1, DockedPosition)
+            If gf_GetRegSetting("BQ2011", Me.Name, "DockedPosition", "0") = "1" Then TB.Toolbars(0).DockedPosition = DockedPosition.Bottom
             chkAutoFitColumns_CheckedChanged()
 
             ' The client and project of last time, then the view's lists.

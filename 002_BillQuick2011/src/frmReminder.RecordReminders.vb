@@ -529,7 +529,7 @@ Partial Public Class frmReminder
             f_dtReminderSummary.Rows.Add(l_rowDetails)
         Else
             'one way to find out the date modified
-            filehdl = CreateFile(l_strBackupM, &HC0000000, 0, 0, 3, 0, 0)  'get file handle
+            filehdl = CreateFile(l_strBackupM, GENERIC_READ Or GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, 0)  'get file handle
             l_lngResult = GetFileInformationByHandle(filehdl, lpFileInfo)  'copy the file information structure
             ' The last-write time stays in UTC because no local-time conversion is made before
             ' formatting.

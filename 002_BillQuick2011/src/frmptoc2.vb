@@ -147,7 +147,7 @@ Partial Public Class frmPTO
         End Try
 
         If gf_GetRegSetting("BQ2011", Me.Name, "DockedPosition", "0") = "1" Then
-            TB.Toolbars(0).DockedPosition = CType(1, Infragistics.Win.UltraWinToolbars.DockedPosition)
+            TB.Toolbars(0).DockedPosition = Infragistics.Win.UltraWinToolbars.DockedPosition.Bottom
         End If
 
         Try

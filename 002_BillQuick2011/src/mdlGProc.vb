@@ -1671,8 +1671,8 @@ Module mdlGProc
     ''' service or finance charge a check (0).
     ''' </summary>
     Public Function gf_GetTransactionType(ByVal psReconAccountID As String, ByVal psOtherAccountID As String, ByVal psRef As String, ByVal pdChargeAmt As Double, ByVal pdEarnedAmt As Double, ByVal pb1 As Boolean, ByVal pb2 As Boolean, ByVal pb3 As Boolean, ByVal pb4 As Boolean, ByVal psMemo As String) As Integer
-        If pdEarnedAmt <> 0 AndAlso pdChargeAmt = 0 Then Return 3
-        Return 0
+        If pdEarnedAmt <> 0 AndAlso pdChargeAmt = 0 Then Return TransactionType.Deposit
+        Return TransactionType.Check
     End Function
 
     ''' <summary>The ORDER BY of account lists: by account ID, or by name (pbByName), with pbByType grouped by type first.</summary>
