@@ -394,10 +394,9 @@ Partial Public Class frmCompany
             Me.Tag = gs_Company_CusLabels(0)
 
             ExpSQL = "SELECT ClosingDate FROM Company"
-            Dim cntmp As Data.OleDb.OleDbConnection = Nothing
             ' When the stored ClosingDate comes back empty, the picker is set to 01/01/1900
             ' and dsCompany is written back through the adapter straight away.
-            If gf_ExecuteQueryScalar(ExpSQL, cntmp, False) = "" Then
+            If gf_ExecuteQueryScalar(ExpSQL, Nothing, False) = "" Then
                 dtpClosingDate.Value = CDate("01/01/1900")
                 dAdapterCo.Update(dsCompany, "Comp")
             End If

@@ -63,8 +63,7 @@ Partial Public Class frmMain
 
                 ' The registry value defaults to "0", which converts to False under Option Strict
                 ' Off.
-                Dim checkRegistry As Boolean = GetRegistrySettings.gf_GetRegSetting("BQ2011", "GENERAL", "QBFileModeSingle", "0")
-                .IsQBSingleMode = checkRegistry
+                .IsQBSingleMode = GetRegistrySettings.gf_GetRegSetting("BQ2011", "GENERAL", "QBFileModeSingle", "0")
 
                 .IsSilentMode = False
                 .UsePreferencesBQ = True

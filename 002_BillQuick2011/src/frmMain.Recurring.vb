@@ -258,8 +258,7 @@ Partial Public Class frmMain
                 sSQL = sSQL & "(1=IIF(RecurOption=1, 1,IIF(RecurOption=2 AND (StartDate+ProcessCounter)<= RecurValue, 1, IIF(RecurOption=3 AND ProcessCounter < RecurValue, 1,0))));"
             End If
 
-            Dim oConn As OleDbConnection = Nothing
-            Dim sID As String = gf_ExecuteQueryScalar(sSQL, oConn, False)
+            Dim sID As String = gf_ExecuteQueryScalar(sSQL, Nothing, False)
             ' A blank scalar is read as no due schedules, so CDbl does not throw on an empty
             ' string.
             If sID.Trim = "" Then sID = "0"

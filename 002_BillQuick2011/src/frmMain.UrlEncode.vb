@@ -24,8 +24,7 @@ Public Function MyUrlEncode(ByVal URLin As String) As String
 	u = URLin
 	' VB string equality treats Nothing as "", so Nothing also returns empty text.
 	If u = "" Then
-        MyUrlEncode = ""
-        Return MyUrlEncode
+        Return ""
     End If
     ' Percent signs must be encoded first; if this step moved later, the "%" added by the other
     ' replacements would be encoded again, so "a b" would become "a%2520b" instead of "a%20b".
@@ -55,8 +54,7 @@ Public Function MyUrlEncode(ByVal URLin As String) As String
     u = u.Replace("]", "%5D")
     u = u.Replace("`", "%60")
 
-	MyUrlEncode = u
-	Return MyUrlEncode
+	Return u
 End Function
 
 End Class

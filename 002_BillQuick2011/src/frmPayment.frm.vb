@@ -305,8 +305,7 @@ Partial Public Class frmPayment
 
             If fb_DeleteJournalEntries Then
                 'Delete the temporary journal entries
-                Dim SQLStatement As String = "DELETE FROM ProjectJournal WHERE JType = 3 AND LinkID Like '%{}'"
-                Call gf_ExecuteQuery(SQLStatement, Nothing)
+                Call gf_ExecuteQuery("DELETE FROM ProjectJournal WHERE JType = 3 AND LinkID Like '%{}'", Nothing)
             End If
 
             ' the next command performs the act of closing the form from the clients perspective

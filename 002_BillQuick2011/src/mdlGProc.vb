@@ -1841,8 +1841,7 @@ Module mdlGProc
     ''' psOutputFile (its extension picks the format). psTitle titles the preview.
     ''' </summary>
     Public Sub gp_PrintReport(ByVal psDestination As String, ByVal psReportFile As String, ByVal psSelectionFormula As String, ByVal piFormulaCount As Integer, ByVal psFormulaNames() As String, ByVal psFormulaValues() As String, Optional ByVal psOutputFile As String = "", Optional ByVal pbAppendSelection As Boolean = False, Optional ByVal psTitle As String = "", Optional ByVal pbPromptPrinter As Boolean = False, Optional ByVal pdsFormulas As DataSet = Nothing, Optional ByVal pbModal As Boolean = False, Optional ByVal pbMemorized As Boolean = False, Optional ByVal psHeading As String = "")
-        Dim ls_Title As String = psTitle
-        Dim ls_Error As String = fs_RunReport(psDestination, psReportFile, psSelectionFormula, piFormulaCount, psFormulaNames, psFormulaValues, psOutputFile, pbAppendSelection, ls_Title, pbPromptPrinter, pdsFormulas, pbModal, pbMemorized, psHeading, Nothing)
+        Dim ls_Error As String = fs_RunReport(psDestination, psReportFile, psSelectionFormula, piFormulaCount, psFormulaNames, psFormulaValues, psOutputFile, pbAppendSelection, psTitle, pbPromptPrinter, pdsFormulas, pbModal, pbMemorized, psHeading, Nothing)
         If ls_Error <> "" Then MessageBox.Show("The report could not be produced:" & vbCrLf & ls_Error, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 

@@ -109,8 +109,7 @@ Public Class clsBQInvoice
 
                     ' A new ID is made per source row. It goes unused when the row is merged into
                     ' an existing transaction.
-                    Dim TransID As Guid = Guid.NewGuid
-                    MainID = TransID.ToString
+                    MainID = Guid.NewGuid.ToString
 
                     strPostType = objTbl.Rows(i).Item("EISARPOST") & ""
 
