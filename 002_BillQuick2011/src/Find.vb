@@ -86,7 +86,7 @@ Public Class Find
 
     Private Sub ApplySearchFilters(ByVal SearchText As String)
         Dim strSearchCol As String
-        Dim stCurHouseCode As String
+        Dim ls_Typed As String
 
 
         Try
@@ -130,15 +130,15 @@ Public Class Find
                     ' Cells(0) is the first search column, because the copied table keeps the
                     ' columns in the given order.
                     If _MatchExact Then
-                        stCurHouseCode = _txtFind.Text
+                        ls_Typed = _txtFind.Text
                         'If the Code starts with the search string then handle auto complete....
                         ' Else do nothing...
-                        If _ugrdFind.ActiveRow.Cells(0).Text.ToUpper.StartsWith(stCurHouseCode.ToUpper) Then
+                        If _ugrdFind.ActiveRow.Cells(0).Text.ToUpper.StartsWith(ls_Typed.ToUpper) Then
                             _txtFind.Text = _ugrdFind.ActiveRow.Cells(0).Text
                             ' Typing "P0" with a first row "P001" gives "P001" with characters 2-3
                             ' selected, so the next keystroke replaces the completed part.
-                            _txtFind.SelectionStart = stCurHouseCode.Length
-                            _txtFind.SelectionLength = _txtFind.Text.Length - stCurHouseCode.Length
+                            _txtFind.SelectionStart = ls_Typed.Length
+                            _txtFind.SelectionLength = _txtFind.Text.Length - ls_Typed.Length
                         End If
                     End If
                 Else

@@ -40,12 +40,12 @@ Public Class frmAPOpenRegister
         'Load combos
         Call gp_FillAccounts_RegisterOnly(cmbAccounts)
         'Read registry Settings
-        Dim fsetng5 As String
+        Dim ls_SavedAccount As String
         '
-        fsetng5 = gf_GetRegSetting("BQ2011", Me.Name, "cmbAccounts", "")
+        ls_SavedAccount = gf_GetRegSetting("BQ2011", Me.Name, "cmbAccounts", "")
         ' An empty saved value leaves the combo unselected.
-        If fsetng5 <> "" Then
-            cmbAccounts.Text = fsetng5
+        If ls_SavedAccount <> "" Then
+            cmbAccounts.Text = ls_SavedAccount
         End If
         'Start Tracking
         If Not objBQInstrumentGlobal Is Nothing Then

@@ -19,7 +19,7 @@ Partial Public Class frmAPPayVendorBill
         Dim ls_Credit As String
         Dim ls_SQL As String
 
-        'Request Change 2009 Comment #3: If user previously starts preparing a bill payment but didn't print or pay the check 
+        'If user previously starts preparing a bill payment but didn't print or pay the check 
         'then all the previously applied credits become invalid.
         'here we attempt to delete all rows with a null PayBillTransactionID.
         mdlGDatabase.gf_ExecuteQuery("DELETE FROM APCreditUsed WHERE PayBillTransactionID is NULL;", cnGlobal)
@@ -221,7 +221,7 @@ Partial Public Class frmAPPayVendorBill
     Private Sub frmAPPayVendorBill_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         fp_SaveRegSettings()
 
-        'Request Change 2009 Comment #3: If user previously starts preparing a bill payment but didn't print or pay the check 
+        'If user previously starts preparing a bill payment but didn't print or pay the check 
         'then all the previously applied credits become invalid.
         'here we attempt to delete all rows with a null PayBillTransactionID.
         mdlGDatabase.gf_ExecuteQuery("DELETE FROM APCreditUsed WHERE PayBillTransactionID is NULL;", cnGlobal)

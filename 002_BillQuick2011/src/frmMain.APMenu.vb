@@ -68,7 +68,7 @@ Partial Public Class frmMain
                 ' comboField1 matches the column alias built into rsSQL1, label & " ID". Change
                 ' both together if either is renamed.
                 frmRF.comboField1 = gs_Vendor_CusLabels(0) & " ID"
-                'CHG110903 added where clause to only get subcontractors that have been set up as a vendor
+                'The where clause gets only subcontractors set up as vendors
                 Dim rs As String = "SELECT EmployeeID AS [" & Replace(gs_Vendor_CusLabels(0), "]", "]]") & " ID], EmpCompany AS [Company] FROM Employee WHERE IsSub = -1 ORDER BY EmployeeID; "
 
                 ' Doubling "]" keeps a custom vendor label from closing the bracketed alias early.
@@ -121,7 +121,7 @@ Partial Public Class frmMain
                 frmRF.filterCaption1 = "All " & gs_Vendor_CusLabels(0) & "s"
                 frmRF.filterField1 = "VendorBill.VendorID"
                 frmRF.comboField1 = gs_Vendor_CusLabels(0) & " ID"
-                'CHG110903 added where clause to only get subcontractors that have been set up as a vendor
+                'The where clause gets only subcontractors set up as vendors
                 Dim rs As String = "SELECT EmployeeID AS [" & Replace(gs_Vendor_CusLabels(0), "]", "]]") & " ID], EmpCompany AS [Company] FROM Employee WHERE IsSub = -1 ORDER BY EmployeeID; "
 
                 frmRF.rsSQL1 = rs

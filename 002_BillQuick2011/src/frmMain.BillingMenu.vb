@@ -65,13 +65,11 @@ Partial Public Class frmMain
                 MainMenu.Tools("kMI").SharedProps.Enabled = True
 
             Case "mnuBillingApply"
-                'START: VSTS Bug # 1011
                 If gb_SecurityOn And (gi_PaymentSec(0) = 0 Or gi_MainSec(14) = 0) Then
                     MessageBox.Show(My.Resources.MsgPermissions, My.Resources.ApplicationName, _
                         MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                'END: VSTS Bug # 1011
                 MainMenu.Tools("kPayment").SharedProps.Enabled = False
                 Me.Refresh()
                 Dim frm As frmPayment
@@ -87,13 +85,11 @@ Partial Public Class frmMain
                 MainMenu.Tools("kPayment").SharedProps.Enabled = True
 
             Case "mnuBillingInvoiceReview"
-                'START: VSTS Bug # 1011
                 If gb_SecurityOn And (gi_InvRevSec(0) = 0 Or gi_MainSec(13) = 0) Then
                     MessageBox.Show(My.Resources.MsgPermissions, My.Resources.ApplicationName, _
                         MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                'END: VSTS Bug # 1011
                 MainMenu.Tools("kIR").SharedProps.Enabled = False
                 Me.Refresh()
                 Dim frm As frmInvRev
@@ -217,7 +213,6 @@ Partial Public Class frmMain
                     If fRetHis Is Nothing Then
                         fRetHis = New frmRetainerHistory
 
-                        '19-Nov-12 RET-2 Corrections
                         fp_AssignParent(fRetHis)
                         fRetHis.Show()
 
@@ -236,7 +231,6 @@ Partial Public Class frmMain
                             fRetHis.Dispose()
                             fRetHis = Nothing
                             fRetHis = New frmRetainerHistory
-                            '19-Nov-12 RET-2 Corrections
                             fp_AssignParent(fRetHis)
                             fRetHis.Show()
                             If fRetHis.WindowState = FormWindowState.Minimized Then
@@ -424,7 +418,6 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub mnuMemorizedReports(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs)
-        'START: VSTS # 1291 - Corrections in exporting reports to PDF
 
         If fb_IgnoreToolClick Then Exit Sub
         Dim fs_ReportName As String
@@ -494,7 +487,6 @@ Partial Public Class frmMain
 
         End Try
 
-        'END: VSTS # 1291 - Corrections in exporting reports to PDF
     End Sub
     Private Sub fp_AccountRegister(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs)
 

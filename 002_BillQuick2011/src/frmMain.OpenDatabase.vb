@@ -46,7 +46,6 @@ Partial Public Class frmMain
                 Return
             End If
 
-            'Begin SP-1107
             'Are we restricting access to all data by any form of security?
             Call gp_SecurityCheck()
             'If login failed...try one more time then quit
@@ -65,7 +64,6 @@ Partial Public Class frmMain
             ' SUPERVISOR.
             If gb_HideFeaturesThatIDontHaveAccess And gs_UserID <> "SUPERVISOR" Then
             Else
-                'End SP-1107
 
                 'load toolbar according with login level
                 Call mdlGProc.gp_LoadSaveToolbar(Me, True)

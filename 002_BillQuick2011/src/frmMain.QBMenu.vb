@@ -163,10 +163,10 @@ Partial Public Class frmMain
                     ZenbeVo.clsLink.UseBQSTable = True
 
                     ' True here means the single-mode menu item was checked, and it selects
-                    ' SingleUser despite the variable name. A missing key counts as multi-user.
-                    Dim gb_i_QbMultiUser As Boolean = GetRegistrySettings.gf_GetRegSetting("BQ2011", "GENERAL", "QBFileModeSingle", "0")
+                    ' SingleUser. A missing key counts as multi-user.
+                    Dim lb_QbSingleUser As Boolean = GetRegistrySettings.gf_GetRegSetting("BQ2011", "GENERAL", "QBFileModeSingle", "0")
 
-                    If gb_i_QbMultiUser = True Then
+                    If lb_QbSingleUser = True Then
                         ZenbeVo.clsLink.ConnectionMode = ZenbeVo.QBVars.QBConnecitonMode.SingleUser
                     Else
                         ZenbeVo.clsLink.ConnectionMode = ZenbeVo.QBVars.QBConnecitonMode.MultiUsers

@@ -56,7 +56,7 @@ Partial Public Class frmMain
                         Exit Sub
                     End If
                     gPCFrm.RoleisEmpControl = True
-                    'Emp Control prj only, BQ12-465
+                    'Emp Control prj only
                     gPCFrm.cmbViewBy.SelectedRow = gPCFrm.cmbViewBy.Rows(1)
 
                     gPCFrm.Text = gs_Employee_CusLabels(0) & " Control"

@@ -185,7 +185,7 @@ Partial Public Class frmPTO
     ''' on that row.
     ''' </summary>
     Private Sub TB_BeforeToolDropdown(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.BeforeToolDropdownEventArgs) Handles TB.BeforeToolDropdown
-        '10/5/2011 BQ-3852 Toolbar popups should select the row that was right-clicked
+        'Toolbar popups should select the row that was right-clicked
         If Not gridPTO.ActiveRow Is Nothing Then gridPTO.ActiveRow.Selected = True
     End Sub
 
@@ -308,7 +308,7 @@ Partial Public Class frmPTO
         End Select
     End Sub
 
-    'BQ-5013 Updating cell fails when data is pasted
+    'Updating cell fails when data is pasted
     Private Sub gridPTO_BeforeExitEditMode(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.BeforeExitEditModeEventArgs) _
         Handles gridPTO.BeforeExitEditMode
         'validate only if column is hours 

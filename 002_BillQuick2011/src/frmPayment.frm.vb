@@ -316,8 +316,8 @@ Partial Public Class frmPayment
 
             ' This must be read before the state is set back to Normal below.
             If Me.WindowState = FormWindowState.Maximized Then
-                'To fix bug 3647 (Department Combo won't show all the data while we set the BillQuick display into two
-                'columns)(1 of 2)
+                'To fix the Department Combo not showing all the data while we set the BillQuick display into two
+                'columns
                 gi_ResizeProblem = True
             End If
             'if this call has been made from any other module, then return to normal status

@@ -466,10 +466,10 @@ Partial Public Class frmReminder
                     ' Opening goes through the main menu handler, just as a click on the PO tool
                     ' would.
                     With frmMain.DefInstance
-                        Dim t5Col As ToolBase 'kPurchaseOrder
-                        t5Col = .MainMenu.Tools("kPurchaseOrder")
-                        If Not t5Col Is Nothing Then
-                            .mnuAccounting(.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(t5Col, Nothing))
+                        Dim lo_Tool As ToolBase 'kPurchaseOrder
+                        lo_Tool = .MainMenu.Tools("kPurchaseOrder")
+                        If Not lo_Tool Is Nothing Then
+                            .mnuAccounting(.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lo_Tool, Nothing))
                         End If
                     End With
 
@@ -504,10 +504,10 @@ Partial Public Class frmReminder
 
                     Cursor.Current = Cursors.WaitCursor
                     With frmMain.DefInstance
-                        Dim t5Col As ToolBase
-                        t5Col = .MainMenu.Tools("kPTO")
-                        If Not t5Col Is Nothing Then
-                            .mnuTimeExp(.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(t5Col, Nothing))
+                        Dim lo_Tool As ToolBase
+                        lo_Tool = .MainMenu.Tools("kPTO")
+                        If Not lo_Tool Is Nothing Then
+                            .mnuTimeExp(.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lo_Tool, Nothing))
                         End If
                     End With
                     ' Same pattern as the PO case: an existing PTO form is closed, and the next
@@ -529,10 +529,10 @@ Partial Public Class frmReminder
                 Case "VB"
                     Cursor.Current = Cursors.WaitCursor
                     With frmMain.DefInstance
-                        Dim t5Col As ToolBase
-                        t5Col = .MainMenu.Tools("kVendorBills")
-                        If Not t5Col Is Nothing Then
-                            .mnuAccounting(.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(t5Col, Nothing))
+                        Dim lo_Tool As ToolBase
+                        lo_Tool = .MainMenu.Tools("kVendorBills")
+                        If Not lo_Tool Is Nothing Then
+                            .mnuAccounting(.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lo_Tool, Nothing))
                         End If
                     End With
 
@@ -588,11 +588,11 @@ Partial Public Class frmReminder
                 Case "PASTDUEVENDORBILLS"
                     If gf_SecurityAllowOpenForm("frmAPPayVendorBill") = False Then Exit Sub
 
-                    Dim t5Col As ToolBase
+                    Dim lo_Tool As ToolBase
 
-                    t5Col = frmMain.DefInstance.MainMenu.Tools("kPayVendorBills")
-                    If Not t5Col Is Nothing Then
-                        frmMain.DefInstance.mnuAccounting(frmMain.DefInstance.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(t5Col, Nothing))
+                    lo_Tool = frmMain.DefInstance.MainMenu.Tools("kPayVendorBills")
+                    If Not lo_Tool Is Nothing Then
+                        frmMain.DefInstance.mnuAccounting(frmMain.DefInstance.MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lo_Tool, Nothing))
                     End If
 
                     ' The first tab and the bill-number option are set before the number is

@@ -24,7 +24,7 @@ Partial Public Class frmTasks
 #Region "Variable declaration"
 #End Region
 
-	Private Sub fp_AutoFitColumns() 'BANA-686
+	Private Sub fp_AutoFitColumns()
 		' Auto-fit and best-fit are mutually exclusive. Toolbar events are off while the other
 		' tool is unchecked, so its handler does not run again.
 		If CType(TB.Tools("kAutoFit"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = True Then
@@ -38,7 +38,6 @@ Partial Public Class frmTasks
 	End Sub
 
 	Private Sub fp_BestFitColumns()
-		'BANA-686
 		Dim lb_BestFitColumn As Boolean
 		Dim Obj As clsCustomizeGridControl
 
@@ -80,7 +79,6 @@ Partial Public Class frmTasks
 				End If
 			End If
 
-			'FIX BANA-534
 			Cmd = "SELECT * FROM ToDoTable "
 			If Not pbSchemaOnly Then
 				' 1=1 lets every later filter be appended with a leading AND.
@@ -146,7 +144,7 @@ Partial Public Class frmTasks
 				grpDetails.Enabled = True
 
 			End If
-			'Fix to show the tree as per the Active Status selected [BANA-105]
+			'Fix to show the tree as per the Active Status selected
 			chkActiveOnly_CheckedChanged(Nothing, Nothing)
 
 		Catch ex As Exception

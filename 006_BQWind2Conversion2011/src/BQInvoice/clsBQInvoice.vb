@@ -22,7 +22,7 @@ Public Class clsBQInvoice
         Dim TransactionInvDateFrom As String
         Dim TransactionInvDateTo As String
         Dim MYOBLinkID As String
-        Dim CreatedByUserID As String
+        Dim LastUpdated As String
         Dim LineNum As Integer
         Dim i As Integer
         Dim j As Integer
@@ -92,7 +92,7 @@ Public Class clsBQInvoice
                     TransactionDate = ""
                     TransactionInvBillAmt = ""
                     TransactionInvNum = ""
-                    CreatedByUserID = ""
+                    LastUpdated = ""
                     TransactionInvDateFrom = ""
                     TransactionInvDateTo = ""
                     InvAmt = ""
@@ -191,8 +191,8 @@ Public Class clsBQInvoice
 
                     strTransID = objTbl.Rows(i).Item("ARTRXM_ID") & ""
 
-                    ' Holds today's date and is written to LastUpdated, not a user ID.
-                    CreatedByUserID = Now.ToShortDateString
+                    ' Today's date, written to the LastUpdated column.
+                    LastUpdated = Now.ToShortDateString
 
 
                     MYOBLinkID = objTbl.Rows(i).Item("LSYSTEMINV") & ""
@@ -317,7 +317,7 @@ NextOne:
                     SqlTmp = SqlTmp & gf_AppendSQLInsertString("B", "String", "JET") & ","
                     SqlTmp = SqlTmp & gf_AppendSQLInsertString(TransactionInvDiscount, "Number", "JET") & ","
                     SqlTmp = SqlTmp & gf_AppendSQLInsertString(strTransID, "Number", "JET") & ","
-                    SqlTmp = SqlTmp & gf_AppendSQLInsertString(CreatedByUserID, "Date2", bqDataProvider) & ")"
+                    SqlTmp = SqlTmp & gf_AppendSQLInsertString(LastUpdated, "Date2", bqDataProvider) & ")"
 
                     gf_ExecuteQuery(SqlTmp, BQConn)
                     ' One detail line per source detail row, numbered by its NSEQUENCE. The amount

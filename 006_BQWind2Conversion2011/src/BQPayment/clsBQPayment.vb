@@ -17,7 +17,7 @@ Public Class clsBQPayment
         Dim i As Integer
         Dim PayDate, PayMethod, PayRef, PayNotes As String
         Dim PayRetainer, ProjectID As String
-        Dim TransactionDate As String
+        Dim LastUpdated As String
         Dim TransactionID As String
         Dim TranDate As String
         Dim TransactionInvNum As String
@@ -74,7 +74,7 @@ Public Class clsBQPayment
                     PayNotes = ""
                     PayRetainer = ""
                     ClientID = ""
-                    TransactionDate = ""
+                    LastUpdated = ""
                     W2CmmID = ""
                     PayAmt = ""
                     PayType = ""
@@ -143,7 +143,7 @@ Public Class clsBQPayment
 ExecuteInsertStatement:
                     ' Today's date goes into LastUpdated. The payment's own date (PayDate) is what
                     ' fills the TransactionDate column.
-                    TransactionDate = Now().ToShortDateString()
+                    LastUpdated = Now().ToShortDateString()
                     TranDate = PayDate
 
                     ' Both passes start here. On the first pass of a retainer receipt this is
@@ -235,7 +235,7 @@ ExecuteInsertStatement:
                             strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionCRA, "currency", "JET") & ","
                             strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionInvRetainerApplied, "currency", "JET") & ","
                             strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionID, "Guid", GlbProc.bqDataProvider) & ","
-                            strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionDate, "Date2", GlbProc.bqDataProvider) & ");"
+                            strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(LastUpdated, "Date2", GlbProc.bqDataProvider) & ");"
                             GlbProc.gf_ExecuteQuery(strSQL, BQConn)
                             ' The Payment row's PayAmt is the sum of the detail amounts, not
                             ' NARPMTAMT. For example, details of 100.00 and 50.00 give 150. A
@@ -257,7 +257,7 @@ ExecuteInsertStatement:
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(PayRetainer, "Number", "JET") & ","
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(ClientID, "String", "JET") & ","
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(CStr(TotAmt), "Number", "JET") & ","
-                        strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionDate, "Date2", GlbProc.bqDataProvider) & ");"
+                        strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(LastUpdated, "Date2", GlbProc.bqDataProvider) & ");"
                         GlbProc.gf_ExecuteQuery(strSQL, BQConn)
                     Else
                         PayID = System.Guid.NewGuid.ToString
@@ -273,7 +273,7 @@ ExecuteInsertStatement:
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(PayRetainer, "Number", "JET") & ","
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(ClientID, "String", "JET") & ","
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(PayAmt, "Number", "JET") & ","
-                        strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionDate, "Date2", GlbProc.bqDataProvider) & ");"
+                        strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(LastUpdated, "Date2", GlbProc.bqDataProvider) & ");"
                         GlbProc.gf_ExecuteQuery(strSQL, BQConn)
                         ' The retainer deposit is posted once against "{CLIENT RETAINER}" for the
                         ' full receipt amount, with invoice number "0".
@@ -296,7 +296,7 @@ ExecuteInsertStatement:
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionCRA, "currency", "JET") & ","
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionInvRetainerApplied, "currency", "JET") & ","
                         strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionID, "Guid", GlbProc.bqDataProvider) & ","
-                        strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(TransactionDate, "Date2", GlbProc.bqDataProvider) & ");"
+                        strSQL = strSQL & GlbProc.gf_AppendSQLInsertString(LastUpdated, "Date2", GlbProc.bqDataProvider) & ");"
                         GlbProc.gf_ExecuteQuery(strSQL, BQConn)
 
                         'insert transaction for retainer application
