@@ -5,6 +5,8 @@ Public Class ActiveDirectoryWrapper
     dwLogonProvider As LogonProvider, ByRef phToken As IntPtr) _
     As Integer
 
+    Private Declare Auto Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Boolean
+
     Private Const LOGON32_LOGON_INTERACTIVE As Integer = 2
     Private Const LOGON32_LOGON_NETWORK As Integer = 3
     Private Const LOGON32_LOGON_BATCH As Integer = 4
@@ -67,10 +69,13 @@ Public Class ActiveDirectoryWrapper
 
         If lngReturn = 0 Then
             ' LogonUser returns zero when the logon fails and nonzero when it succeeds; the
-            ' outcome is only shown in a message box.
+            ' outcome is shown in a message box and returned to the caller.
             MsgBox("false")
+            validateuser = False
         Else
             MsgBox("true")
+            CloseHandle(New IntPtr(lngToken))
+            validateuser = True
         End If
 
     End Function
