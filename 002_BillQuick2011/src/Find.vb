@@ -121,7 +121,7 @@ Public Class Find
                 Else
                     _ugrdFind.Width = _txtFind.WidthResolved
                 End If
-                If _ugrdFind.Rows.FilteredInRowCount >= 0 Then
+                If _ugrdFind.Rows.FilteredInRowCount > 0 Then
                     _ugrdFind.Visible = True
                     _ugrdFind.ActiveRow = Nothing
                     ' With no matching rows this is Nothing. The error from reading its cells is
