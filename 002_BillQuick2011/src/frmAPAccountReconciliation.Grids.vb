@@ -326,7 +326,7 @@ Partial Public Class frmAPAccountReconciliation
                 End If
 
                 e.Cell.Row.Cells("LastUpdated").Value = TimeZone.CurrentTimeZone.ToUniversalTime(Now)
-                e.Cell.Row.Cells("LastUpdatedBy").Value = "'" & gs_UserID & "'"
+                e.Cell.Row.Cells("LastUpdatedBy").Value = gs_UserID
             End If
 
         Catch ex As Exception
@@ -381,23 +381,27 @@ Partial Public Class frmAPAccountReconciliation
             Me.lblCreditGrid.Text = fsGridCreditText & " marked cleared:"
             Me.lblDebitGrid.Text = fsGridDebitText & " marked cleared:"
             ' Every value is read back with CDbl from label or box text, so that text must parse
-            ' in the current culture. An empty box throws, and the labels after it keep their old
-            ' text.
+            ' in the current culture. A blank interest or charge box counts as zero.
             Me.lblBeginBalance_1.Text = CDbl(Me.lblBeginBalance.Text).ToString("c")
             If fbIsDebitAccount Then
                 ' The charge is stored negated. A debit account uses the service charge and a
                 ' credit account uses the finance charge.
-                Me.lblServChg.Text = (-CDbl(Me.txtServCharge.Text)).ToString("c")
+                Me.lblServChg.Text = (-fp_AmountOrZero(Me.txtServCharge.Text)).ToString("c")
             Else
-                Me.lblServChg.Text = (-CDbl(Me.txtFinanceChg.Text)).ToString("c")
+                Me.lblServChg.Text = (-fp_AmountOrZero(Me.txtFinanceChg.Text)).ToString("c")
             End If
-            Me.lblIntEarned.Text = CDbl(Me.txtIntEarned.Text).ToString("c")
+            Me.lblIntEarned.Text = fp_AmountOrZero(Me.txtIntEarned.Text).ToString("c")
             Me.lblEndingBalance.Text = CDbl(Me.txtEndingBalance.Text).ToString("c")
             Me.lblClearedBalance.Text = CDbl(Me.lblBeginBalance.Text).ToString("c")
         Catch ex As Exception
 
         End Try
     End Sub
+
+    Private Function fp_AmountOrZero(ByVal pText As String) As Double
+        If pText Is Nothing OrElse pText.Trim = "" Then Return 0
+        Return CDbl(pText)
+    End Function
 
     Private Sub lblDebitsTotal_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDebitsTotal.TextChanged
         fp_RecalcSummary()
