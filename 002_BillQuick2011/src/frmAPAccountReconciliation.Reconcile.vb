@@ -102,6 +102,7 @@ Partial Public Class frmAPAccountReconciliation
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -120,9 +121,9 @@ Partial Public Class frmAPAccountReconciliation
             Exit Sub
         End If
 
-        ' In Finland the period is rejected, because the comma is the decimal mark there. In every
-        ' other region the comma is rejected instead.
-        If System.Globalization.RegionInfo.CurrentRegion.DisplayName.ToString.ToUpper = "FINLAND" Then
+        ' Where the current culture uses the comma as the decimal mark, the period is rejected. In
+        ' every other culture the comma is rejected instead.
+        If System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "," Then
             If KeyAscii = 46 Then 'Decimal  
                 e.Handled = True
                 Exit Sub
@@ -440,6 +441,7 @@ Partial Public Class frmAPAccountReconciliation
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 

@@ -268,9 +268,9 @@ Public Class frmBRChange
         If Not Char.IsNumber(e.KeyChar) And Not e.KeyChar = "," And Not e.KeyChar = "." And Not e.KeyChar = "%" And Asc(e.KeyChar) <> 8 Then
             e.Handled = True
         End If
-        ' The Finland region takes comma as the decimal separator and rejects period. Every other
-        ' region rejects comma.
-        If Globalization.RegionInfo.CurrentRegion.DisplayName.ToString().ToUpper() = "FINLAND" Then
+        ' Where the current culture uses the comma as the decimal mark, the period is rejected.
+        ' Every other culture rejects comma.
+        If Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "," Then
             If e.KeyChar = "." Then
                 e.Handled = True
                 Exit Sub
