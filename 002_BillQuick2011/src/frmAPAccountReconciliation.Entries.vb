@@ -70,7 +70,7 @@ Partial Public Class frmAPAccountReconciliation
                     End If
                 End If
 
-                If lRowd.Cells("Clear").Value = -1 Then
+                If lRowd.Cells("Clear").Value = -1 AndAlso lRowd.Band.Columns.Exists("IsIndeterminate") Then
                     ' IsIndeterminate is compared as text, so both null and "0" leave Clear at -1.
                     If (lRowd.Cells("IsIndeterminate").Value & "") = "-1" Then
                         lRowd.Cells("Clear").Value = 1
@@ -86,7 +86,7 @@ Partial Public Class frmAPAccountReconciliation
                     End If
                 End If
 
-                If lRowc.Cells("Clear").Value = -1 Then
+                If lRowc.Cells("Clear").Value = -1 AndAlso lRowc.Band.Columns.Exists("IsIndeterminate") Then
                     If (lRowc.Cells("IsIndeterminate").Value & "") = "-1" Then
                         lRowc.Cells("Clear").Value = 1
                     End If
@@ -98,7 +98,7 @@ Partial Public Class frmAPAccountReconciliation
             gridCredits.UpdateData()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -118,7 +118,7 @@ Partial Public Class frmAPAccountReconciliation
         Dim lsEntryNo As String
         Dim lbDebitIsPositive As Boolean
 
-        ' Any exception ends the method without notice, and the remaining inserts are skipped.
+        ' Any exception ends the method and is passed to the caller, and the remaining inserts are skipped.
         Try
             Dim lLookForReconAcct As String = ""
             Dim lReconAcctCount As String = ""
@@ -414,6 +414,7 @@ Partial Public Class frmAPAccountReconciliation
 
 
         Catch ex As Exception
+            Throw
         End Try
 
 
@@ -496,7 +497,7 @@ Partial Public Class frmAPAccountReconciliation
                 lSQLQuery = lSQLQuery & "'" & gf_ConvertDateToISOFormat(TimeZone.CurrentTimeZone.ToUniversalTime(Now())) & "',"
                 lSQLQuery = lSQLQuery & "'" & gf_ConvertDateToISOFormat(TimeZone.CurrentTimeZone.ToUniversalTime(Now())) & "',"
             End If
-            lSQLQuery = lSQLQuery & pAmount & ","
+            lSQLQuery = lSQLQuery & pAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             lSQLQuery = lSQLQuery & -1 & ","
             lSQLQuery = lSQLQuery & "'" & gs_UserID & "'"
             lSQLQuery = lSQLQuery & ")" & ";"
@@ -551,7 +552,7 @@ Partial Public Class frmAPAccountReconciliation
             End If
 
             lsSQLQuery = lsSQLQuery & "'" & fsCurrentReconAccountID & "',"
-            lsSQLQuery = lsSQLQuery & pAmount & ","
+            lsSQLQuery = lsSQLQuery & pAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 
             If Not UCase(gs_DataProvider) = "SQL" Then
                 lsSQLQuery = lsSQLQuery & gf_GetDecimalDate(TimeZone.CurrentTimeZone.ToUniversalTime(Now())) & ","
@@ -599,7 +600,7 @@ Partial Public Class frmAPAccountReconciliation
             End If
 
             lsSQLQuery = lsSQLQuery & "'" & pcmbAccountID & "',"
-            lsSQLQuery = lsSQLQuery & pAmount & ","
+            lsSQLQuery = lsSQLQuery & pAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             If Not UCase(gs_DataProvider) = "SQL" Then
                 lsSQLQuery = lsSQLQuery & gf_GetDecimalDate(TimeZone.CurrentTimeZone.ToUniversalTime(Now())) & ","
                 lsSQLQuery = lsSQLQuery & gf_GetDecimalDate(TimeZone.CurrentTimeZone.ToUniversalTime(Now())) & ","
@@ -616,6 +617,7 @@ Partial Public Class frmAPAccountReconciliation
             gf_ExecuteQuery(lsSQLQuery, Nothing)
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub

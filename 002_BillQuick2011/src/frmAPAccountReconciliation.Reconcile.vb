@@ -252,6 +252,7 @@ Partial Public Class frmAPAccountReconciliation
                 fp_InitReconiliation(False)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
