@@ -109,6 +109,7 @@ Partial Public Class frmAPAccountReconciliation
                     Exit Sub
             End Select
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, False)
         End Try
     End Sub
 
@@ -161,12 +162,13 @@ Partial Public Class frmAPAccountReconciliation
 
             Cursor.Current = Cursors.WaitCursor
 
-            Dim lForm As New frmSelectReport
+            Dim lForm As frmSelectReport
 
             lForm = New frmSelectReport
             lForm.MaximizeBox = False
             lForm.fs_CallingForm = Me.Name
             lForm.ShowDialog()
+            lForm.Dispose()
 
             ' An empty path means no report was chosen in the picker, so nothing is printed.
             If gs_SelectedRptPath <> "" Then
@@ -184,7 +186,7 @@ Partial Public Class frmAPAccountReconciliation
 
 
             ' The selection formula limits the register to the account chosen in the combo.
-            lsWhereClause = "({AccountList.AccountID}='" & cmbAccounts.Value & "')"
+            lsWhereClause = "({AccountList.AccountID}='" & Replace(CStr(cmbAccounts.Value), "'", "''") & "')"
 
             ' Print the report
             ' last parameter is the heading for the client that will display as the parameters for the report
