@@ -112,11 +112,14 @@ Partial Public Class frmAPPayVendorBill
             If ls_TotalPayment = "" Then
                 ls_TotalPayment = "0"
             End If
+            If ls_Credit = "" Then
+                ls_Credit = "0"
+            End If
 
             ' Amount due is the billed total minus payments already posted and credits already
-            ' applied. For example, 500.00 billed, 200.00 paid and 50.00 credit gives 250.00. Val
-            ' treats an empty credit result as zero.
-            ldt_VendorBills.Rows(i)("Amount Due") = CDbl(ldt_VendorBills.Rows(i)("Amount Due")) - CDbl(ls_TotalPayment) - Val(ls_Credit)
+            ' applied. For example, 500.00 billed, 200.00 paid and 50.00 credit gives 250.00. An
+            ' empty credit result is treated as zero.
+            ldt_VendorBills.Rows(i)("Amount Due") = CDbl(ldt_VendorBills.Rows(i)("Amount Due")) - CDbl(ls_TotalPayment) - CDbl(ls_Credit)
             ' Rounding to the configured decimal places stops a tiny floating-point remainder on a
             ' fully paid bill from passing the greater-than-zero filter.
             ldt_VendorBills.Rows(i)("Amount Due") = System.Math.Round(ldt_VendorBills.Rows(i)("Amount Due"), BQGlobal.DecimalPlaces)
@@ -391,8 +394,8 @@ Partial Public Class frmAPPayVendorBill
                 objBQInstrumentGlobal.StartUsageTrack(Me.Name)
             End If
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         fb_IsLoading = False

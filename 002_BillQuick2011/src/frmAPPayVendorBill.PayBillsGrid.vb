@@ -352,10 +352,10 @@ Private Sub gridPayBills_AfterRowActivate(ByVal sender As Object, ByVal e As Sys
             End If
         End If
 
-        ' Val turns empty cells into 0. Amount due 1,000 less a 20 discount and 150 in credits
+        ' Empty cells count as 0. Amount due 1,000 less a 20 discount and 150 in credits
         ' gives 830. This write also raises AfterCellUpdate, which re-ticks the row and updates
         ' the balance label.
-        gridPayBills.ActiveRow.Cells("Pay Amount").Value = Val(gridPayBills.ActiveRow.Cells("Amount Due").Value & "") - Val(gridPayBills.ActiveRow.Cells("Discount").Value & "") - Val(gridPayBills.ActiveRow.Cells("Credits").Value & "")
+        gridPayBills.ActiveRow.Cells("Pay Amount").Value = Val(gf_CleanNumber(gridPayBills.ActiveRow.Cells("Amount Due").Value)) - Val(gf_CleanNumber(gridPayBills.ActiveRow.Cells("Discount").Value)) - Val(gf_CleanNumber(gridPayBills.ActiveRow.Cells("Credits").Value))
 
 
     End Sub

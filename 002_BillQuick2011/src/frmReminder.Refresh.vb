@@ -197,9 +197,12 @@ Partial Public Class frmReminder
                 If ls_Paid = "" Then
                     ls_Paid = "0"
                 End If
+                If ls_CreditUsed = "" Then
+                    ls_CreditUsed = "0"
+                End If
                 ' Amount due = billed cost minus payments minus credits used, e.g. 500 - 300 - 200
-                ' = 0. An empty payment sum counts as 0, and Val of an empty credit sum is also 0.
-                ldtBills.Rows(li_cnt)("Amount Due") = CDbl(ldtBills.Rows(li_cnt)("Amount Due")) - CDbl(ls_Paid) - Val(ls_CreditUsed)
+                ' = 0. An empty payment or credit sum counts as 0.
+                ldtBills.Rows(li_cnt)("Amount Due") = CDbl(ldtBills.Rows(li_cnt)("Amount Due")) - CDbl(ls_Paid) - CDbl(ls_CreditUsed)
             Next
 
             For li_cnt = 0 To ldtBills.Rows.Count - 1
