@@ -15,7 +15,7 @@ Partial Public Class frmAPPayVendorBill
         End If
 
         ' fBankBalance keeps this figure after the pay total is applied; the Pay Amount handler
-        ' works from it.
+        ' works the figure out again from the bank's balance.
         lblBankBalance.Text = fBankBalance.ToString("c")
     End Sub
     Private Sub gridPayBills_AfterCellUpdate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles gridPayBills.AfterCellUpdate
@@ -23,9 +23,9 @@ Partial Public Class frmAPPayVendorBill
         ' Only the label changes here; fBankBalance stays as fp_GetBankBalance last set it.
         If e.Cell.Column.Header.Caption = "Pay Amount" Then
             If cmbPaymentMethod.ActiveRow.Cells("PaymentTypeName").Value = "Check" Then
-                lblBankBalance.Text = (fBankBalance - gridPayBills.Rows.SummaryValues(0).SummaryText).ToString("c")
+                lblBankBalance.Text = (gf_GetBankBalance(cmbBankAccount.Value) - gridPayBills.Rows.SummaryValues(0).SummaryText).ToString("c")
             Else
-                lblBankBalance.Text = (fBankBalance + gridPayBills.Rows.SummaryValues(0).SummaryText).ToString("c")
+                lblBankBalance.Text = (gf_GetBankBalance(cmbBankAccount.Value) + gridPayBills.Rows.SummaryValues(0).SummaryText).ToString("c")
             End If
 
 
@@ -155,12 +155,12 @@ Private Sub gridPayBills_AfterRowActivate(ByVal sender As Object, ByVal e As Sys
 
                 cmbBankAccount.SelectedRow = Nothing
                 ' The selection is cleared so that the add-new row does not stay chosen. Any error
-                ' in this handler is swallowed.
+                ' in this handler is shown to the user.
                 cmbBankAccount.Text = " "
             End If
             fp_GetBankBalance()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub cmbBankAccount_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbBankAccount.InitializeLayout
