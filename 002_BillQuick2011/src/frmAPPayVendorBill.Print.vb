@@ -72,6 +72,7 @@ Partial Class frmAPPayVendorBill
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
