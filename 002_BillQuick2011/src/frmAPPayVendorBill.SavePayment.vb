@@ -81,6 +81,7 @@ Partial Public Class frmAPPayVendorBill
         Try
             gridPayBills.UpdateData()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
 
@@ -752,6 +753,7 @@ Partial Public Class frmAPPayVendorBill
                     lfrm_AssignCheckNumbers.BackColor = gc_FormColor
 
                     ldlg_Assign = lfrm_AssignCheckNumbers.ShowDialog
+                    lfrm_AssignCheckNumbers.Dispose()
 
                     If Not ldlg_Assign = Windows.Forms.DialogResult.OK Then
                         'Delete the records & exit
@@ -762,6 +764,9 @@ Partial Public Class frmAPPayVendorBill
                         gf_ExecuteQuery(ls_Query)
 
                         ls_Query = "DELETE  FROM CheckDetails WHERE APTransactionID IN (" + ls_APTransactionIDS + ");"
+                        gf_ExecuteQuery(ls_Query)
+
+                        ls_Query = "UPDATE APCreditUsed SET PayBillTransactionID = NULL WHERE PayBillTransactionID IN (" + ls_APTransactionIDS + ");"
                         gf_ExecuteQuery(ls_Query)
 
                         Exit Sub
@@ -778,6 +783,7 @@ Partial Public Class frmAPPayVendorBill
                         lfrm_PaymentSummary.BackColor = gc_FormColor
 
                         ldlg_Assign = lfrm_PaymentSummary.ShowDialog
+                        lfrm_PaymentSummary.Dispose()
                     End If
                 Else
                     Dim lfrm_PaymentSummary As New frmAPPaymentSummary
@@ -812,6 +818,7 @@ Partial Public Class frmAPPayVendorBill
                         lfrm_PrintChecks.cmbBankAccount_AfterCloseUp(Nothing, Nothing)
                         lfrm_PrintChecks.BringToFront()
                     End If
+                    lfrm_PaymentSummary.Dispose()
                 End If
             Else
 
@@ -826,6 +833,7 @@ Partial Public Class frmAPPayVendorBill
                 lfrm_PaymentSummary.BackColor = gc_FormColor
 
                 lfrm_PaymentSummary.ShowDialog()
+                lfrm_PaymentSummary.Dispose()
             End If
             frmAccountPayable.fbTransactionAgainstAPEditedOrAdded = True
             ldt_Discount.Clear()
