@@ -69,7 +69,7 @@ Partial Public Class frmAPPayVendorBill
             Me.cmbVendorIDTo.DataSource = dtData
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, False)
         End Try
 
     End Sub
@@ -419,7 +419,7 @@ Partial Public Class frmAPPayVendorBill
             sender.DisplayLayout.AutoFitStyle = AF_STYLE.ResizeAllColumns
             gp_SetColorScheme(sender, False, False, True, True, 10, 0)
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, False)
         End Try
     End Sub
 
