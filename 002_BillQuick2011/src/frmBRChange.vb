@@ -4,8 +4,8 @@ Public Class frmBRChange
     Private blnIsLoading As Boolean
 
     ''' <summary>
-    ''' Friend so that other code can read or reset it. It is set by field edits and cleared only by
-    ''' a successful apply.
+    ''' Friend so that other code can read or reset it. It is set by field edits and cleared by
+    ''' a successful apply or by declining to save on close.
     ''' </summary>
     Friend blnIsDirty As Boolean
     Dim blnIsMouseDown As Boolean = False
@@ -52,6 +52,7 @@ Public Class frmBRChange
 
         'font control-------------------------------------------------------------------------------
         i = 1
+        fntDefault = New Font(fs_fontName, fi_fontSize, fntStyle)
 
 
         gp_SetSpellCheckDefaults(txtMemo)
@@ -89,10 +90,23 @@ Public Class frmBRChange
 
         gp_HideToolBarTools(TB)
     End Sub
+    Private Sub frmBRChange_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If blnIsDirty Then
+            If MessageBox.Show(My.Resources.MsgSaveChanges, _
+                My.Resources.ApplicationName, _
+                MessageBoxButtons.YesNo, _
+                MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
+
+                subsave()
+                If blnIsDirty Then e.Cancel = True
+            Else
+                blnIsDirty = False
+            End If
+        End If
+    End Sub
     Private Sub frmBRChange_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If blnIsDirty Then
-            ' The prompt appears only after the form has closed. If funValidate fails inside
-            ' subsave, nothing is applied and the form still closes.
+            ' The closing prompt runs before the form closes, so blnIsDirty is normally clear here.
             If MessageBox.Show(My.Resources.MsgSaveChanges, _
                 My.Resources.ApplicationName, _
                 MessageBoxButtons.YesNo, _
@@ -326,9 +340,8 @@ Public Class frmBRChange
             If chkDiscount.Checked Then
                 strTemp = txtDiscount.Text.Trim
                 ' A trailing "%" is stripped before the numeric test, so "10%" is checked as "10".
-                ' An empty discount makes Substring throw, and the Catch then returns False with
-                ' no message.
-                If IsNumeric(IIf(strTemp.Substring(strTemp.Length - 1, 1) = "%", strTemp.Substring(0, strTemp.Length - 1), strTemp)) = False Then
+                ' An empty discount is reported as not valid.
+                If strTemp = "" OrElse IsNumeric(IIf(strTemp.Substring(strTemp.Length - 1, 1) = "%", strTemp.Substring(0, strTemp.Length - 1), strTemp)) = False Then
                     MessageBox.Show("Discount is not Valid.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     txtDiscount.Focus()
                     funValidate = False
@@ -497,9 +510,9 @@ Public Class frmBRChange
 
     Private Sub txtDiscount_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDiscount.Validating
         Try
-            If txtDiscount.Text.Trim <> "" Then
-                ' Formats the discount as currency using BQGlobal.DecimalPlaces. Text that cannot
-                ' be formatted is cleared in the Catch.
+            If txtDiscount.Text.Trim <> "" AndAlso Not txtDiscount.Text.Trim.EndsWith("%") Then
+                ' Formats the discount as currency using BQGlobal.DecimalPlaces. A percentage is
+                ' left as entered. Text that cannot be formatted is cleared in the Catch.
                 txtDiscount.Text = FormatCurrency(txtDiscount.Text.Trim, BQGlobal.DecimalPlaces)
             End If
 
