@@ -487,8 +487,8 @@ Partial Public Class frmCompany
     '******************************************************************************
     Private Sub fp_AsssignFieldValues()
 
-        ' Any error while assigning is swallowed, so cmdUpdate still calls Update with whatever
-        ' was set before the failure.
+        ' Any error while assigning is passed back to cmdUpdate, so Update is not called with a
+        ' partially assigned row.
         Try
 
             Dim drMain As DataRow
@@ -608,7 +608,7 @@ Partial Public Class frmCompany
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
