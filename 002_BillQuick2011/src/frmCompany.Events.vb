@@ -528,7 +528,7 @@ Partial Public Class frmCompany
 
                 ' Pushes the active control's pending edit into dsCompany so the HasChanges
                 ' check below sees it. Controls with no bindings are skipped.
-                If Me.ActiveControl.DataBindings.Count > 0 Then Me.ActiveControl.DataBindings(0).BindingManagerBase.EndCurrentEdit()
+                If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.DataBindings.Count > 0 Then Me.ActiveControl.DataBindings(0).BindingManagerBase.EndCurrentEdit()
 
                 If dsCompany.HasChanges(DataRowState.Added) Or dsCompany.HasChanges(DataRowState.Modified) And gi_CompanySec(1) = 1 Then
 
@@ -541,7 +541,7 @@ Partial Public Class frmCompany
                 End If
 
             Catch ex As Exception
-
+                gp_ExceptionHandler(ex, False, False)
             End Try
         End If
 
