@@ -202,8 +202,10 @@ Partial Public Class frmCompany
                 newPic.Save(photoBytes, ImageFormat.Jpeg)
             End If
 
-            bytBuffer = photoBytes.GetBuffer()
+            bytBuffer = photoBytes.ToArray()
             photoBytes.Close()
+            newPic.Dispose()
+            curPic.Dispose()
 
             ' The logo is written only when the data set has added or modified rows, or the table
             ' holds exactly one row. With no rows and no pending changes nothing is assigned.
@@ -233,7 +235,7 @@ Partial Public Class frmCompany
             ' lines.
             TB.Tools("kRemove").SharedProps.Enabled = True
 
-        Catch wEx As BadImageFormatException
+        Catch wEx As OutOfMemoryException
             MessageBox.Show("Please Select the correct Picture", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, False)
