@@ -209,7 +209,7 @@ Partial Public Class frmMain
                     MainMenu.Tools("KRetainer").SharedProps.Enabled = False
 
                     ' fRetHis keeps one retainer history window for the main form. A visible one
-                    ' is only brought to front, which does not restore a minimized window.
+                    ' is restored if minimized and brought to front.
                     If fRetHis Is Nothing Then
                         fRetHis = New frmRetainerHistory
 
@@ -224,6 +224,9 @@ Partial Public Class frmMain
 
                     Else
                         If fRetHis.Visible = True Then
+                            If fRetHis.WindowState = FormWindowState.Minimized Then
+                                fRetHis.WindowState = FormWindowState.Normal
+                            End If
                             fRetHis.BringToFront()
                         Else
                             ' A window that is no longer visible is disposed and rebuilt rather
@@ -275,8 +278,8 @@ Partial Public Class frmMain
                     Dim frmRecurring As frmRecurringSchedule
 
                     ' Any open recurring schedule form is closed and a new one opened, so the
-                    ' window always starts from a fresh load. Errors here are swallowed and
-                    ' nothing is shown.
+                    ' window always starts from a fresh load. Errors here are shown to the
+                    ' user.
                     frmRecurring = Application.OpenForms("frmRecurringSchedule")
 
                     If Not frmRecurring Is Nothing Then
@@ -289,6 +292,7 @@ Partial Public Class frmMain
                     frmRecurring.Show()
 
                 Catch Exp As Exception
+                    MessageBox.Show(Exp.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
 
                 End Try
