@@ -746,7 +746,7 @@ Partial Public Class frmMain
                     .bCustomValues = True
 
                 ' The tax registry filters on invoice date, project and client. blnOTVisible is
-                ' not assigned in this case.
+                ' set to False in this case.
                 Case "mnuTR"
                     .fs_ReportName = gs_ReportDir & "Payment\Tax Registry.rpt"
                     .blnClientsVisible = True
@@ -754,6 +754,7 @@ Partial Public Class frmMain
                     .blnBillableVisible = False
                     .blnBilledVisible = False
                     .blnApprovedVisible = False
+                    .blnOTVisible = False
                     .dateVisible1 = True
                     .dateField1 = "TransactionTable.InvoiceDate"
                     .dateCaption1 = "All Dates"
