@@ -142,6 +142,7 @@ Partial Public Class frmMain
                     .comboField2 = "EmployeeID"
                     cboSQL = "SELECT EmployeeID, EmpFName, EmpLname FROM Employee ORDER BY EmployeeID;"
                     .rsSQL2 = cboSQL
+                    .filterVisible3 = False
                 Case "MnuQbTE"
                     .fs_ReportName = gs_ReportDir & "QuickBooks\Time Entries Synced with QuickBooks.rpt"
                     .dateVisible1 = True
