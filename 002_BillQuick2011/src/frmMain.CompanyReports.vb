@@ -34,6 +34,8 @@ Partial Public Class frmMain
         ' on defaults.
         With frmRptFilter.DefInstance
             fp_AssignParent(frmRptFilter.DefInstance)
+            .cmbAgingDays.Visible = False
+            .lblAgingDays.Visible = False
             Select Case e.Tool.Key
                 Case "mnuProfitandLoss"
                     ' If REPORT_BASIS has never been saved, the default ACCRUAL is used. Any
