@@ -315,12 +315,12 @@ Partial Public Class frmMain
                 Else
                     ls_Query = ls_Query & " ,LastUpdated = " & gf_GetDecimalDate(TimeZone.CurrentTimeZone.ToUniversalTime(Now))
                 End If
-                ' The global on/off flag lives only in the supervisor's module 0 row.
-                ls_Query = ls_Query & " WHERE ModuleID=0 AND EmployeeID='SUPERVISOR' "
-                ls_Query = ls_Query & " ;"
             Catch ex As Exception
                 'do nothing.
             End Try
+            ' The global on/off flag lives only in the supervisor's module 0 row.
+            ls_Query = ls_Query & " WHERE ModuleID=0 AND EmployeeID='SUPERVISOR' "
+            ls_Query = ls_Query & " ;"
 
             'code used to be that you needed to exit the prog for changes to take effect, but that changes is now changing
             'on the fly
