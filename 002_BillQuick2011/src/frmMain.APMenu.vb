@@ -552,6 +552,11 @@ Partial Public Class frmMain
         ' The compacted copy replaces the live file and the temp file is then deleted. The .Pr
         ' copy still holds the pre-compact data.
         vo_File = CopyFile(vs_TmpFile, gs_DBDir, 0)
+        If vo_File = 0 Then
+            vs_Msg = " An error occurred while attempting to repair the database " & ControlChars.NewLine & _
+                        " The compacted copy " & vs_TmpFile & " could not replace " & gs_DBDir
+            GoTo UtiRepair_Continue
+        End If
         Kill(gs_DBDir & "2.mdb")
 
         Cursor.Current = Cursors.Default
