@@ -133,9 +133,9 @@ Partial Public Class frmMain
                 End If
             End If
             If e.Tool.Key = "mnuEdit" Then
-                ' Any exception in this handler, including a missing active window, is caught and
-                ' ignored below. The menu states already set stay as they are.
-                If ActiveMdiChild.Name = "frmTimeCard" And fbTEsCoppied Then
+                ' Any exception in this handler is caught and ignored below, and the menu states
+                ' already set stay as they are. A missing active window is tested for here.
+                If ActiveMdiChild IsNot Nothing AndAlso ActiveMdiChild.Name = "frmTimeCard" And fbTEsCoppied Then
                     MainMenu.Tools("mnuEditPasteSpecial").SharedProps.Enabled = True
                 Else
                     MainMenu.Tools("mnuEditPasteSpecial").SharedProps.Enabled = False
@@ -180,7 +180,7 @@ Partial Public Class frmMain
                 ' In non-MDI mode there is no active MDI child to test, so the field chooser is
                 ' always disabled.
                 If gb_NonMdi = False Then
-                    If ls_EnableFieldChooser.IndexOf(ActiveMdiChild.Name) >= 0 Then
+                    If ActiveMdiChild IsNot Nothing AndAlso ls_EnableFieldChooser.IndexOf(ActiveMdiChild.Name) >= 0 Then
                         MainMenu.Tools("kFieldChooser").SharedProps.Enabled = True
                     Else
                         MainMenu.Tools("kFieldChooser").SharedProps.Enabled = False
@@ -193,7 +193,7 @@ Partial Public Class frmMain
                     ' Disabled first, so forms not listed below stay disabled, and so do listed
                     ' cases with no body (frmProject, frmPayment, frmAutoComplete).
                     MainMenu.Tools("kExportToExcel").SharedProps.Enabled = False
-                    Select Case ActiveMdiChild.Name
+                    Select Case If(ActiveMdiChild IsNot Nothing, ActiveMdiChild.Name, "")
                         Case "frmSearch"
                             ' The main menu command mirrors whether the active form's own export
                             ' control is enabled. Each form keeps that control on a differently
