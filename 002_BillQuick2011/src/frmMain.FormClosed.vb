@@ -11,8 +11,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Order matters here: layout settings and the run count are written first, then the reminder
-    ''' prompts, then SaveRegistry and the logout entry. Any exception jumps to the Catch and skips
-    ''' every later step without a message, but the Finally block still closes the connection and
+    ''' prompts, then SaveRegistry and the logout entry. Any exception jumps to the Catch, which shows
+    ''' the error and still saves the registry and writes the logout entry, and the Finally block still closes the connection and
     ''' disposes the form on every path.
     ''' </summary>
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -500,6 +500,13 @@ Partial Public Class frmMain
             Exit Sub
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical, My.Resources.ApplicationName)
+            Try
+                Call GetRegistrySettings.SaveRegistry()
+                WriteToEventLogFile(gs_UserID & "~" & Chr(246) & "~Login~" & Chr(246) & "~Logged Out~" & Chr(246) & "~" & Trim(gs_CoName) & " -- " & gs_DBDir.Trim & " (" & gs_UserID & ")")
+            Catch ex2 As Exception
+                MsgBox(ex2.Message, vbCritical, My.Resources.ApplicationName)
+            End Try
             Exit Sub
         Finally
             ' This runs after both Exit Sub statements as well, so the global connection is closed
