@@ -230,10 +230,10 @@ Partial Public Class frmMain
 				End If
 			End If
 			
-			' This fires only when the current date is exactly one day after gd_RecurringDate,
-			' e.g. day N to day N+1. A gap of zero days, or of two or more, leaves both values
+			' This fires once the current date is one or more days after gd_RecurringDate,
+			' e.g. day N to day N+1 or later. A gap of zero days leaves both values
 			' unchanged.
-			If DateDiff(DateInterval.Day, gd_RecurringDate, Now.Date) = 1 Then
+			If DateDiff(DateInterval.Day, gd_RecurringDate, Now.Date) >= 1 Then
 				gd_RecurringDate = Now.Date
 				' Only starts tmrRecurring here; the recurring work runs in that timer's tick.
 				Me.tmrRecurring.Enabled = True
