@@ -59,144 +59,144 @@ Partial Public Class frmMain
             If sVal <> "" Then
                 ' CDate throws on a value it cannot parse. The empty Catch then ends the whole
                 ' sequence, and keys after the bad one are neither read nor seeded in this run.
-                If CDate(sVal) <= Now Then g_dtEmployee = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtEmployee = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTEMPLOYEE", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTCLIENT", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtClient = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtClient = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTCLIENT", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTPROJECT", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtProject = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtProject = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTPROJECT", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTEG", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtEG = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtEG = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTEG", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTCG", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtCG = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtCG = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTCG", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTPG", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtPG = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtPG = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTPG", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTAG", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtAG = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtAG = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTAG", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTEXG", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtEXG = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtEXG = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTEXG", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTFEESCHEDULE", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtFeeSchedule = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtFeeSchedule = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTFEESCHEDULE", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTFEESCHEDULEEXP", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtFeeScheduleExp = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtFeeScheduleExp = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTFEESCHEDULEEXP", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTBUDGET", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtBudget = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtBudget = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTBUDGET", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTCLICONTACT", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtCliContact = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtCliContact = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTCLICONTACT", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTSETTING", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtSetting = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtSetting = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTSETTING", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTCURRENCY", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtCurrency = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtCurrency = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTCURRENCY", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTACTIVITY", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtActivity = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtActivity = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTACTIVITY", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTEXPENSE", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtExpense = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtExpense = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTEXPENSE", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTTERMS", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtTerms = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtTerms = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTTERMS", Now.ToUniversalTime())
             End If
 
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTBILLREV", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtBillRev = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtBillRev = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTBILLREV", Now.ToUniversalTime())
             End If
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTESTIMATE", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtEstimate = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtEstimate = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTESTIMATE", Now.ToUniversalTime())
             End If
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTPROJECTJOURNALTYPE", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtProjectJournalType = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtProjectJournalType = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTPROJECTJOURNALTYPE", Now.ToUniversalTime())
             End If
             sVal = GetRegistrySettings.gf_GetSettings("GENERAL", "G_DTVENDORBILLS", "String", "")
             If sVal <> "" Then
-                If CDate(sVal) <= Now Then g_dtVendorBills = CDate(sVal).ToLocalTime()
+                If CDate(sVal) <= Now.ToUniversalTime() Then g_dtVendorBills = CDate(sVal).ToLocalTime()
             Else
                 ff_WriteSettings("GENERAL", "G_DTVENDORBILLS", Now.ToUniversalTime())
             End If
