@@ -118,6 +118,7 @@ Partial Public Class frmMain
 
         lo_g = Me.CreateGraphics()
         gi_CurrentDpi = lo_g.DpiX
+        lo_g.Dispose()
         lo_g = Nothing
 
         Try
@@ -287,19 +288,21 @@ Partial Public Class frmMain
         Dim lo_Form As Form
         Dim ls_Name As String
         Dim lo_Forms() As Form
+        Dim lo_Closed As Form
         On Error Resume Next
         'If the form flag is set then close all open forms
         'Use the application openforms collection instead of the MDIchilden because it works better
         '   with the floating windows
         If gb_NonMdi Then
             ' Closing a form removes it from OpenForms, so the index is stepped back to read the
-            ' form that moved into the same position. If the form found there has the name of the
-            ' one just closed, that close did not take, and the loop stops instead of repeating.
+            ' form that moved into the same position. If the form found there is the one just
+            ' closed, that close did not take, and the loop stops instead of repeating.
             For i As Integer = 0 To Application.OpenForms.Count - 1
                 lo_Form = Application.OpenForms.Item(i)
-                If lo_Form.Name = ls_Name Then Exit For
+                If lo_Form Is lo_Closed Then Exit For
                 If lo_Form.Name <> "frmMain" Then
                     ls_Name = lo_Form.Name
+                    lo_Closed = lo_Form
                     lo_Form.Close()
                     lo_Form.Dispose()
                     i = i - 1
