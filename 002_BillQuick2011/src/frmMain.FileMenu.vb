@@ -32,13 +32,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub fp_FilePrintSetup()
+        Dim retried As Boolean = False
         On Error GoTo ehErrMsg
 
         ' The dialog edits this document's printer settings in place.
         PrtDialog.Document = Me.BillQuickPrinter
 ehShowDialog:
         If PrtDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            If Me.BillQuickPrinter.PrinterSettings.IsValid Then
+            If PrtDialog.Document IsNot Nothing AndAlso PrtDialog.Document.PrinterSettings.IsValid Then
                 Me.BillQuickPrinter = PrtDialog.Document
                 gb_UserPrinter = True
             End If
@@ -50,7 +51,8 @@ ehErrMsg:
 
         ' Error 5 (invalid procedure call or argument) is retried once more with a fresh
         ' PrintDocument; any other error is only reported.
-        If (VB.Err.Number = 5) Then
+        If (VB.Err.Number = 5) AndAlso Not retried Then
+            retried = True
             VB.Err.Clear()
             PrtDialog.Document = New System.Drawing.Printing.PrintDocument
             Resume ehShowDialog
