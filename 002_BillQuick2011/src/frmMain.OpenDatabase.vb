@@ -299,9 +299,11 @@ Partial Public Class frmMain
             Case "mnuEditFind"
                 mdlGProc.gp_LoadSearchScreen("PROJECT")
         End Select
-        ' This runs after every case, so Paste Special is enabled again whenever this handler
-        ' returns.
-        Me.MainMenu.Tools("mnuEditPasteSpecial").SharedProps.Enabled = True
+        ' This runs after every case except a paste on the expense log, so Paste Special is
+        ' enabled again whenever this handler returns from any other action.
+        If Not ((e.Tool.Key = "mnuEditPaste" OrElse e.Tool.Key = "mnuEditPasteSpecial") AndAlso Me.ActiveMdiChild IsNot Nothing AndAlso Me.ActiveMdiChild.Name = "frmExpLog") Then
+            Me.MainMenu.Tools("mnuEditPasteSpecial").SharedProps.Enabled = True
+        End If
     End Sub
 
     Private Sub fp_ExportToExcel()
