@@ -60,13 +60,14 @@ Partial Public Class frmPTO
     Private Sub frmPTO_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The grid reloads only when g_dtPTO shows PTO data changed after this form last
         ' refreshed. Otherwise activating the window costs nothing.
+        Dim blnEmpChanged As Boolean = f_dtLastRefreshed < g_dtEmployee
         If f_dtLastRefreshed < g_dtPTO Then
             GetDetailsInGrid()
             f_dtLastRefreshed = Now()
         End If
         ' Employee combos reload when employee data is newer than the last refresh time. This
         ' branch does not move f_dtLastRefreshed.
-        If f_dtLastRefreshed < g_dtEmployee Then
+        If blnEmpChanged Then
             FillEmployeeCombos()
         End If
     End Sub
@@ -349,9 +350,9 @@ Partial Public Class frmPTO
             daPTO.Update(dsPTO, "PTO")
             gp_ShowConfirmMessage("Data Updated Successfully", True, True)
             ' Fields are joined with the same "~" and Chr(246) separator sequence. The employee ID
-            ' is read from the active row, not from e.Cell.Row.
+            ' is read from e.Cell.Row, the row that was updated.
             WriteToEventLogFile(gs_UserID & "~" & Chr(246) & "~PTO ~" & Chr(246) & "~" _
-                                & "Modify" & "~" & Chr(246) & "~" & gridPTO.ActiveRow.Cells("EmployeeID").Value & ":" _
+                                & "Modify" & "~" & Chr(246) & "~" & e.Cell.Row.Cells("EmployeeID").Value & ":" _
                                 & e.Cell.Value)
 
         End If
