@@ -34,8 +34,8 @@ Partial Public Class frmPTO
         Try
             'Added condition to check whether admin memo is empty
             If Not gridPTO.ActiveRow.Cells("AdminMemo").Value Is System.DBNull.Value Then
-                ' The Rtf setter expects RTF markup. If it throws, the outer Catch skips the rest
-                ' of this handler, including the lock logic below.
+                ' The Rtf setter expects RTF markup. If it throws, the Catch below skips the rest
+                ' of the memo assignments; the lock logic still runs.
                 txtAdminMemo.Rtf = gridPTO.ActiveRow.Cells("AdminMemo").Value
             Else
                 txtAdminMemo.Rtf = ""
@@ -47,7 +47,10 @@ Partial Public Class frmPTO
             Else
                 txtRequestMemo.Rtf = ""
             End If
+        Catch ex As Exception
+        End Try
 
+        Try
             'Lock records dated on or before the closing date
             Try
                 ' If DateRequested is null or not a date, CDate throws, the error is swallowed,
@@ -400,7 +403,7 @@ Partial Public Class frmPTO
                     e.Layout.Bands(0).Columns("EGName").Header.Caption = "Group Name"
             End Select
 
-            cmbEmpTo.DisplayLayout.Bands(0).Columns(0).Width = cmbEmpTo.Width
+            e.Layout.Bands(0).Columns(0).Width = CType(sender, UltraCombo).Width
 
         Catch ex As Exception
         Finally
