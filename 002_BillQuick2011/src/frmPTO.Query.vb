@@ -249,7 +249,7 @@ Partial Public Class frmPTO
 
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, False)
         End Try
 
     End Sub
