@@ -298,7 +298,7 @@ ExitProcedure:
         Dim strClient, strProject, strError, strSQL As String
         Dim strSettingValue As String
 
-        If cmbPay.ActiveRow Is Nothing Then
+        If cmbPay.ActiveRow Is Nothing OrElse gridP.ActiveRow Is Nothing Then
             MessageBox.Show("You have not selected Payment first.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
