@@ -208,6 +208,7 @@ Partial Public Class frmPayment
             ' The journal entry is linked by the grid row number with "{}" appended.
             frmDetail.ls_LinkID = gridP.ActiveRow.Cells("row").Text.Trim & "{}"
             frmDetail.ShowDialog()
+            frmDetail.Dispose()
             ' The flag is set once the dialog closes, whatever the user did in it.
             fb_DeleteJournalEntries = True
         Catch exc As Exception
@@ -290,11 +291,11 @@ Partial Public Class frmPayment
     End Sub
 
     Private Sub chkShowVoid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowVoid.Click
-        ' The client refresh runs whenever the view-by text differs from the client label. The
-        ' project refresh is reached only when it equals the client label.
-        If cmbViewBy.Text.Trim <> gs_Client_CusLabels(0) Then
+        ' The client refresh runs when the view-by text equals the client label. The
+        ' project refresh runs when it equals the project label.
+        If cmbViewBy.Text.Trim = gs_Client_CusLabels(0) Then
             cmbClient_AfterCloseUp(Nothing, Nothing)
-        ElseIf cmbViewBy.Text.Trim <> gs_Project_CusLabels(0) Then
+        ElseIf cmbViewBy.Text.Trim = gs_Project_CusLabels(0) Then
             cmbProj_AfterCloseUp(Nothing, Nothing)
         End If
     End Sub
