@@ -290,6 +290,7 @@ Partial Public Class frmPayment
                                 ls_SQL = "UPDATE Project SET ProjectConRetainer=" & l_CRAcom & " WHERE ProjectID = '" & .Rows(0)("ProjectID") & "';"
                                 cmd.CommandText = ls_SQL
                                 f_daPayment.UpdateCommand = cmd
+                                l_daProject.Update(ds2, "rsProject")
                             End If
                         End With
 
@@ -317,6 +318,7 @@ Partial Public Class frmPayment
                                     'Update retainer amount for phase
                                     .Rows(i)("ProjectConRetainer") = CDbl(l_CRAcom) * (CDbl(ls_phases) / 100)
                                 Next
+                                l_daProject.Update(ds2, "PhaseProjectTable")
                             End If
                         End With
                     Case 0
