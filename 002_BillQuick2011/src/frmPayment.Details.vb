@@ -23,6 +23,7 @@ Partial Public Class frmPayment
     Dim liRow As Integer
     Dim lsTransInvWhere As String, lsTransInvNumFromRef As String
     Dim lsCurFrmt() As Object
+    Dim lbGridUpdating As Boolean = False
 
     Try
 
@@ -129,6 +130,7 @@ Partial Public Class frmPayment
       fi_TotRows = 0
       f_PaymenTable.Clear()
       Me.gridP.BeginUpdate()
+      lbGridUpdating = True
 
       For liRow = 0 To lo_ds.Tables("rs").Rows.Count - 1
 
@@ -264,7 +266,7 @@ Partial Public Class frmPayment
         ' FormatCurrency formats with the local culture. The local symbol, group separator and
         ' decimal separator are then replaced, in that order, with the invoice's own, giving the
         ' amount in the invoice's currency format.
-        loTableRow.Item("Foreign") = FormatCurrency(fs_Foreign(fi_TotRows), DecimalPlaces).Replace(fl_CurrencySymbol, CStr(lsCurFrmt(0))).Replace(fl_SeperatorSymbol, CStr(lsCurFrmt(1))).Replace(fl_DecimalSymbol, CStr(lsCurFrmt(2)))
+        loTableRow.Item("Foreign") = FormatCurrency(fs_Foreign(fi_TotRows), DecimalPlaces).Replace(fl_CurrencySymbol, CStr(lsCurFrmt(0))).Replace(fl_SeperatorSymbol, vbNullChar).Replace(fl_DecimalSymbol, CStr(lsCurFrmt(2))).Replace(vbNullChar, CStr(lsCurFrmt(1)))
         loTableRow.Item("AmtApplied") = FormatCurrency(fs_AmtApplied(fi_TotRows), DecimalPlaces)
         loTableRow.Item("Row") = fs_Row(fi_TotRows)
         loTableRow.Item("ApplyTo") = fs_ApplyTo(fi_TotRows)
@@ -277,6 +279,7 @@ Partial Public Class frmPayment
 
       Me.gridP.DataSource = f_PaymenTable
       Me.gridP.EndUpdate()
+      lbGridUpdating = False
 
       'display final bal.
       If Math.Abs(fdbl_NetBal) >= 0 And Math.Abs(fdbl_NetBal) <= 0.01 Then
@@ -333,6 +336,9 @@ ExitSub:
       gp_ExceptionHandler(ex, False, True)
       Exit Sub
     Finally
+      If lbGridUpdating Then
+        Me.gridP.EndUpdate()
+      End If
       If Not lo_ds Is Nothing Then
         lo_ds.Dispose()
       End If
@@ -433,13 +439,13 @@ ExitSub:
         lsFilter = " {TransactionArchive.PayID} = '{" & cmbPay.SelectedRow.Cells("PayID").Text & "}' "
       Else
         If cmbViewBy.Text = "Invoice" Then
-          lsFilter = "{TransactionTable.TransactionInvNum} = '" & Trim(cmbInv.Text) & "'"
+          lsFilter = "{TransactionTable.TransactionInvNum} = '" & Trim(cmbInv.Text).Replace("'", "''") & "'"
         ElseIf cmbViewBy.Text = "Reference No" Then
-          lsFilter = "{TransactionTable." & Me.lsReferenceField & "} = '" & Trim(cmbInv.Text) & "'"
+          lsFilter = "{TransactionTable." & Me.lsReferenceField & "} = '" & Trim(cmbInv.Text).Replace("'", "''") & "'"
         Else
           ' Change the print routine here (by Project/Client) instead of relying on the event handlers
-          lsFilter = "{TransactionTable.ClientID} = '" & Trim(cmbClient.Text) & "'"
-          If Trim(cmbProj.Text) <> "" Then lsFilter = lsFilter & " and {TransactionTable.ProjectID} = '" & Trim(cmbProj.Text) & "'"
+          lsFilter = "{TransactionTable.ClientID} = '" & Trim(cmbClient.Text).Replace("'", "''") & "'"
+          If Trim(cmbProj.Text) <> "" Then lsFilter = lsFilter & " and {TransactionTable.ProjectID} = '" & Trim(cmbProj.Text).Replace("'", "''") & "'"
         End If
       End If
 
