@@ -421,7 +421,7 @@ Partial Public Class frmPayment
             ' Swaps the local currency symbol, separator and decimal mark for the invoice
             ' currency's. With local $ , . and format "€| |," the value $1,100.00 becomes €1
             ' 100,00.
-            l_DataRow("Foreign") = FormatCurrency(fs_Foreign(fi_TotRows), BQGlobal.DecimalPlaces).Replace(fl_CurrencySymbol, fs_FormatArr(0)).Replace(fl_SeperatorSymbol, fs_FormatArr(1)).Replace(fl_DecimalSymbol, fs_FormatArr(2))
+            l_DataRow("Foreign") = FormatCurrency(fs_Foreign(fi_TotRows), BQGlobal.DecimalPlaces).Replace(fl_CurrencySymbol, fs_FormatArr(0)).Replace(fl_SeperatorSymbol, vbNullChar).Replace(fl_DecimalSymbol, fs_FormatArr(2)).Replace(vbNullChar, fs_FormatArr(1))
 
 
             l_DataRow("AmtApplied") = FormatCurrency(fs_AmtApplied(fi_TotRows), BQGlobal.DecimalPlaces)
@@ -500,6 +500,9 @@ Partial Public Class frmPayment
 
                     ' Rows without a link are skipped, so index counts stored IDs only.
                     If Not IsDBNull(lo_Datareader("QBLInkID")) Then
+                        If index >= UBound(QBLineItemID) Then
+                            ReDim Preserve QBLineItemID(index + 100)
+                        End If
                         QBLineItemID(index) = Convert.ToString(lo_Datareader("QBLInkID"))
                         index = index + 1
                     End If

@@ -87,7 +87,7 @@ Partial Public Class frmPayment
                 ' three parts replace the local symbols in the formatted amount; without one the
                 ' local symbols stay, as the fill shows them.
                 If fs_CurFormat(CShort(gridP.ActiveRow.Cells("Row").Text)).Trim <> "" Then fs_NewCur = Split(fs_CurFormat(CShort(gridP.ActiveRow.Cells("Row").Text)), "|") Else fs_NewCur = New Object() {fl_CurrencySymbol, fl_SeperatorSymbol, fl_DecimalSymbol}
-                gridP.ActiveRow.Cells("Foreign").Value = FormatCurrency(fs_Foreign(CShort(gridP.ActiveRow.Cells("Row").Text)), BQGlobal.DecimalPlaces).Replace(fl_CurrencySymbol, CStr(fs_NewCur(0))).Replace(fl_SeperatorSymbol, CStr(fs_NewCur(1))).Replace(fl_DecimalSymbol, CStr(fs_NewCur(2)))
+                gridP.ActiveRow.Cells("Foreign").Value = FormatCurrency(fs_Foreign(CShort(gridP.ActiveRow.Cells("Row").Text)), BQGlobal.DecimalPlaces).Replace(fl_CurrencySymbol, CStr(fs_NewCur(0))).Replace(fl_SeperatorSymbol, vbNullChar).Replace(fl_DecimalSymbol, CStr(fs_NewCur(2))).Replace(vbNullChar, CStr(fs_NewCur(1)))
         End Select
 
         gridP.EventManager.AllEventsEnabled = True
