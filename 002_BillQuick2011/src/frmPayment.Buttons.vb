@@ -187,7 +187,7 @@ Partial Public Class frmPayment
                     ' the same number.
                     If cmbClient.Text.Trim = "" Then
                         Dim lInvDR() As DataRow
-                        lInvDR = f_dsCombos.Tables("Invoice").Select("TransactionInvNum='" & cmbInv.Text.Trim & "'")
+                        lInvDR = f_dsCombos.Tables("Invoice").Select("TransactionInvNum='" & Replace(cmbInv.Text.Trim, "'", "''") & "'")
                         If lInvDR.Length > 0 Then
                             cmbClient.Text = lInvDR(0).Item("ClntID").ToString.Trim
                         End If
@@ -202,7 +202,7 @@ Partial Public Class frmPayment
                     If cmbClient.Text.Trim = "" Then
 
                         Dim lInvDR() As DataRow
-                        lInvDR = f_dsCombos.Tables("Invoice").Select("ReferenceNo='" & cmbInv.Text.Trim & "'")
+                        lInvDR = f_dsCombos.Tables("Invoice").Select("ReferenceNo='" & Replace(cmbInv.Text.Trim, "'", "''") & "'")
                         If lInvDR.Length > 0 Then
 
                             cmbClient.Text = lInvDR(0).Item("ClntID").ToString.Trim
@@ -273,7 +273,7 @@ Partial Public Class frmPayment
                 If fi_ClientChange = -1 Then
                     lMsg2 = Trim(cmbClient.Text) & ""
                     If lMsg2 <> "" Then
-                        lDR = f_dsCombos.Tables("Client").Select("ClientID = '" & lMsg2 & "'")
+                        lDR = f_dsCombos.Tables("Client").Select("ClientID = '" & Replace(lMsg2, "'", "''") & "'")
 
                         If lDR.Length > 0 Then 'found a client
                             lDR(0).BeginEdit()
