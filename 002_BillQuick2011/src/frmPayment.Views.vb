@@ -29,6 +29,10 @@ Partial Public Class frmPayment
                 Exit Sub
             End If
 
+            If cmbPay.ActiveRow Is Nothing Then
+                Exit Sub
+            End If
+
             If cmbPay.ActiveRow.Cells.Item("IsVoid").Value = "1" Then
                 MessageBox.Show("Payement already Void", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -42,7 +46,7 @@ Partial Public Class frmPayment
             End If
 
 
-            Dim strClientId As String
+            Dim strClientId As String = ""
 
             If Not cmbPay.SelectedRow Is Nothing Then
                 strClientId = cmbPay.ActiveRow.Cells.Item("ClientID").Value & ":" & cmbPay.ActiveRow.Cells.Item("TransactionInvNum").Value & ":" & cmbPay.ActiveRow.Cells.Item("PayDate").Value & ":" & cmbPay.ActiveRow.Cells.Item("PayAmt").Value & ""
@@ -329,6 +333,7 @@ Partial Public Class frmPayment
                 Me.f_daPayment.Fill(Me.f_dsCombos, "Payment")
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message & vbCrLf & "(" & ex.StackTrace & ")" & vbCrLf, My.Resources.ApplicationName)
             End Try
 
             Me.f_PayComboTable.Clear()
