@@ -129,6 +129,9 @@ Partial Public Class frmPayment
                     k = 0
                 End If
                 If Not IsDBNull(rdo_rs("QBLInkID")) Then
+                    If k > UBound(aryLInkID) Then
+                        ReDim Preserve aryLInkID(k)
+                    End If
                     aryLInkID(k) = Convert.ToString(rdo_rs("QBLInkID"))
                     k = k + 1
                 End If
@@ -157,11 +160,11 @@ Partial Public Class frmPayment
         ADOC.CommandText = szSQLStatement
         ADOC.ExecuteNonQuery()
 
-        ' After the read loop k is the number of IDs stored, so the loop runs one slot past the
-        ' last ID. With 3 links k is 3, and slot 3 is still Nothing, which equals "" in VB and is
-        ' skipped. With no rows read, k stays -1 and no sync entry is deleted.
+        ' After the read loop k is the number of IDs stored, so the loop stops at the last ID.
+        ' With 3 links k is 3, and slots 0 to 2 are visited. With no rows read, k stays -1 and
+        ' no sync entry is deleted.
         If k >= 0 Then
-            For z = 0 To k
+            For z = 0 To k - 1
                 If aryLInkID(z) <> "" Then
                     Call gf_DeleteRecordInQB(10, aryLInkID(z), False)
                 End If
@@ -396,13 +399,13 @@ Partial Public Class frmPayment
 
     Private Sub mskPayAmt_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskPayAmt.TextChanged
         Dim PmtAmt As String
-        ' Null characters are stripped only for the numeric test.
+        ' Null characters are stripped for the numeric test and for the formatting.
         PmtAmt = Me.mskPayAmt.Text.Replace(vbNullChar, "").Trim
         If Not IsNumeric(PmtAmt) Then
             ' Any non-numeric entry is shown as zero currency.
             PmtAmt = 0 ' set amount to 0 if incorrect text entered
         Else
-            PmtAmt = Me.mskPayAmt.Text ' otherwise, set text to entered amount
+            PmtAmt = Me.mskPayAmt.Text.Replace(vbNullChar, "").Trim ' otherwise, set text to entered amount
         End If
         ' update the text below amount field
         lblMskAmt.Text = FormatCurrency(PmtAmt, BQGlobal.DecimalPlaces)
