@@ -457,6 +457,7 @@ Partial Public Class frmReminder
                 f_dtReminderSummary.Rows.Add(l_dr)
             End If
         Catch ex As Exception
+            Call gp_ExceptionHandler(ex, False, False)
         Finally
             If Not l_rst Is Nothing Then l_rst.Close()
             If Not l_cmdTemp Is Nothing Then l_cmdTemp.Dispose()

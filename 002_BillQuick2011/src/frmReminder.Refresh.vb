@@ -231,6 +231,7 @@ Partial Public Class frmReminder
             End If
 
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, False)
         Finally
             ldtBills = Nothing
         End Try
@@ -341,6 +342,7 @@ Partial Public Class frmReminder
             End If
 
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, False)
         Finally
             If loDr IsNot Nothing Then loDr.Close()
             If loCmd IsNot Nothing Then loCmd.Dispose()
