@@ -183,7 +183,7 @@ Partial Public Class frmReminder
             End If
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, False)
         Finally
             If lrs_TransUnPrintedInv IsNot Nothing Then
                 lrs_TransUnPrintedInv.Close()
@@ -294,7 +294,7 @@ Partial Public Class frmReminder
                 End If
             End If
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, False)
         End Try
     End Sub
 
