@@ -181,6 +181,7 @@ ErrHandler:
 			
 			' Leaves edit mode on the grid once every selected row has been processed.
 			gridReminder.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode)
+			gridReminder.DeleteSelectedRows()
 			
 		Catch ex As Exception
 			gp_ExceptionHandler(ex, False, False)
