@@ -105,7 +105,7 @@ Partial Public Class frmTasks
 
             End If
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, False)
         End Try
     End Sub
 
