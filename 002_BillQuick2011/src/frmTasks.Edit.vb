@@ -56,11 +56,11 @@ Partial Public Class frmTasks
                     If gGrid.Selected.Rows(i).Equals(gGrid.Rows(0)) Then bFlag = True
 
                     inumaux = gGrid.Selected.Rows(i).Cells("TaskNumber").Text
-                    gGrid.Selected.Rows(i).Cells("TaskNumber").Value = gGrid.Rows(gGrid.Selected.Rows(i).Index + 1).Cells("TaskNumber").Text
 
                     If (gGrid.Rows(gGrid.Selected.Rows(i).Index + 1).Cells("ToDoID").Value).ToString = "" Then
                         Continue For
                     Else
+                        gGrid.Selected.Rows(i).Cells("TaskNumber").Value = gGrid.Rows(gGrid.Selected.Rows(i).Index + 1).Cells("TaskNumber").Text
                         gGrid.Rows(gGrid.Selected.Rows(i).Index + 1).Cells("TaskNumber").Value = inumaux
                     End If
 
@@ -495,6 +495,7 @@ Partial Public Class frmTasks
             Me.cmbAssignedTo.DataSource = dt
 
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, False)
 
         End Try
     End Sub
