@@ -177,6 +177,7 @@ Partial Public Class frmTasks
             ' The filter is set on the table's DefaultView, which the grid shares, so it must be
             ' cleared afterwards on every path.
             lobjGridDataView.RowFilter = "Selected <> 0"
+            Try
 
             ' Nothing ticked means nothing to copy, so the user is told to tick rows first.
             If lobjGridDataView.Count > 0 Then
@@ -228,9 +229,11 @@ Partial Public Class frmTasks
             Else
                 MessageBox.Show("Please select the items you want to copy and then click this button.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+            Finally
             ' Runs after a copy, a "No" answer or an empty selection, so the grid shows all rows
             ' again.
             lobjGridDataView.RowFilter = Nothing
+            End Try
         End If
     End Sub
 
