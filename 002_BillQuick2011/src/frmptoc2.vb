@@ -59,9 +59,10 @@ Partial Public Class frmPTO
             TBSpell.Toolbars(0).Visible = False
             ' Leave runs before Validated, so the Leave handlers have already written the memo
             ' into the active row and committed it, and HasChanges sees the edit. Any error from
-            ' the save is caught and dropped here.
+            ' the save is caught and shown to the user here.
             If dsPTO.HasChanges Then daPTO.Update(dsPTO, "PTO")
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(Me, ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub cmbEmpFrom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
