@@ -38,6 +38,7 @@ Public Class clsBQInvoice
         Dim CreditFlag As String
         Dim MainID As String
         Dim strPostType As String
+        Dim DiscountedIDs As New List(Of String)
 
         Dim objRs1 As OleDbDataReader
         Dim objCmd As OleDbCommand
@@ -207,8 +208,9 @@ Public Class clsBQInvoice
                     TransactionInvDiscount = objTbl.Rows(i).Item("NDISCAMT") & ""
                     ' The discount is taken off the billed amount, e.g. 1000 with a 50 discount
                     ' bills 950. An empty or non-numeric discount throws here, and the row is
-                    ' logged and skipped.
-                    If CDbl(TransactionInvDiscount) <> 0 Then
+                    ' logged and skipped. The discount is taken once per source invoice.
+                    If CDbl(TransactionInvDiscount) <> 0 AndAlso Not DiscountedIDs.Contains(strTransID) Then
+                        DiscountedIDs.Add(strTransID)
                         TransactionInvBillAmt = Double.Parse(TransactionInvBillAmt) - Double.Parse(TransactionInvDiscount)
                     End If
 
