@@ -12,6 +12,6 @@ Public Class NoFocusRect
 
     Public Function GetPhasesToFilter(ByRef drawParams As Infragistics.Win.UIElementDrawParams) As Infragistics.Win.DrawPhase Implements Infragistics.Win.IUIElementDrawFilter.GetPhasesToFilter
         ' Only this single phase is ever filtered.
-        Return DrawPhase.AfterDrawElement
+        Return DrawPhase.BeforeDrawFocus
     End Function
 End Class

@@ -1,23 +1,23 @@
 ''' <summary>
-''' Asks only for AfterDrawElement and draws nothing then, so no focus rectangle is added after an
-''' element is drawn.
+''' Asks only for BeforeDrawFocus and reports it as drawn, so no focus rectangle is drawn on an
+''' element.
 ''' </summary>
 Class NoFocusRect
     Implements Infragistics.Win.IUIElementDrawFilter
 #Region "Interface implemenations"
 
-#Region "GetPhasesToFilter  --  returns DrawPhase enumeration = AfterDrawElement"
+#Region "GetPhasesToFilter  --  returns DrawPhase enumeration = BeforeDrawFocus"
 
     Friend Function GetPhasesToFilter(ByRef drawParams As Infragistics.Win.UIElementDrawParams) As Infragistics.Win.DrawPhase Implements Infragistics.Win.IUIElementDrawFilter.GetPhasesToFilter
         '
         '     The phases in which this object wants to have DrawElement called  (default is DrawPhase.None)
-        Return Infragistics.Win.DrawPhase.AfterDrawElement
+        Return Infragistics.Win.DrawPhase.BeforeDrawFocus
 
     End Function
 
 #End Region
 
-#Region "DrawElement  --  Nothing more is drawn in AfterDrawElement"
+#Region "DrawElement  --  No focus rectangle is drawn in BeforeDrawFocus"
 
     Friend Function DrawElement(ByVal drawPhase As Infragistics.Win.DrawPhase, ByRef drawParams As Infragistics.Win.UIElementDrawParams) As Boolean Implements Infragistics.Win.IUIElementDrawFilter.DrawElement
 

@@ -150,8 +150,7 @@ namespace Infragistics.Win.UltraWinGrid
             if (!((phases & DrawPhase.BeforeDrawBorders) != 0 && filter.DrawElement(DrawPhase.BeforeDrawBorders, ref p)))
                 e.Paint(e.ClipBounds, DataGridViewPaintParts.Border);
             if ((phases & DrawPhase.AfterDrawBorders) != 0) filter.DrawElement(DrawPhase.AfterDrawBorders, ref p);
-            // What the grid draws after an element is the active cell's focus rectangle.
-            if (!((phases & DrawPhase.AfterDrawElement) != 0 && filter.DrawElement(DrawPhase.AfterDrawElement, ref p)))
+            if (!((phases & DrawPhase.BeforeDrawFocus) != 0 && filter.DrawElement(DrawPhase.BeforeDrawFocus, ref p)))
                 PaintFocus(e.Graphics, e.CellBounds, e.RowIndex, e.ColumnIndex);
             e.Handled = true;
         }

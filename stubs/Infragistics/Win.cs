@@ -31,7 +31,7 @@ namespace Infragistics.Win
     {
         None = 0,
         BeforeDrawBorders = 128,
-        AfterDrawElement = 32768,
+        BeforeDrawFocus = 32768,
         AfterDrawBorders = 65536,
     }
 

@@ -5,7 +5,7 @@ Imports Infragistics.Win.UltraWinGrid
 Public Class NoFocusRectTests
 
     ''' <summary>
-    ''' A focused grid with ZenbeVo's NoFocusRect: the filter asks for AfterDrawElement and returns
+    ''' A focused grid with ZenbeVo's NoFocusRect: the filter asks for BeforeDrawFocus and returns
     ''' True there, so no focus rectangle is drawn round the active cell.
     ''' </summary>
     <Fact>
