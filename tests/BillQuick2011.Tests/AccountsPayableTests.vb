@@ -57,6 +57,8 @@ Public Class AccountsPayableTests
             Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM Reconciliation WHERE AccountID=? AND IsDraftRecon=0", "1000")))
             Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM APTransactionDetails WHERE IsCleared<>0")))
             Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM APTransactionDetails WHERE IsCleared<>0 AND Ref=?", "103")))
+            ' The ticked rows name the user who ticked them, as typed.
+            Assert.Equal("SUPERVISOR", Scalar("SELECT LastUpdatedBy FROM APTransactionDetails WHERE Ref=?", "101"))
         Finally
             f.Dispose()
         End Try

@@ -265,6 +265,7 @@ Public Class PaymentTests
             ClickTool(f, "kSave")
             t.Stop()
             Assert.Equal(80.0, CDbl(Scalar("SELECT SUM(TransactionPayAmtApplied) FROM TransactionTable WHERE TransactionInvNum = '0' AND ProjectID = ?", "P1")))
+            Assert.Equal(80.0, CDbl(Scalar("SELECT ProjectConRetainer FROM Project WHERE ProjectID = ?", "P1")))
             Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM Payment")))
 
             ' Paying 100 of an invoice out of it is refused.

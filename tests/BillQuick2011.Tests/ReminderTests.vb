@@ -163,6 +163,7 @@ Public Class ReminderTests
             PickReminder(f, "E2")
             ClickTool(f, "kRemove")
             Assert.Equal(0L, CLng(Scalar("SELECT EmpReminderOnOff FROM Employee WHERE EmployeeID = ?", "E2")))
+            Assert.False(Listed(f, "Employee", "E2"))
         Finally
             CloseReminders(f)
         End Try

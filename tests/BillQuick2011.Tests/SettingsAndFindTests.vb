@@ -148,6 +148,27 @@ Public Class SettingsAndFindTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub APercentDiscountIsKeptAndReachesBillingReview()
+        Dim f = OpenChange()
+        Dim review = frmBillRev.DefInstance
+        Try
+            Exec("INSERT INTO Project (ProjectID, ProjectName) VALUES (?, ?)", "P1", "Plant")
+            review.Show()
+            review.cmdBegin_Click()
+            review.gridBR.ActiveRow = review.gridBR.Rows(0)
+            f.txtDiscount.Text = "10%"
+            ' Leaving the box validates it.
+            GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.txtDiscount, New Object() {New System.ComponentModel.CancelEventArgs()})
+            Assert.Equal("10%", f.txtDiscount.Text)
+            ClickTool(f, "kApply")
+            Assert.Equal("10%", review.gridBR.Rows(0).Cells("Discount").Text)
+        Finally
+            f.blnIsDirty = False
+            CloseScreens()
+        End Try
+    End Sub
+
     ''' <summary>Types the text into the tool's box and lets the key go, as the user does.</summary>
     Private Shared Sub TypeInTool(ByVal item As ToolStripTextBox, ByVal text As String)
         item.Text = text
