@@ -123,12 +123,8 @@ Public Class SettingsAndFindTests
     <Fact>
     Public Sub ApplyHandsTheTickedValuesAndTheBoldMemoToBillingReview()
         Dim f = OpenChange()
-        Dim review = frmBillRev.DefInstance
         Try
-            Exec("INSERT INTO Project (ProjectID, ProjectName) VALUES (?, ?)", "P1", "Plant")
-            review.Show()
-            review.cmdBegin_Click()
-            review.gridBR.ActiveRow = review.gridBR.Rows(0)
+            Dim review = ReviewOfOneProject()
             f.txtPercent.Text = "40"
             f.txtMemo.Focus()
             f.txtMemo.Text = "Hello"
@@ -151,12 +147,8 @@ Public Class SettingsAndFindTests
     <Fact>
     Public Sub APercentDiscountIsKeptAndReachesBillingReview()
         Dim f = OpenChange()
-        Dim review = frmBillRev.DefInstance
         Try
-            Exec("INSERT INTO Project (ProjectID, ProjectName) VALUES (?, ?)", "P1", "Plant")
-            review.Show()
-            review.cmdBegin_Click()
-            review.gridBR.ActiveRow = review.gridBR.Rows(0)
+            Dim review = ReviewOfOneProject()
             f.txtDiscount.Text = "10%"
             ' Leaving the box validates it.
             GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.txtDiscount, New Object() {New System.ComponentModel.CancelEventArgs()})
@@ -168,6 +160,16 @@ Public Class SettingsAndFindTests
             CloseScreens()
         End Try
     End Sub
+
+    ''' <summary>Billing review begun on one project, its row active.</summary>
+    Private Shared Function ReviewOfOneProject() As frmBillRev
+        Dim review = frmBillRev.DefInstance
+        Exec("INSERT INTO Project (ProjectID, ProjectName) VALUES (?, ?)", "P1", "Plant")
+        review.Show()
+        review.cmdBegin_Click()
+        review.gridBR.ActiveRow = review.gridBR.Rows(0)
+        Return review
+    End Function
 
     ''' <summary>Types the text into the tool's box and lets the key go, as the user does.</summary>
     Private Shared Sub TypeInTool(ByVal item As ToolStripTextBox, ByVal text As String)
