@@ -179,60 +179,60 @@ Partial Public Class frmTasks
             lobjGridDataView.RowFilter = "Selected <> 0"
             Try
 
-            ' Nothing ticked means nothing to copy, so the user is told to tick rows first.
-            If lobjGridDataView.Count > 0 Then
-                If (MessageBox.Show("Are you sure you want to copy the selected task(s)?", My.Resources.ApplicationName, _
-                       MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes) Then
-                    ' Task numbers run per linked record: the highest existing number is read for
-                    ' this module's EntryType and, except for General tasks, for this
-                    ' LinkedRecordId only.
-                    lsMaxNum = "SELECT MAX(TaskNumber) FROM ToDoTable WHERE EntryType = " & CInt(feModuleID)
-                    If feModuleID <> enTables.General Then
-                        ' Single quotes are doubled so the record ID stays inside the SQL string
-                        ' literal.
-                        lsMaxNum = lsMaxNum & " AND LinkedRecordId = '" & Replace(fsParticularLinkedRecordID, "'", "''") & "'"
+                ' Nothing ticked means nothing to copy, so the user is told to tick rows first.
+                If lobjGridDataView.Count > 0 Then
+                    If (MessageBox.Show("Are you sure you want to copy the selected task(s)?", My.Resources.ApplicationName, _
+                           MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes) Then
+                        ' Task numbers run per linked record: the highest existing number is read for
+                        ' this module's EntryType and, except for General tasks, for this
+                        ' LinkedRecordId only.
+                        lsMaxNum = "SELECT MAX(TaskNumber) FROM ToDoTable WHERE EntryType = " & CInt(feModuleID)
+                        If feModuleID <> enTables.General Then
+                            ' Single quotes are doubled so the record ID stays inside the SQL string
+                            ' literal.
+                            lsMaxNum = lsMaxNum & " AND LinkedRecordId = '" & Replace(fsParticularLinkedRecordID, "'", "''") & "'"
+                        End If
+                        lsMaxNum = lsMaxNum & " ;"
+                        lsMaxNum = gf_ExecuteQueryScalar(lsMaxNum, cnGlobal, False)
+                        ' With no tasks yet for this record the query gives an empty result, so
+                        ' numbering starts from 0 and the first copy gets 1.
+                        If lsMaxNum.Trim = "" Then
+                            lsMaxNum = "0"
+                        End If
+                        For lnItemCount = 0 To lobjGridDataView.Count - 1
+                            lobjRow = f_dsToDo.Tables("ToDoTable").NewRow
+                            lobjRow("ToDoID") = System.Guid.NewGuid
+                            lobjRow("Subject") = lobjGridDataView(lnItemCount)("Subject")
+                            lobjRow("Priority") = lobjGridDataView(lnItemCount)("Priority")
+                            lobjRow("Status") = lobjGridDataView(lnItemCount)("Status")
+                            lobjRow("AssignedTo") = lobjGridDataView(lnItemCount)("AssignedTo")
+                            lobjRow("PercentComplete") = 0
+                            lobjRow("Notes") = lobjGridDataView(lnItemCount)("Notes")
+                            ' The copy is owned by the current user, not by the creator of the source
+                            ' task.
+                            lobjRow("OwnerID") = gs_UserID
+                            lobjRow("EntryType") = feModuleID
+                            lobjRow("LinkedRecordId") = fsParticularLinkedRecordID
+                            ' The timestamp is converted to UTC before formatting.
+                            lobjRow("LastUpdated") = (gf_ConvertDateToISOFormat(System.TimeZone.CurrentTimeZone.ToUniversalTime(Now)))
+                            ' Each copy takes the next number in turn; with a current maximum of 7 and
+                            ' three ticked rows, the copies get 8, 9 and 10.
+                            lsMaxNum = CInt(lsMaxNum) + 1
+                            lobjRow("TaskNumber") = lsMaxNum
+                            f_dsToDo.Tables("ToDoTable").Rows.Add(lobjRow)
+                        Next lnItemCount
+                        ' One Update writes all added rows; the grid is then refilled so the copies
+                        ' appear.
+                        f_daToDoTable.Update(f_dsToDo.Tables("ToDoTable"))
+                        fp_FillExistingTasksGrid()
                     End If
-                    lsMaxNum = lsMaxNum & " ;"
-                    lsMaxNum = gf_ExecuteQueryScalar(lsMaxNum, cnGlobal, False)
-                    ' With no tasks yet for this record the query gives an empty result, so
-                    ' numbering starts from 0 and the first copy gets 1.
-                    If lsMaxNum.Trim = "" Then
-                        lsMaxNum = "0"
-                    End If
-                    For lnItemCount = 0 To lobjGridDataView.Count - 1
-                        lobjRow = f_dsToDo.Tables("ToDoTable").NewRow
-                        lobjRow("ToDoID") = System.Guid.NewGuid
-                        lobjRow("Subject") = lobjGridDataView(lnItemCount)("Subject")
-                        lobjRow("Priority") = lobjGridDataView(lnItemCount)("Priority")
-                        lobjRow("Status") = lobjGridDataView(lnItemCount)("Status")
-                        lobjRow("AssignedTo") = lobjGridDataView(lnItemCount)("AssignedTo")
-                        lobjRow("PercentComplete") = 0
-                        lobjRow("Notes") = lobjGridDataView(lnItemCount)("Notes")
-                        ' The copy is owned by the current user, not by the creator of the source
-                        ' task.
-                        lobjRow("OwnerID") = gs_UserID
-                        lobjRow("EntryType") = feModuleID
-                        lobjRow("LinkedRecordId") = fsParticularLinkedRecordID
-                        ' The timestamp is converted to UTC before formatting.
-                        lobjRow("LastUpdated") = (gf_ConvertDateToISOFormat(System.TimeZone.CurrentTimeZone.ToUniversalTime(Now)))
-                        ' Each copy takes the next number in turn; with a current maximum of 7 and
-                        ' three ticked rows, the copies get 8, 9 and 10.
-                        lsMaxNum = CInt(lsMaxNum) + 1
-                        lobjRow("TaskNumber") = lsMaxNum
-                        f_dsToDo.Tables("ToDoTable").Rows.Add(lobjRow)
-                    Next lnItemCount
-                    ' One Update writes all added rows; the grid is then refilled so the copies
-                    ' appear.
-                    f_daToDoTable.Update(f_dsToDo.Tables("ToDoTable"))
-                    fp_FillExistingTasksGrid()
+                Else
+                    MessageBox.Show("Please select the items you want to copy and then click this button.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
-            Else
-                MessageBox.Show("Please select the items you want to copy and then click this button.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            End If
             Finally
-            ' Runs after a copy, a "No" answer or an empty selection, so the grid shows all rows
-            ' again.
-            lobjGridDataView.RowFilter = Nothing
+                ' Runs after a copy, a "No" answer or an empty selection, so the grid shows all rows
+                ' again.
+                lobjGridDataView.RowFilter = Nothing
             End Try
         End If
     End Sub
