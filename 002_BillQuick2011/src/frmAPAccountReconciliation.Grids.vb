@@ -380,28 +380,24 @@ Partial Public Class frmAPAccountReconciliation
         Try
             Me.lblCreditGrid.Text = fsGridCreditText & " marked cleared:"
             Me.lblDebitGrid.Text = fsGridDebitText & " marked cleared:"
-            ' Every value is read back with CDbl from label or box text, so that text must parse
-            ' in the current culture. A blank interest or charge box counts as zero.
+            ' The balances are read back with CDbl from label or box text, so that text must parse
+            ' in the current culture. The interest and charge boxes go through gf_CleanNumber, so a
+            ' blank one counts as zero.
             Me.lblBeginBalance_1.Text = CDbl(Me.lblBeginBalance.Text).ToString("c")
             If fbIsDebitAccount Then
                 ' The charge is stored negated. A debit account uses the service charge and a
                 ' credit account uses the finance charge.
-                Me.lblServChg.Text = (-fp_AmountOrZero(Me.txtServCharge.Text)).ToString("c")
+                Me.lblServChg.Text = (-Val(gf_CleanNumber(Me.txtServCharge.Text))).ToString("c")
             Else
-                Me.lblServChg.Text = (-fp_AmountOrZero(Me.txtFinanceChg.Text)).ToString("c")
+                Me.lblServChg.Text = (-Val(gf_CleanNumber(Me.txtFinanceChg.Text))).ToString("c")
             End If
-            Me.lblIntEarned.Text = fp_AmountOrZero(Me.txtIntEarned.Text).ToString("c")
+            Me.lblIntEarned.Text = Val(gf_CleanNumber(Me.txtIntEarned.Text)).ToString("c")
             Me.lblEndingBalance.Text = CDbl(Me.txtEndingBalance.Text).ToString("c")
             Me.lblClearedBalance.Text = CDbl(Me.lblBeginBalance.Text).ToString("c")
         Catch ex As Exception
 
         End Try
     End Sub
-
-    Private Function fp_AmountOrZero(ByVal pText As String) As Double
-        If pText Is Nothing OrElse pText.Trim = "" Then Return 0
-        Return CDbl(pText)
-    End Function
 
     Private Sub lblDebitsTotal_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDebitsTotal.TextChanged
         fp_RecalcSummary()

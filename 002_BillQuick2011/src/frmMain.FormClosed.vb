@@ -11,9 +11,9 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Order matters here: layout settings and the run count are written first, then the reminder
-    ''' prompts, then SaveRegistry and the logout entry. Any exception jumps to the Catch, which shows
-    ''' the error and still saves the registry and writes the logout entry, and the Finally block still closes the connection and
-    ''' disposes the form on every path.
+    ''' prompts, then SaveRegistry and the logout entry. Any exception jumps to the Catch, which
+    ''' shows the error and still saves the registry and writes the logout entry, and the Finally
+    ''' block still closes the connection and disposes the form on every path.
     ''' </summary>
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Variables with the lb_ prefix hold -1 to show a reminder and 0 not to. They start at 0
