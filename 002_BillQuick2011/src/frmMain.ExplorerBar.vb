@@ -3,8 +3,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Opens the panel, form or wizard named by the clicked item's Tag; tags that match no Case do
-    ''' nothing. Any exception that escapes a case is swallowed by the empty outer Catch, with no
-    ''' message to the user.
+    ''' nothing. Any exception that escapes a case is shown by the outer Catch, which also enables the
+    ''' clicked item again.
     ''' </summary>
     Private Sub MainExpBar_ItemClick(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles MainExpBar.ItemClick
 
@@ -35,8 +35,8 @@ Partial Public Class frmMain
                     End If
                 Case "Project"
                     ' The item stays disabled while the form is fetched and shown. If anything in
-                    ' between throws, control jumps to the outer Catch, the re-enable line is
-                    ' skipped, and the item stays disabled. Group indexes and item keys must match
+                    ' between throws, control jumps to the outer Catch, which enables the clicked
+                    ' item again. Group indexes and item keys must match
                     ' the explorer bar layout: group 0 holds Project and Client, group 1 the time
                     ' entry screens, and group 2 the billing screens.
                     MainExpBar.Groups.Item(0).Items.Item("Project").Settings.Enabled = Infragistics.Win.DefaultableBoolean.False
@@ -61,7 +61,7 @@ Partial Public Class frmMain
                 Case "Dashboard"
                     ' Reuses the main menu handler by creating a click on the "mnuViewDashboard"
                     ' tool. That key must exist in MainMenu.Tools, or the indexer fails and the
-                    ' outer Catch hides the error.
+                    ' outer Catch shows the error.
                     mnuView(MainMenu, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(MainMenu.Tools("mnuViewDashboard"), Nothing))
                 ' Employee and Vendor do not disable their bar item while the form opens.
                 Case "Employee"
@@ -157,10 +157,11 @@ Partial Public Class frmMain
                                 InsformTimer.BringToFront()
                             End If
                         End If
-                        ' The inner Catch is empty, so a failure while building or showing the
-                        ' timer produces no message, and this cursor reset is skipped.
+                        ' A failure while building or showing the timer skips this cursor reset; the
+                        ' inner Catch shows it and resets the cursor.
                         Cursor.Current = Cursors.Default
-                    Catch
+                    Catch ex As Exception
+                        gp_ExceptionHandler(ex, False, False)
                     End Try
                 Case "Billing Review"
                     MainExpBar.Groups.Item(2).Items.Item("Billing Review").Settings.Enabled = Infragistics.Win.DefaultableBoolean.False
@@ -462,7 +463,8 @@ Partial Public Class frmMain
 
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex, False, False)
+            e.Item.Settings.Enabled = Infragistics.Win.DefaultableBoolean.True
         End Try
     End Sub
 

@@ -127,7 +127,7 @@ Partial Public Class frmMain
                     Catch
                         MessageBox.Show("Error in BQQB Wizard", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Finally
-                        frmMainBQQBWizard.Dispose()
+                        If frmMainBQQBWizard IsNot Nothing Then frmMainBQQBWizard.Dispose()
                         frmMainBQQBWizard = Nothing
                     End Try
                 End If

@@ -653,9 +653,9 @@ Public Class frmNavRole
                         Case "Time and Expense"
                         Case Else
                             If gi_NavigatorSec(0) = 0 Then Img1.Enabled = False
-                            If gi_NavigatorSec(1) = 0 Then Img4.Enabled = False
+                            If gi_NavigatorSec(1) = 0 Then Img2.Enabled = False
                             If gi_NavigatorSec(2) = 0 Then Img3.Enabled = False
-                            If gi_NavigatorSec(3) = 0 Then Img2.Enabled = False
+                            If gi_NavigatorSec(3) = 0 Then Img4.Enabled = False
 
                             If gi_NavigatorSec(0) = 0 Then lbl1.Enabled = False
                             If gi_NavigatorSec(1) = 0 Then lbl2.Enabled = False
@@ -1158,7 +1158,7 @@ Public Class frmNavRole
             ' The tag is a path relative to the report directory, e.g. "Aging\Aging Report.rpt".
             Call gp_PrintReport("PV", gs_ReportDir + sReportName, "", liValue, lsV1, lsV2, "", True, "", False, Nothing, False, False, "")
         Else
-            Call gp_PrintReport("PV", gs_ReportDir + sReportName, "", liValue, lsV1, lsV2, "", True, "", False, Nothing, False, False, "")
+            Call gp_PrintReport("PV", gs_ReportDir + "\" + sReportName, "", liValue, lsV1, lsV2, "", True, "", False, Nothing, False, False, "")
         End If
 
         Cursor.Current = Cursors.Default

@@ -24,7 +24,7 @@ Partial Public Class frmPayment
 
 
         ' Writing the AmtApplied, Bal and Foreign cells below would raise this event again. Grid
-        ' events stay off until the end of the normal path.
+        ' events stay off until the end, on the error path too.
         gridP.EventManager.AllEventsEnabled = False
 
         Select Case e.Cell.Column.Key
@@ -96,6 +96,7 @@ Partial Public Class frmPayment
 
 ErrHandler:
         gp_ErrHandler(Err.Number, ErrorToString(), "frmPayment_gridP_AfterColUpdate")
+        gridP.EventManager.AllEventsEnabled = True
         Windows.Forms.Cursor.Current = Cursors.Default
         Exit Sub
 

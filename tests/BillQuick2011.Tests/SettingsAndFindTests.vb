@@ -49,27 +49,68 @@ Public Class SettingsAndFindTests
         End Try
     End Sub
 
+    ''' <summary>The role's start page, in a window's client area as frmMain.fp_LoadNavigator shows it.</summary>
+    Private Shared Function ShowStartPage(ByVal role As String) As frmNavRole
+        Dim host As New Form With {.IsMdiContainer = True, .Width = 1000, .Height = 700}
+        host.Show()
+        Dim nav As New frmNavRole(role) With {.MdiParent = host}
+        nav.Show()
+        Application.DoEvents()
+        Return nav
+    End Function
+
     <Fact>
     Public Sub BillingStartPageTileOpensBillingReview()
         NewBooks()
-        Dim nav As New frmNavRole("Billing")
-        ' The start page sits in the main window's client area (frmMain.fp_LoadNavigator).
-        Dim host As New Form With {.IsMdiContainer = True, .Width = 1000, .Height = 700}
         ' The main window takes tool clicks once its loading is done.
         Dim ignoring = frmMain.DefInstance.fb_IgnoreToolClick
         frmMain.DefInstance.fb_IgnoreToolClick = False
         Try
-            host.Show()
-            nav.MdiParent = host
-            nav.Show()
-            Application.DoEvents()
+            Dim nav = ShowStartPage("Billing")
             GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(nav.Img1, New Object() {EventArgs.Empty})
             Application.DoEvents()
             Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(x) TypeOf x Is frmBillRev)
         Finally
             CloseScreens()
-            host.Dispose()
             frmMain.DefInstance.fb_IgnoreToolClick = ignoring
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AStartPageLinkPreviewsItsReportUnderAReportFolderWithoutASeparator()
+        NewBooks()
+        Dim ls_Dir = gs_ReportDir
+        gs_ReportDir = "Reports"
+        Try
+            Dim nav = ShowStartPage("Billing")
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(nav.lnk1, New Object() {New LinkLabelLinkClickedEventArgs(nav.lnk1.Links(0))})
+            Dim lo_Preview As Form = Application.OpenForms("frmReportPreview")
+            Assert.NotNull(lo_Preview)
+            Assert.Contains("Report: Reports\Billing\Work In Progress(dd).rpt", AllControls(lo_Preview).OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)().Single().Text)
+        Finally
+            CloseScreens()
+            gs_ReportDir = ls_Dir
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AStartPageTileOfADeniedNavigatorRightIsOff()
+        NewBooks()
+        gb_SecurityOn = True
+        gs_UserID = "U1"
+        For i = 0 To gi_MainSec.Count - 1 : gi_MainSec(i) = 1 : Next
+        For i = 0 To gi_NavigatorSec.Count - 1 : gi_NavigatorSec(i) = 1 : Next
+        ' Right 1 is the Management navigator, the second tile.
+        gi_NavigatorSec(1) = 0
+        Try
+            Dim nav = ShowStartPage("Default")
+            Assert.False(nav.Img2.Enabled)
+            Assert.False(nav.lbl2.Enabled)
+            Assert.True(nav.Img4.Enabled)
+        Finally
+            For i = 0 To gi_MainSec.Count - 1 : gi_MainSec(i) = 0 : Next
+            For i = 0 To gi_NavigatorSec.Count - 1 : gi_NavigatorSec(i) = 0 : Next
+            CloseScreens()
         End Try
     End Sub
 
